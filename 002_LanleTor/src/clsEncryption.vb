@@ -1,0 +1,202 @@
+Imports System.Security.Cryptography
+
+Public Class clsEncryption
+
+    Public Class SimpleHash
+        ' Compute a salted hash.
+        '
+        ' The plain text string.
+        ' The hash algorithm to use. This can be
+        ' any of the following hash algorithm implementations:
+        ' "MD5" (yes, even MD5 is supported),
+        ' "SHA1",
+        ' "SHA256",
+        ' "SHA384",
+        ' "SHA512".
+        ' If anything else is passed, MD5 will be used by default.
+        ' The salt bytes. This parameter can be null,
+        ' in which case a random 4-byte salt value will be
+        ' generated.
+        ' Base64-encoded hash value.
+        Public Shared Function ComputeHash( _
+           ByVal plainText As String, _
+           ByVal hashAlgorithm As String, _
+           ByVal saltBytes() As Byte _
+          ) As String
+            ' If salt is not specified, generate it on the fly.
+            If saltBytes Is Nothing Then
+                ' Define min and max salt sizes.
+                Dim minSaltSize As Integer
+                Dim maxSaltSize As Integer
+
+                minSaltSize = 4
+                maxSaltSize = 8
+
+                ' Generate a random number for the size of the salt.
+                Dim random As Random = New Random()
+
+                Dim saltSize As Integer
+                saltSize = random.Next(minSaltSize, maxSaltSize)
+
+                ' Allocate a byte array, which will hold the salt.
+                saltBytes = New Byte(saltSize - 1) {}
+
+                ' Initialize a random number generator.
+                Dim rng As RNGCryptoServiceProvider = _
+                          New RNGCryptoServiceProvider()
+
+                ' Fill the salt with cryptographically strong byte values.
+                rng.GetNonZeroBytes(saltBytes)
+            End If
+
+            ' Convert plain text into a byte array.
+            Dim plainTextBytes() As Byte
+            plainTextBytes = System.Text.Encoding.UTF8.GetBytes(plainText)
+
+            ' Allocate array, which will hold plain text and salt.
+            Dim plainTextWithSaltBytes() As Byte
+            ReDim plainTextWithSaltBytes(plainTextBytes.Length + _
+                                         saltBytes.Length - 1)
+
+            ' Copy plain text bytes into resulting array.
+            Dim i As Integer
+            For i = 0 To plainTextBytes.Length - 1
+                plainTextWithSaltBytes(i) = plainTextBytes(i)
+            Next
+
+            ' Append salt bytes to the resulting array.
+            For i = 0 To saltBytes.Length - 1
+                plainTextWithSaltBytes(plainTextBytes.Length + i) = _
+                                                        saltBytes(i)
+            Next
+
+            ' Because we support multiple hashing algorithms, we must define
+            ' hash object as a common (abstract) base class. We will specify the
+            ' actual hashing algorithm class later during object creation.
+            Dim hash As HashAlgorithm
+
+            ' Make sure hashing algorithm name is specified.
+            If hashAlgorithm Is Nothing Then _
+                hashAlgorithm = ""
+
+            ' Initialize appropriate hashing algorithm class.
+            Select Case hashAlgorithm.ToUpper()
+                Case "SHA1"
+                    hash = New SHA1Managed()
+
+                Case "SHA256"
+                    hash = New SHA256Managed()
+
+                Case "SHA384"
+                    hash = New SHA384Managed()
+
+                Case "SHA512"
+                    hash = New SHA512Managed()
+
+                Case Else
+                    hash = New MD5CryptoServiceProvider()
+
+            End Select
+
+            ' Compute hash value of our plain text with appended salt.
+            Dim hashBytes() As Byte
+            hashBytes = hash.ComputeHash(plainTextWithSaltBytes)
+
+            ' Create array which will hold hash and original salt bytes.
+            Dim hashWithSaltBytes() As Byte
+            ReDim hashWithSaltBytes(hashBytes.Length + _
+                                    saltBytes.Length - 1)
+
+            ' Copy hash bytes into resulting array.
+            For i = 0 To hashBytes.Length - 1
+                hashWithSaltBytes(i) = hashBytes(i)
+            Next
+
+            ' Append salt bytes to the result.
+            For i = 0 To saltBytes.Length - 1
+                hashWithSaltBytes(hashBytes.Length + i) = _
+                                        saltBytes(i)
+            Next
+
+            ' Convert result into a base64-encoded string.
+            Dim hashValue As String
+            hashValue = Convert.ToBase64String(hashWithSaltBytes)
+
+            ' Return the result.
+            Return hashValue
+        End Function
+
+        ' Compare a plain text password to its hash value.
+        ' The plain text text value to be verified against the hash.
+        ' This should be the same value as originally passed to
+        ' ComputeHash.
+        ' The hash algorithm to use to calculate the hash
+        ' of the original plain text value. This should be the same value
+        ' as originally passed to ComputeHash.
+        ' The hash value with which the plain text
+        ' value should be compared. This is usually a result returned from
+        ' a call to the ComputeHash.
+        ' If computed hash mathes the specified hash then the 
+        ' function returns true; otherwise, the function returns false.
+        Public Shared Function VerifyHash( _
+           ByVal plainText As String, _
+           ByVal hashAlgorithm As String, _
+           ByVal hashValue As String _
+          ) As Boolean
+            ' Convert base64-encoded hash value into a byte array.
+            Dim hashWithSaltBytes() As Byte
+            hashWithSaltBytes = Convert.FromBase64String(hashValue)
+
+            ' We must know size of hash (without salt).
+            Dim hashSizeInBits As Integer
+            Dim hashSizeInBytes As Integer
+
+            ' Make sure that hashing algorithm name is specified.
+            If hashAlgorithm Is Nothing Then
+                hashAlgorithm = ""
+            End If
+
+            ' Size of hash is based on the specified algorithm.
+            Select Case hashAlgorithm.ToUpper()
+                Case "SHA1"
+                    hashSizeInBits = 160
+                Case "SHA256"
+                    hashSizeInBits = 256
+                Case "SHA384"
+                    hashSizeInBits = 384
+                Case "SHA512"
+                    hashSizeInBits = 512
+                Case Else ' Must be MD5
+                    hashSizeInBits = 128
+            End Select
+
+            ' Convert size of hash from bits to bytes.
+            hashSizeInBytes = hashSizeInBits / 8
+
+            ' Make sure that the specified hash value is long enough.
+            If (hashWithSaltBytes.Length < hashSizeInBytes) Then _
+                Return False
+
+            ' Allocate array to hold original salt bytes retrieved from hash.
+            Dim saltBytes() As Byte
+            ReDim saltBytes(hashWithSaltBytes.Length - _
+                            hashSizeInBytes - 1)
+
+            ' Copy salt from the end of the hash to the new array.
+            Dim i As Integer
+            For i = 0 To saltBytes.Length - 1
+                saltBytes(i) = hashWithSaltBytes(hashSizeInBytes + i)
+            Next
+
+            ' Compute a new hash string.
+            Dim expectedHashString As String
+            expectedHashString = _
+                    ComputeHash(plainText, hashAlgorithm, saltBytes)
+
+            ' If the computed hash matches the specified hash,
+            ' the plain text value must be correct.
+            Return (hashValue = expectedHashString)
+        End Function
+    End Class
+
+End Class

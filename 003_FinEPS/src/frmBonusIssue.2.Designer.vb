@@ -1,0 +1,50 @@
+Partial Class frmBonusIssue
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents tabBonusIssue As System.Windows.Forms.TabControl
+    Friend WithEvents tcpBrowse As System.Windows.Forms.TabPage
+    Friend WithEvents tcpDetail As System.Windows.Forms.TabPage
+    Friend WithEvents cmdDelete As LorviRix.TSi_Button
+    Friend WithEvents dgBonus As LorviRix.TSi_DataGridView
+    Friend WithEvents cmdClose As LorviRix.TSi_Button
+    Friend WithEvents cmdNew As LorviRix.TSi_Button
+    Friend WithEvents gboBonus As System.Windows.Forms.GroupBox
+    Friend WithEvents lblRatio As System.Windows.Forms.Label
+    Friend WithEvents lblDate As System.Windows.Forms.Label
+    Friend WithEvents lblType As System.Windows.Forms.Label
+    Friend WithEvents lblSub As System.Windows.Forms.Label
+    Friend WithEvents lblMain As System.Windows.Forms.Label
+    Friend WithEvents txtRatioTo As LorviRix.TSi_TextBox
+    Friend WithEvents txtRatioFrom As LorviRix.TSi_TextBox
+    Friend WithEvents txtTypeOfShare As LorviRix.TSi_TextBox
+    Friend WithEvents txtMainCategory As LorviRix.TSi_TextBox
+    Friend WithEvents lblOrd As System.Windows.Forms.Label
+    Friend WithEvents lblBonus As System.Windows.Forms.Label
+    Friend WithEvents cboSubCategory As LorviRix.TSi_ComboBox
+    Friend WithEvents btnCancel As LorviRix.TSi_Button
+    Friend WithEvents btnSave As LorviRix.TSi_Button
+    Friend WithEvents dgvBonus As System.Windows.Forms.DataGridView
+    Friend WithEvents btnLoad As LorviRix.TSi_Button
+    Friend WithEvents tbcDetail As System.Windows.Forms.TabControl
+    Friend WithEvents Ordinary As System.Windows.Forms.TabPage
+    Friend WithEvents Options As System.Windows.Forms.TabPage
+    Friend WithEvents Warrant As System.Windows.Forms.TabPage
+    Friend WithEvents Preference As System.Windows.Forms.TabPage
+    Friend WithEvents LoanStock As System.Windows.Forms.TabPage
+    Friend WithEvents gboData As System.Windows.Forms.GroupBox
+    Friend WithEvents txtPrefTo As LorviRix.TSi_TextBox
+    Friend WithEvents txtPrefFrom As LorviRix.TSi_TextBox
+    Friend WithEvents lblPrefRatio As System.Windows.Forms.Label
+    Friend WithEvents btnConv As LorviRix.TSi_Button
+    Friend WithEvents dgvPref As System.Windows.Forms.DataGridView
+    Friend WithEvents gboPrefBonus As System.Windows.Forms.GroupBox
+    Friend WithEvents gboLSBonus As System.Windows.Forms.GroupBox
+    Friend WithEvents lblLSRatio As System.Windows.Forms.Label
+    Friend WithEvents dgvLS As System.Windows.Forms.DataGridView
+    Friend WithEvents txtLSFrom As LorviRix.TSi_TextBox
+    Friend WithEvents btnLSLoad As LorviRix.TSi_Button
+    Friend WithEvents txtLSTo As LorviRix.TSi_TextBox
+    Friend WithEvents gboOpBonus As System.Windows.Forms.GroupBox
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents dgvOPBonus As System.Windows.Forms.DataGridView
+End Class

@@ -1,0 +1,50 @@
+Partial Class frmReverse
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents tbcReverse As System.Windows.Forms.TabControl
+    Friend WithEvents Browse As System.Windows.Forms.TabPage
+    Friend WithEvents Detail As System.Windows.Forms.TabPage
+    Friend WithEvents gboData As System.Windows.Forms.GroupBox
+    Friend WithEvents btnNext As LorviRix.TSi_Button
+    Friend WithEvents lblMain As System.Windows.Forms.Label
+    Friend WithEvents lblSub As System.Windows.Forms.Label
+    Friend WithEvents txtMainCategory As LorviRix.TSi_TextBox
+    Friend WithEvents cboSubCategory As LorviRix.TSi_ComboBox
+    Friend WithEvents lblType As System.Windows.Forms.Label
+    Friend WithEvents txtTypeOfShare As LorviRix.TSi_TextBox
+    Friend WithEvents lblDate As System.Windows.Forms.Label
+    Friend WithEvents dgvReverse As LorviRix.TSi_DataGridView
+    Friend WithEvents tbcDetail As System.Windows.Forms.TabControl
+    Friend WithEvents Ordinary As System.Windows.Forms.TabPage
+    Friend WithEvents Preference As System.Windows.Forms.TabPage
+    Friend WithEvents gboSplit As System.Windows.Forms.GroupBox
+    Friend WithEvents btnLoad As LorviRix.TSi_Button
+    Friend WithEvents dgvReverseSplit As System.Windows.Forms.DataGridView
+    Friend WithEvents lblnew As System.Windows.Forms.Label
+    Friend WithEvents lblExisting As System.Windows.Forms.Label
+    Friend WithEvents txtRatioTo As LorviRix.TSi_TextBox
+    Friend WithEvents txtRatioFrom As LorviRix.TSi_TextBox
+    Friend WithEvents lblRatio As System.Windows.Forms.Label
+    Friend WithEvents btnCancel As LorviRix.TSi_Button
+    Friend WithEvents btnSave As LorviRix.TSi_Button
+    Friend WithEvents btnClose As LorviRix.TSi_Button
+    Friend WithEvents btnDelete As LorviRix.TSi_Button
+    Friend WithEvents btnNew As LorviRix.TSi_Button
+    Friend WithEvents LoanStock As System.Windows.Forms.TabPage
+    Friend WithEvents Options As System.Windows.Forms.TabPage
+    Friend WithEvents Warrant As System.Windows.Forms.TabPage
+    Friend WithEvents btnOrdReCal As LorviRix.TSi_Button
+    Friend WithEvents gboPrefBonus As System.Windows.Forms.GroupBox
+    Friend WithEvents btnPrefDisplay As LorviRix.TSi_Button
+    Friend WithEvents btnPrefReCal As LorviRix.TSi_Button
+    Friend WithEvents cboPrefSub As LorviRix.TSi_ComboBox
+    Friend WithEvents lblPrefSub As System.Windows.Forms.Label
+    Friend WithEvents lblPrefRatio As System.Windows.Forms.Label
+    Friend WithEvents dgvPref As System.Windows.Forms.DataGridView
+    Friend WithEvents txtPrefFrom As LorviRix.TSi_TextBox
+    Friend WithEvents btnConv As LorviRix.TSi_Button
+    Friend WithEvents txtPrefTo As LorviRix.TSi_TextBox
+    Friend WithEvents gboLSBonus As System.Windows.Forms.GroupBox
+    Friend WithEvents btnLSDisplay As LorviRix.TSi_Button
+    Friend WithEvents btnLSRecal As LorviRix.TSi_Button
+End Class

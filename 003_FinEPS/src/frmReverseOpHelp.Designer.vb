@@ -1,0 +1,235 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class frmReverseOpHelp
+    Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing AndAlso components IsNot Nothing Then
+            components.Dispose()
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmReverseOpHelp))
+        Me.pbMain = New System.Windows.Forms.PictureBox
+        Me.lblA = New System.Windows.Forms.Label
+        Me.lblB = New System.Windows.Forms.Label
+        Me.Label3 = New System.Windows.Forms.Label
+        Me.Label2 = New System.Windows.Forms.Label
+        Me.Label1 = New System.Windows.Forms.Label
+        Me.lblExample = New System.Windows.Forms.Label
+        Me.pbDetail = New System.Windows.Forms.PictureBox
+        Me.Label5 = New System.Windows.Forms.Label
+        Me.btnClose = New LorviRix.TSi_Button
+        Me.Label7 = New System.Windows.Forms.Label
+        Me.Label6 = New System.Windows.Forms.Label
+        Me.PictureBox1 = New System.Windows.Forms.PictureBox
+        Me.Label8 = New System.Windows.Forms.Label
+        CType(Me.pbMain, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.pbDetail, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.PictureBox1, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.SuspendLayout()
+        '
+        'pbMain
+        '
+        Me.pbMain.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.pbMain.Image = CType(resources.GetObject("pbMain.Image"), System.Drawing.Image)
+        Me.pbMain.Location = New System.Drawing.Point(5, 5)
+        Me.pbMain.Name = "pbMain"
+        Me.pbMain.Size = New System.Drawing.Size(474, 72)
+        Me.pbMain.TabIndex = 2
+        Me.pbMain.TabStop = False
+        '
+        'lblA
+        '
+        Me.lblA.AutoSize = True
+        Me.lblA.BackColor = System.Drawing.Color.White
+        Me.lblA.Location = New System.Drawing.Point(170, 54)
+        Me.lblA.Name = "lblA"
+        Me.lblA.Size = New System.Drawing.Size(20, 13)
+        Me.lblA.TabIndex = 3
+        Me.lblA.Text = "(A)"
+        '
+        'lblB
+        '
+        Me.lblB.AutoSize = True
+        Me.lblB.BackColor = System.Drawing.Color.White
+        Me.lblB.Location = New System.Drawing.Point(342, 54)
+        Me.lblB.Name = "lblB"
+        Me.lblB.Size = New System.Drawing.Size(20, 13)
+        Me.lblB.TabIndex = 4
+        Me.lblB.Text = "(B)"
+        '
+        'Label3
+        '
+        Me.Label3.AutoSize = True
+        Me.Label3.BackColor = System.Drawing.Color.White
+        Me.Label3.Location = New System.Drawing.Point(2, 137)
+        Me.Label3.Name = "Label3"
+        Me.Label3.Size = New System.Drawing.Size(656, 104)
+        Me.Label3.TabIndex = 13
+        Me.Label3.Text = resources.GetString("Label3.Text")
+        '
+        'Label2
+        '
+        Me.Label2.AutoSize = True
+        Me.Label2.BackColor = System.Drawing.Color.White
+        Me.Label2.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label2.ForeColor = System.Drawing.Color.FromArgb(CType(CType(27, Byte), Integer), CType(CType(45, Byte), Integer), CType(CType(129, Byte), Integer))
+        Me.Label2.Location = New System.Drawing.Point(2, 119)
+        Me.Label2.Name = "Label2"
+        Me.Label2.Size = New System.Drawing.Size(481, 13)
+        Me.Label2.TabIndex = 12
+        Me.Label2.Text = "Reverse share split: Consolidate three existing shares into two new ordinary shar" & _
+            "es."
+        '
+        'Label1
+        '
+        Me.Label1.AutoSize = True
+        Me.Label1.BackColor = System.Drawing.Color.White
+        Me.Label1.Location = New System.Drawing.Point(2, 101)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(203, 13)
+        Me.Label1.TabIndex = 11
+        Me.Label1.Text = "To select the sub-categories of securities."
+        '
+        'lblExample
+        '
+        Me.lblExample.AutoSize = True
+        Me.lblExample.BackColor = System.Drawing.Color.White
+        Me.lblExample.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblExample.Location = New System.Drawing.Point(2, 80)
+        Me.lblExample.Name = "lblExample"
+        Me.lblExample.Size = New System.Drawing.Size(68, 16)
+        Me.lblExample.TabIndex = 10
+        Me.lblExample.Text = "Example"
+        '
+        'pbDetail
+        '
+        Me.pbDetail.Image = My.Resources.Resources.RSS_Option
+        Me.pbDetail.Location = New System.Drawing.Point(45, 246)
+        Me.pbDetail.Name = "pbDetail"
+        Me.pbDetail.Size = New System.Drawing.Size(487, 45)
+        Me.pbDetail.TabIndex = 14
+        Me.pbDetail.TabStop = False
+        '
+        'Label5
+        '
+        Me.Label5.AutoSize = True
+        Me.Label5.BackColor = System.Drawing.Color.White
+        Me.Label5.Location = New System.Drawing.Point(2, 296)
+        Me.Label5.Name = "Label5"
+        Me.Label5.Size = New System.Drawing.Size(395, 26)
+        Me.Label5.TabIndex = 15
+        Me.Label5.Text = "         To enter ""5"" in (A) and ""4"" in (B)." & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "         To adjust numbers in ""Revis" & _
+            "ed To"" column to eliminate rounding error, if any."
+        '
+        'btnClose
+        '
+        Me.btnClose.BackColor = System.Drawing.Color.FromArgb(CType(CType(27, Byte), Integer), CType(CType(45, Byte), Integer), CType(CType(129, Byte), Integer))
+        Me.btnClose.FlatAppearance.MouseDownBackColor = System.Drawing.Color.FromArgb(CType(CType(86, Byte), Integer), CType(CType(109, Byte), Integer), CType(CType(220, Byte), Integer))
+        Me.btnClose.FlatAppearance.MouseOverBackColor = System.Drawing.Color.FromArgb(CType(CType(174, Byte), Integer), CType(CType(186, Byte), Integer), CType(CType(238, Byte), Integer))
+        Me.btnClose.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.btnClose.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.btnClose.ForeColor = System.Drawing.Color.White
+        Me.btnClose.Location = New System.Drawing.Point(296, 541)
+        Me.btnClose.Name = "btnClose"
+        Me.btnClose.Size = New System.Drawing.Size(75, 23)
+        Me.btnClose.TabIndex = 1
+        Me.btnClose.Text = "Close"
+        Me.btnClose.UseVisualStyleBackColor = True
+        '
+        'Label7
+        '
+        Me.Label7.AutoSize = True
+        Me.Label7.Location = New System.Drawing.Point(2, 358)
+        Me.Label7.Name = "Label7"
+        Me.Label7.Size = New System.Drawing.Size(669, 65)
+        Me.Label7.TabIndex = 17
+        Me.Label7.Text = resources.GetString("Label7.Text")
+        '
+        'Label6
+        '
+        Me.Label6.AutoSize = True
+        Me.Label6.Location = New System.Drawing.Point(2, 327)
+        Me.Label6.Name = "Label6"
+        Me.Label6.Size = New System.Drawing.Size(527, 26)
+        Me.Label6.TabIndex = 16
+        Me.Label6.Text = "(c) Ratio for adjusting exercise price" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "     To enter ratio for adjus" & _
+            "ting  exercise price in accordance with the provisions of the relevant Option Sc" & _
+            "heme."
+        '
+        'PictureBox1
+        '
+        Me.PictureBox1.Image = CType(resources.GetObject("PictureBox1.Image"), System.Drawing.Image)
+        Me.PictureBox1.Location = New System.Drawing.Point(45, 428)
+        Me.PictureBox1.Name = "PictureBox1"
+        Me.PictureBox1.Size = New System.Drawing.Size(499, 94)
+        Me.PictureBox1.TabIndex = 18
+        Me.PictureBox1.TabStop = False
+        '
+        'Label8
+        '
+        Me.Label8.AutoSize = True
+        Me.Label8.Location = New System.Drawing.Point(2, 525)
+        Me.Label8.Name = "Label8"
+        Me.Label8.Size = New System.Drawing.Size(341, 13)
+        Me.Label8.TabIndex = 19
+        Me.Label8.Text = "After completing, to continue another sub-category of securities (if any)."
+        '
+        'frmReverseOpHelp
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.BackColor = System.Drawing.Color.White
+        Me.ClientSize = New System.Drawing.Size(667, 566)
+        Me.ControlBox = False
+        Me.Controls.Add(Me.Label8)
+        Me.Controls.Add(Me.PictureBox1)
+        Me.Controls.Add(Me.Label7)
+        Me.Controls.Add(Me.Label6)
+        Me.Controls.Add(Me.btnClose)
+        Me.Controls.Add(Me.Label5)
+        Me.Controls.Add(Me.pbDetail)
+        Me.Controls.Add(Me.Label3)
+        Me.Controls.Add(Me.Label2)
+        Me.Controls.Add(Me.Label1)
+        Me.Controls.Add(Me.lblExample)
+        Me.Controls.Add(Me.lblB)
+        Me.Controls.Add(Me.lblA)
+        Me.Controls.Add(Me.pbMain)
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedToolWindow
+        Me.MaximizeBox = False
+        Me.Name = "frmReverseOpHelp"
+        Me.Text = "Option Help"
+        CType(Me.pbMain, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.pbDetail, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.PictureBox1, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+    Friend WithEvents pbMain As System.Windows.Forms.PictureBox
+    Friend WithEvents lblA As System.Windows.Forms.Label
+    Friend WithEvents lblB As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents lblExample As System.Windows.Forms.Label
+    Friend WithEvents pbDetail As System.Windows.Forms.PictureBox
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents btnClose As LorviRix.TSi_Button
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+End Class

@@ -1,0 +1,28 @@
+Partial Class TeldeVia_FileNameTextbox
+    Inherits System.Windows.Forms.TextBox
+
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overloads Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing Then
+            If (Not (components) Is Nothing) Then
+                components.Dispose()
+            End If
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
+        Me.SuspendLayout()
+        '
+        'TeldeVia_FileNameTextbox
+        '
+        Me.ResumeLayout(False)
+
+    End Sub
+
+End Class
