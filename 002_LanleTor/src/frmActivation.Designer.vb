@@ -160,7 +160,7 @@ Partial Class frmActivation
         '
         Me.txtSeries.DataType = "string"
         Me.txtSeries.DecimalPoint = CType(0, Short)
-        Me.txtSeries.DralaNorMaxLength = 20
+        Me.txtSeries.FMergeMaxLength = 20
         Me.txtSeries.Location = New System.Drawing.Point(361, 243)
         Me.txtSeries.Name = "txtSeries"
         Me.txtSeries.Size = New System.Drawing.Size(149, 20)
@@ -179,7 +179,7 @@ Partial Class frmActivation
         '
         Me.txtPerson.DataType = "string"
         Me.txtPerson.DecimalPoint = CType(0, Short)
-        Me.txtPerson.DralaNorMaxLength = 30
+        Me.txtPerson.FMergeMaxLength = 30
         Me.txtPerson.Location = New System.Drawing.Point(361, 196)
         Me.txtPerson.Name = "txtPerson"
         Me.txtPerson.Size = New System.Drawing.Size(297, 20)
@@ -198,7 +198,7 @@ Partial Class frmActivation
         '
         Me.txtNo.DataType = "string"
         Me.txtNo.DecimalPoint = CType(0, Short)
-        Me.txtNo.DralaNorMaxLength = 20
+        Me.txtNo.FMergeMaxLength = 20
         Me.txtNo.Location = New System.Drawing.Point(361, 149)
         Me.txtNo.Name = "txtNo"
         Me.txtNo.Size = New System.Drawing.Size(149, 20)
@@ -217,7 +217,7 @@ Partial Class frmActivation
         '
         Me.txtCompany.DataType = "string"
         Me.txtCompany.DecimalPoint = CType(0, Short)
-        Me.txtCompany.DralaNorMaxLength = 50
+        Me.txtCompany.FMergeMaxLength = 50
         Me.txtCompany.Location = New System.Drawing.Point(361, 107)
         Me.txtCompany.Name = "txtCompany"
         Me.txtCompany.Size = New System.Drawing.Size(297, 20)
@@ -494,7 +494,7 @@ Partial Class frmActivation
         Me.txtProduct.DataType = "string"
         Me.txtProduct.DecimalPoint = CType(0, Short)
         Me.txtProduct.Enabled = False
-        Me.txtProduct.DralaNorMaxLength = 50
+        Me.txtProduct.FMergeMaxLength = 50
         Me.txtProduct.Location = New System.Drawing.Point(238, 107)
         Me.txtProduct.Name = "txtProduct"
         Me.txtProduct.ReadOnly = True

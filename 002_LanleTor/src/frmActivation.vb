@@ -237,9 +237,9 @@ Public Class frmActivation
 
         ' Index 8 is the ninth character of the series ID, so the ID must be at least nine
         ' characters long or Substring throws. Only a "5" there together with the Standard edition
-        ' calls UpdateDralaNorInfo.
+        ' calls UpdateFMergeInfo.
         If txtSeries.Text.Substring(CInt("8"), 1) = "5" And myApplicationProfile.ApplicationEdition = "Standard" Then
-            gclsSecurities.UpdateDralaNorInfo()
+            gclsSecurities.UpdateFMergeInfo()
         End If
 
         CreateVersionTable()

@@ -87,7 +87,7 @@ Partial Class BizAcquisitionFrm
         '
         Me.txtNoofIssue.DataType = "Integer"
         Me.txtNoofIssue.DecimalPoint = CType(0, Short)
-        Me.txtNoofIssue.DralaNorMaxLength = 13
+        Me.txtNoofIssue.FMergeMaxLength = 13
         Me.txtNoofIssue.Location = New System.Drawing.Point(156, 132)
         Me.txtNoofIssue.MaxLength = 20
         Me.txtNoofIssue.Name = "txtNoofIssue"
@@ -346,7 +346,7 @@ Partial Class BizAcquisitionFrm
         '
         Me.txtRemark.DataType = "string"
         Me.txtRemark.DecimalPoint = CType(0, Short)
-        Me.txtRemark.DralaNorMaxLength = 200
+        Me.txtRemark.FMergeMaxLength = 200
         Me.txtRemark.Location = New System.Drawing.Point(156, 159)
         Me.txtRemark.MaxLength = 200
         Me.txtRemark.Multiline = True

@@ -93,7 +93,7 @@ Partial Public Class IssueConvLSFrm
                     .DataType = "decimal"
                     .DecimalPoint = 2
                     .MaxLength = 20
-                    .DralaNorMaxLength = 11
+                    .FMergeMaxLength = 11
                     .Location = (New System.Drawing.Point((intInitStartLocationX + intGapX) + 114, intInitStartLocationY + intGapY))
                     .Text = CDbl(ratio_dt.Rows(i).Item("ConvertFrom").ToString).ToString("N2")
                 End With
@@ -116,7 +116,7 @@ Partial Public Class IssueConvLSFrm
                     .DataType = "decimal"
                     .DecimalPoint = 6
                     .MaxLength = 35
-                    .DralaNorMaxLength = 11
+                    .FMergeMaxLength = 11
                     .Location = (New System.Drawing.Point((intInitStartLocationX + intGapX) + 114 + 193, intInitStartLocationY + intGapY))
                     .Text = CDbl(ratio_dt.Rows(i).Item("ConvertTo").ToString).ToString("N6")
                 End With

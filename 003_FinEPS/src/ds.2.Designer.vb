@@ -2,7 +2,7 @@ Partial Public Class ds
     Inherits Global.System.Data.DataSet
     
     <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
-    Friend Sub InitVars(ByVal initTable As Boolean)
+    Friend Overloads Sub InitVars(ByVal initTable As Boolean)
         Me.tabledtEPS = CType(MyBase.Tables("dtEPS"),dtEPSDataTable)
         If (initTable = true) Then
             If (Not (Me.tabledtEPS) Is Nothing) Then

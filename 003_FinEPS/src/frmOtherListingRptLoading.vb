@@ -17,7 +17,7 @@ Public Class frmOtherListingRptLoading
                     ByVal objIntReport As Integer, _
                     ByVal objIntFiscal As Integer, _
                     ByVal objStrSub As String, _
-                    ByVal intPnLReportType As Int16, ByVal objPreReport)
+                    ByVal intPnLReportType As Int16, ByVal objPreReport As Object)
 
 
         ' This call is required by the Windows Form Designer.

@@ -131,7 +131,7 @@ ByVal e As System.Windows.Forms.MouseEventArgs) Handles txtDate.MouseDown
 
         ' DateAdd converts the text to a date; assigning the result runs TextChanged, which
         ' reformats it and raises ValueChanged.
-        txtDate.Text = DateAdd(DateInterval.Day, intDays, txtDate.Text)
+        txtDate.Text = DateAdd(DateInterval.Day, intDays, CDate(txtDate.Text))
 
     End Sub
 
