@@ -249,7 +249,7 @@ Public Class frmNewCompany
                     strUserLoginID = datarowUserIDPWNM.Item("UserID")
                     dbpassword = datarowUserIDPWNM.Item("UserPassword")
                     strUserName = datarowUserIDPWNM.Item("UserName")
-                    Dim strRealPassword As String = Decrypt(dbpassword, "<ENCRYPTION_KEY>")
+                    Dim strRealPassword As String = Decrypt(dbpassword, strPasswordKey)
                     intLoginGruopID = datarowUserIDPWNM.Item("GroupID")
 
                     'get the data from securitiesTrans table to determine which action is granted
@@ -315,7 +315,7 @@ Public Class frmNewCompany
         Dim cmd As OleDb.OleDbCommand
         ' This must use the same key as the Decrypt call in loginProcess so the stored password
         ' can be read back.
-        Dim newPW As String = Encrypt(txtPassword.Text, "<ENCRYPTION_KEY>")
+        Dim newPW As String = Encrypt(txtPassword.Text, strPasswordKey)
         Dim strSql As String
         strSql = "UPDATE UserSetup SET UserPassword = ? WHERE UserID = 'admin'"
         conn = New OleDb.OleDbConnection(db_conn.ConnectDB)

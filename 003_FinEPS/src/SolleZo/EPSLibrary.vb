@@ -56,6 +56,8 @@ Module EPSLibrary
     Public strDBName As String = ""
 
     Public dtLoginAction As New DataTable
+    ' The one key of Encrypt/Decrypt for user passwords, shared by every caller.
+    Public Const strPasswordKey As String = "<ENCRYPTION_KEY>"
     Public strOriginalEPS2ApplicationPath As String = Application.StartupPath & "\eps2.mdb"
 
     '''''''''''''''''''''''''''''''''''''''''''''Form Instance'''''''''''''''''''''''''''''''''''''''''
@@ -1108,7 +1110,7 @@ Module EPSLibrary
             MsgBox(strClsErrorMsgSPW, vbExclamation, strErrorMsgTitle)
             Return False
         Else
-            strDecrypt = Decrypt(strDecrypt, "ENCRYPTION_KEY_HERE")
+            strDecrypt = Decrypt(strDecrypt, strPasswordKey)
             If strPassword <> strDecrypt Then
                 MsgBox(strClsErrorMsgSPW, vbExclamation, strErrorMsgTitle)
                 Return False

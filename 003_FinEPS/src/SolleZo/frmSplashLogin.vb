@@ -65,7 +65,7 @@ Public Class frmSplashLogin
                     strPword2 = dr.Item("UserPassword")
                     strUserName = dr.Item("UserName")
 
-                    strPword1 = Decrypt(strPword2, "YOUR_DECRYPTION_KEY")
+                    strPword1 = Decrypt(strPword2, strPasswordKey)
                     intLoginGruopID = dr.Item("GroupID")
                     dr = Nothing
                     If strPword1 <> txtPassword.Text Then
