@@ -147,7 +147,7 @@ Public Class clsFullMarketPrice
     ''' FilterBRS. A calculation moved above its load step runs its Select calls on a Nothing table.
     ''' </summary>
     Public Sub main()
-        objDataTable.initializeDT()
+        objDataTable.CreateDt_ReportData()
         ' With one year only the current-year description goes into the header. With zero years no
         ' header row is written and every year loop below runs no times.
         If lRptParam.YearsInReport > 1 Then
@@ -183,7 +183,7 @@ Public Class clsFullMarketPrice
         Dim intLoop As Integer
 
         Try
-            objDataTable.initializeDT()
+            objDataTable.CreateDt_ReportData()
             ' Loop index 1 is the current year and 2 the comparative. Passes above 2 match no Case
             ' and add no rows.
             For intLoop = 1 To lRptParam.YearsInReport
@@ -213,7 +213,7 @@ Public Class clsFullMarketPrice
         Dim intLoop As Integer
 
         Try
-            objDataTable.initializeDT()
+            objDataTable.CreateDt_ReportData()
             For intLoop = 1 To lRptParam.YearsInReport
                 Select Case intLoop
                     Case 1
@@ -244,7 +244,7 @@ Public Class clsFullMarketPrice
         Dim intLoop As Integer
 
         Try
-            objDataTable.initializeDT()
+            objDataTable.CreateDt_ReportData()
             For intLoop = 1 To lRptParam.YearsInReport
                 Select Case intLoop
                     Case 1
@@ -326,7 +326,7 @@ Public Class clsFullMarketPrice
         LoadExRightPrice()
 
         '=== Sum up total No of Rights Issued ===
-        objDataTable.initializeDT()
+        objDataTable.CreateDt_ReportData()
 
         ' Get criterias for sum-up Rights Issued
         theDataRows = FilterExRightPrice(lRptParam.CurrentYearReportDate)
@@ -745,7 +745,7 @@ Public Class clsFullMarketPrice
         Dim intLoop As Integer
 
         Try
-            objDataTable.initializeDT()
+            objDataTable.CreateDt_ReportData()
             For intLoop = 1 To lRptParam.YearsInReport
                 Select Case intLoop
                     Case 1
@@ -771,7 +771,7 @@ Public Class clsFullMarketPrice
         Dim includeRev As Boolean = False
 
         Try
-            objDataTable.initializeDT()
+            objDataTable.CreateDt_ReportData()
             objDataTable.AddDtReportRow(strCompanyName, "", "", "", "", "", "Title")
             For intLoop = 1 To lRptParam.YearsInReport
                 Select Case intLoop
@@ -797,7 +797,7 @@ Public Class clsFullMarketPrice
         Dim intLoop As Integer
 
         Try
-            objDataTable.initializeDT()
+            objDataTable.CreateDt_ReportData()
             For intLoop = 1 To lRptParam.YearsInReport
                 Select Case intLoop
                     Case 1
@@ -822,7 +822,7 @@ Public Class clsFullMarketPrice
         Dim intLoop As Integer
 
         Try
-            objDataTable.initializeDT()
+            objDataTable.CreateDt_ReportData()
             For intLoop = 1 To lRptParam.YearsInReport
                 Select Case intLoop
                     Case 1
@@ -847,7 +847,7 @@ Public Class clsFullMarketPrice
         Dim intLoop As Integer
 
         Try
-            objDataTable.initializeDT()
+            objDataTable.CreateDt_ReportData()
             For intLoop = 1 To lRptParam.YearsInReport
                 Select Case intLoop
                     Case 1
@@ -872,7 +872,7 @@ Public Class clsFullMarketPrice
         Dim intLoop As Integer
 
         Try
-            objDataTable.initializeDT()
+            objDataTable.CreateDt_ReportData()
             For intLoop = 1 To lRptParam.YearsInReport
                 Select Case intLoop
                     Case 1
@@ -900,7 +900,7 @@ Public Class clsFullMarketPrice
         Dim intLoop As Integer
 
         Try
-            objDataTable.initializeDT()
+            objDataTable.CreateDt_ReportData()
             For intLoop = 1 To lRptParam.YearsInReport
                 Select Case intLoop
                     Case 1
@@ -928,7 +928,7 @@ Public Class clsFullMarketPrice
         Dim intLoop As Integer
 
         Try
-            objDataTable.initializeDT()
+            objDataTable.CreateDt_ReportData()
             For intLoop = 1 To lRptParam.YearsInReport
                 Select Case intLoop
                     Case 1

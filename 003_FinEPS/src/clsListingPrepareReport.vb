@@ -62,7 +62,7 @@ Public Class clsListingPrepareReport
 
 #Region "Add data into Data Table"
         With objBuildDataTable
-            .CreateDataTable()
+            .CreateDt_ReportData()
 
             ' Two title rows come first, then one row per input row in input order. An empty table
             ' yields only the titles.

@@ -606,49 +606,49 @@ Public Class clsPrepareReport
             For intCntr = 1 To YrInRpt
                 If intCntr = 1 Then
                     objRow = objADDataTable
-                    objRow.initDataTable()
+                    objRow.CreateDt_ReportData()
                     objRow.AddDtReportRow("Assumed conversion of preference shares for the period ended " & formatDate(CREndDate), "", "", "", "", "", "Title")
                     objRow.AddDtReportRow("Total", "", "0", "", "", "", "Total")
                     dtPFPSAd = objRow.theDataTable
                     objRow.DisposeDataTable()
 
-                    objRow.initDataTable()
+                    objRow.CreateDt_ReportData()
                     objRow.AddDtReportRow("Assumed conversion of preference shares for the period ended " & formatDate(CREndDate), "", "", "", "", "", "Title")
                     objRow.AddDtReportRow("Total", "", "0", "", "", "", "Total")
                     dtPFFLAd = objRow.theDataTable
                     objRow.DisposeDataTable()
 
-                    objRow.initDataTable()
+                    objRow.CreateDt_ReportData()
                     objRow.AddDtReportRow("Assumed conversion of loan stock for the period ended " & formatDate(CREndDate), "", "", "", "", "", "Title")
                     objRow.AddDtReportRow("Total", "", "0", "", "", "", "Total")
                     dtLSPSAd = objRow.theDataTable
                     objRow.DisposeDataTable()
 
-                    objRow.initDataTable()
+                    objRow.CreateDt_ReportData()
                     objRow.AddDtReportRow("Assumed conversion of loan stock for the period ended " & formatDate(CREndDate), "", "", "", "", "", "Title")
                     objRow.AddDtReportRow("Total", "", "0", "", "", "", "Total")
                     dtLSFLAd = objRow.theDataTable
                     objRow.DisposeDataTable()
 
-                    objRow.initDataTable()
+                    objRow.CreateDt_ReportData()
                     objRow.AddDtReportRow("Assumed conversion of option for the period ended " & formatDate(CREndDate), "", "", "", "", "", "Title")
                     objRow.AddDtReportRow("Total", "", "0", "", "", "", "Total")
                     dtOPPSAd = objRow.theDataTable
                     objRow.DisposeDataTable()
 
-                    objRow.initDataTable()
+                    objRow.CreateDt_ReportData()
                     objRow.AddDtReportRow("Assumed conversion of option for the period ended " & formatDate(CREndDate), "", "", "", "", "", "Title")
                     objRow.AddDtReportRow("Total", "", "0", "", "", "", "Total")
                     dtOPFLAd = objRow.theDataTable
                     objRow.DisposeDataTable()
 
-                    objRow.initDataTable()
+                    objRow.CreateDt_ReportData()
                     objRow.AddDtReportRow("Assumed conversion of warrant for the period ended " & formatDate(CREndDate), "", "", "", "", "", "Title")
                     objRow.AddDtReportRow("Total", "", "0", "", "", "", "Total")
                     dtWRPSAd = objRow.theDataTable
                     objRow.DisposeDataTable()
 
-                    objRow.initDataTable()
+                    objRow.CreateDt_ReportData()
                     objRow.AddDtReportRow("Assumed conversion of warrant for the period ended " & formatDate(CREndDate), "", "", "", "", "", "Title")
                     objRow.AddDtReportRow("Total", "", "0", "", "", "", "Total")
                     dtWRFLAd = objRow.theDataTable
@@ -656,7 +656,7 @@ Public Class clsPrepareReport
                     objRow = Nothing
                 Else
                     objRow = objADDataTable
-                    objRow.initDataTable()
+                    objRow.CreateDt_ReportData()
                     objRow.AddDtReportRow("Assumed conversion of preference shares for the period ended " & formatDate(CREndDate), "", "", "", "", "", "Title")
                     objRow.AddDtReportRow("Total", "", "0", "", "", "", "Total")
                     objRow.AddDtReportRow("Assumed conversion of preference shares for the period ended " & formatDate(PREndDate), "", "", "", "", "", "Title")
@@ -665,7 +665,7 @@ Public Class clsPrepareReport
                     objRow.DisposeDataTable()
 
 
-                    objRow.initDataTable()
+                    objRow.CreateDt_ReportData()
                     objRow.AddDtReportRow("Assumed conversion of preference shares for the period ended " & formatDate(CREndDate), "", "", "", "", "", "Title")
                     objRow.AddDtReportRow("Total", "", "0", "", "", "", "Total")
                     objRow.AddDtReportRow("Assumed conversion of preference shares for the period ended " & formatDate(PREndDate), "", "", "", "", "", "Title")
@@ -674,7 +674,7 @@ Public Class clsPrepareReport
                     objRow.DisposeDataTable()
 
 
-                    objRow.initDataTable()
+                    objRow.CreateDt_ReportData()
                     objRow.AddDtReportRow("Assumed conversion of loan stock for the period ended " & formatDate(CREndDate), "", "", "", "", "", "Title")
                     objRow.AddDtReportRow("Total", "", "0", "", "", "", "Total")
                     objRow.AddDtReportRow("Assumed conversion of loan stock for the period ended " & formatDate(PREndDate), "", "", "", "", "", "Title")
@@ -682,7 +682,7 @@ Public Class clsPrepareReport
                     dtLSPSAd = objRow.theDataTable
                     objRow.DisposeDataTable()
 
-                    objRow.initDataTable()
+                    objRow.CreateDt_ReportData()
                     objRow.AddDtReportRow("Assumed conversion of loan stock for the period ended " & formatDate(CREndDate), "", "", "", "", "", "Title")
                     objRow.AddDtReportRow("Total", "", "0", "", "", "", "Total")
                     objRow.AddDtReportRow("Assumed conversion of loan stock for the period ended " & formatDate(PREndDate), "", "", "", "", "", "Title")
@@ -690,7 +690,7 @@ Public Class clsPrepareReport
                     dtLSFLAd = objRow.theDataTable
                     objRow.DisposeDataTable()
 
-                    objRow.initDataTable()
+                    objRow.CreateDt_ReportData()
                     objRow.AddDtReportRow("Assumed conversion of option for the period ended " & formatDate(CREndDate), "", "", "", "", "", "Title")
                     objRow.AddDtReportRow("Total", "", "0", "", "", "", "Total")
                     objRow.AddDtReportRow("Assumed conversion of option for the period ended " & formatDate(PREndDate), "", "", "", "", "", "Title")
@@ -699,7 +699,7 @@ Public Class clsPrepareReport
                     objRow.DisposeDataTable()
 
 
-                    objRow.initDataTable()
+                    objRow.CreateDt_ReportData()
                     objRow.AddDtReportRow("Assumed conversion of option for the period ended " & formatDate(CREndDate), "", "", "", "", "", "Title")
                     objRow.AddDtReportRow("Total", "", "0", "", "", "", "Total")
                     objRow.AddDtReportRow("Assumed conversion of option for the period ended " & formatDate(PREndDate), "", "", "", "", "", "Title")
@@ -707,7 +707,7 @@ Public Class clsPrepareReport
                     dtOPFLAd = objRow.theDataTable
                     objRow.DisposeDataTable()
 
-                    objRow.initDataTable()
+                    objRow.CreateDt_ReportData()
                     objRow.AddDtReportRow("Assumed conversion of warrant for the period ended " & formatDate(CREndDate), "", "", "", "", "", "Title")
                     objRow.AddDtReportRow("Total", "", "0", "", "", "", "Total")
                     objRow.AddDtReportRow("Assumed conversion of warrant for the period ended " & formatDate(PREndDate), "", "", "", "", "", "Title")
@@ -715,7 +715,7 @@ Public Class clsPrepareReport
                     dtWRPSAd = objRow.theDataTable
                     objRow.DisposeDataTable()
 
-                    objRow.initDataTable()
+                    objRow.CreateDt_ReportData()
                     objRow.AddDtReportRow("Assumed conversion of warrant for the period ended " & formatDate(CREndDate), "", "", "", "", "", "Title")
                     objRow.AddDtReportRow("Total", "", "0", "", "", "", "Total")
                     objRow.AddDtReportRow("Assumed conversion of warrant for the period ended " & formatDate(PREndDate), "", "", "", "", "", "Title")
@@ -1381,7 +1381,7 @@ Public Class clsPrepareReport
         Dim intCntr As Integer
         Dim objRankDataTable As New BuildDataTable
 
-        objRankDataTable.initDataTable()
+        objRankDataTable.CreateDt_ReportData()
         If dtAntiDilution.Rows.Count > 0 Then
             objRankDataTable.AddDtReportRow("Earnings, on per ordinary share basis, for the following potential ordinary shares:", "", "", "", "", "", "Title")
             For intCntr = 1 To YrInRpt
@@ -1440,7 +1440,7 @@ Public Class clsPrepareReport
         Dim objclass As New BuildDataTable
         Dim dtTemp As New DataTable
 
-        objclass.initDataTable()
+        objclass.CreateDt_ReportData()
         For intCntr = 0 To dr.Length - 1
             If dr(intCntr)("TransType") = 9 Or dr(intCntr)("TransType") = 11 Or dr(intCntr)("TransType") = 15 Or dr(intCntr)("TransType") = 16 Then
                 If intYear = 1 Then
@@ -1527,7 +1527,7 @@ Public Class clsPrepareReport
         Dim intCntr As Integer
         Dim objAvrMrkPrice As New BuildDataTable
 
-        objAvrMrkPrice.initDataTable()
+        objAvrMrkPrice.CreateDt_ReportData()
         If dtAntiDilution.Rows.Count > 0 Then
             If YrInRpt > 1 Then
                 dtAvrMrkPrice = clsPrepareReportAntidilution.ADMarketPrice(YrInRpt, dtAntiDilution, intRICount, intRISplitPeriod, formatDate(CREndDate), formatDate(PREndDate))
@@ -1600,10 +1600,10 @@ Public Class clsPrepareReport
         ' All steps share one Try. An exception shows its message and skips every later step, so
         ' the tables those steps would fill keep whatever they held before.
         Try
-            objSharesDataTable.initDataTable()
-            objBasSharesDataTable.initDataTable()
-            objDilSharesDataTable.initDataTable()
-            objEPSDataTable.initDataTable()
+            objSharesDataTable.CreateDt_ReportData()
+            objBasSharesDataTable.CreateDt_ReportData()
+            objDilSharesDataTable.CreateDt_ReportData()
+            objEPSDataTable.CreateDt_ReportData()
             retrieveRI()
             preparePnLRecordsPreAntiDilution()
             prepareSharesRecords()

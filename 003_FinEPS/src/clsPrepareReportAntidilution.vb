@@ -26,7 +26,7 @@ Module clsPrepareReportAntidilution
                                       ByVal intRISplit As Int16, ByVal intRIConvSecurities As Int16,
                                       Optional ByVal strCoEndDate As String = "") As DataTable
         Dim objBuildDataTable As New BuildDataTable
-        Call objBuildDataTable.BuildDtReportTable()
+        Call objBuildDataTable.CreateDt_ReportData()
 
         ' intYRRpt 1 gives the current period only, and 2 adds the comparative period. Larger
         ' values add nothing more, and 0 or less adds no rows here.
@@ -148,7 +148,7 @@ Module clsPrepareReportAntidilution
         Dim strFormula As String = ""
         Dim decAmount As Decimal = 0
         Dim objBuildDataTable As New BuildDataTable
-        Call objBuildDataTable.BuildDtReportTable()
+        Call objBuildDataTable.CreateDt_ReportData()
 
         Dim i As Integer, j As Integer
         For i = 0 To dr.Length - 1
@@ -600,7 +600,7 @@ Module clsPrepareReportAntidilution
     Public Function ADMarketPrice(ByVal intYRRpt As Int16, ByVal objDataTable As DataTable, _
                                   ByVal intRICount As Integer, ByVal intRISplitPeriod As Int16, ByVal strCrEndDate As String, Optional ByVal strCoEndDate As String = "") As DataTable
         Dim objBuildDataTable As New BuildDataTable
-        Call objBuildDataTable.BuildDtReportTable()
+        Call objBuildDataTable.CreateDt_ReportData()
         'check for respective warrant/others exercised/converted in the particular year
         Dim strCmd As String = "TransType IN(13,14,15,16,20,21)"
         dr = objDataTable.Select(strCmd)
@@ -688,7 +688,7 @@ Module clsPrepareReportAntidilution
     Private Function BuildAverageMarketPriceTbl(ByVal dr() As DataRow, ByVal intRICount As Integer, ByVal intRISplitPeriod As Int16) As DataTable
         Dim objBuildDataTable As New BuildDataTable
         Dim strWord As String = ""
-        Call objBuildDataTable.BuildDtReportTable()
+        Call objBuildDataTable.CreateDt_ReportData()
         For i As Integer = 0 To dr.Length - 1
             If dr(i)("TransType") = 13 Or dr(i)("TransType") = 14 Or dr(i)("TransType") = 20 Or dr(i)("TransType") = 21 Then
                 'withdraw,withdraw, AssumedConvert, AssumedConvert

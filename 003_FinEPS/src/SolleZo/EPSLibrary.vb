@@ -1181,5 +1181,39 @@ Module EPSLibrary
         Return strMaxDate
     End Function
 
+    'The modes of a data entry screen: add (md_Insert) is 0, edit (md_Update) is 1.
+    Public Enum FormMode
+        Add = 0
+        Edit = 1
+        md_Insert = 0
+        md_Update = 1
+    End Enum
+
+    'The positions in the array that LoginAction returns.
+    Public Enum FormAccess
+        SaveAccess = 0
+        UpdateAccess = 1
+        DeleteAccess = 2
+    End Enum
+
+    'TypeOfShareID of the corporate actions in OrdShare.
+    Public Enum CORPORATE_ACTION_TRANSACTION_CODE
+        BonusIssueID = 2
+    End Enum
+
+    'PnLRecordType of the reports: 0 selects by month (Adj), 1 by quarter (Edit).
+    Public Enum enuRecType
+        Adj = 0
+        Edit = 1
+    End Enum
+
+    'reportType of clsExercisePerpareReport: 0 for options, 1 for warrants.
+    Public Class FinancialYearVariance
+        Public Enum ReporType
+            OptionType = 0
+            WarrantType = 1
+        End Enum
+    End Class
+
 End Module
 End Namespace
