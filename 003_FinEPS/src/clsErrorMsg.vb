@@ -60,7 +60,7 @@ Module clsErrorMsg
     Public strClsErrorMsgSNoFYR As String = "There is no financial year. Please set up the financial year first."
     Public strClsErrorMsgSFYRClone As String = "The financial year has been copied successfully."
     Public strClsErrorMsgSFEDGreaterFSD As String = "The financial year end date must be later than the financial year start date."
-    Public strClsErrorMsgSRDAfterED As String = "The release date must be after the financial year end date."
+    Public strClsErrorMsgSRDAfterED As String = "The report date must be after the financial year end date."
     Public strClsErrorMsgSFyEndDateNotFull As String = "The financial year end date must be the last day of a month."
     Public strClsErrorMsgSTaxRate As String = "Please enter the tax rate."
     Public strClsErrorMsgSDiv As String = "The tax rate cannot be more than 100%."
@@ -70,14 +70,14 @@ Module clsErrorMsg
     Public strClsErrorMsgSNoQuarAndMonth As String = "Please set up the quarters and months of this financial year."
     Public strClsErrorMsgSLastQuarSameFED As String = "The end date of the last quarter must be the same as the financial year end date."
     Public strClsErrorMsgSLFYRLFQ As String = "Only the last quarter of the latest financial year can be changed."
-    Public strClsErrorMsgSMaxQuarter As String = "A financial year cannot have more than 4 quarters."
-    Public strClsErrorMsgSSaveQuarter As String = "Please save the quarter first."
+    Public strClsErrorMsgSMaxQuarter As String = "A financial year cannot have more than 7 quarters."
+    Public strClsErrorMsgSSaveQuarter As String = "Please add the quarter being edited before saving."
     Public strClsErrorMsgSQEndNotFull As String = "The quarter end date must be the last day of a month."
     Public strClsErrorMsgSQNotAllowDelQtr As String = "Only the last quarter can be deleted."
     Public strClsErrorMsgSDeleteLatestFQuarter As String = "Only the latest financial quarter can be deleted."
     Public strClsErrorMsgSFQEDGreaterFQSD As String = "The quarter end date must be later than the quarter start date."
-    Public strClsErrorMsgSFQRDAfterFQED As String = "The quarter release date must be after the quarter end date."
-    Public strClsErrorMsgSFQRDGreaterPFQRD As String = "The quarter release date must be later than the release date of the previous quarter."
+    Public strClsErrorMsgSFQRDAfterFQED As String = "The report date must be after the quarter end date."
+    Public strClsErrorMsgSFQRDGreaterPFQRD As String = "The report date must be later than the report date of the previous quarter."
     Public strClsErrorMsgSFQRPnL As String = "This quarter has profit and loss data. It cannot be deleted."
     Public strClsErrorMsgSFQRAdjust As String = "This quarter has EPS adjustments on earnings. It cannot be deleted."
 
@@ -147,24 +147,22 @@ Module clsErrorMsg
 
     ''' <summary>
     ''' Lists the events of a CountRevised(True, ...) table (rows of ID, Type, TypeOfShareID and
-    ''' IssueDate) on or after strDate, other than event intID itself, and the number of conversions.
-    ''' The second element is "false" when there is nothing to list.
+    ''' IssueDate, conversions included) on or after strDate. The callers have already left event
+    ''' intID out of that table, and intConversion (the conversions among its rows) is not needed for
+    ''' the listing. The second element is "false" when there is nothing to list.
     ''' </summary>
     Public Function errorMsgRevised(ByVal dtbl As DataTable, ByVal strDate As String, ByVal intID As Integer, ByVal intConversion As Integer) As String()
         Dim strList As String = ""
         For Each dr As DataRow In dtbl.Rows
-            If Not (CInt(dr("ID")) = intID And CInt(dr("TypeOfShareID")) < 9) Then
-                strList += "- " + CStr(dr("Type")) + " on " + Format(CDate(dr("IssueDate")), "dd MMM yyyy") + vbCrLf
-            End If
+            strList += "- " + CStr(dr("Type")) + " on " + Format(CDate(dr("IssueDate")), "dd MMM yyyy") + vbCrLf
         Next
-        If intConversion > 0 Then strList += "- " + CStr(intConversion) + " conversion(s)" + vbCrLf
         If strList = "" Then Return New String() {"", "false"}
         Return New String() {"The following event(s) on or after " + strDate + " have to be revised:" + vbCrLf + strList, "true"}
     End Function
 
     Public Function strClsErrorMsgSShortDate(ByVal strPattern As String) As String
-        Return "The short date format of this computer is " + strPattern + "." + vbCrLf + _
-               "Please change the short date format to dd/MM/yyyy in the regional settings of the Control Panel."
+        Return "The short date format of this computer (" + strPattern + ") shows the day name." + vbCrLf + _
+               "Please remove the day name (ddd) from the short date format in the regional settings of the Control Panel."
     End Function
 
     Public Function strClsErrMsgComNoSecurities(ByVal strType As String) As String
@@ -220,16 +218,31 @@ Module clsErrorMsg
         Return "The total bond discount of this " + strType + " cannot be more than " + strTotal + "."
     End Function
 
+    ''' <summary>strType is the code that checkConvExpenses counts under.</summary>
     Public Function strClsErrorMsgDeleteConvExpenses(ByVal strType As String, ByVal strPeriod As String) As String
-        Return "This " + strPeriod + " has " + strType + " expenses of conversions. It cannot be deleted."
+        Select Case strType
+            Case "PrefConv"
+                strType = "dividend expenses of preference share conversions"
+            Case "PrefRedemp"
+                strType = "dividend expenses of preference share redemptions"
+            Case "LSConvInt"
+                strType = "interest expenses of loan stock conversions"
+            Case "LSRedempInt"
+                strType = "interest expenses of loan stock redemptions"
+            Case "LSConvBond"
+                strType = "bond discount of loan stock conversions"
+            Case "LSRedempBond"
+                strType = "bond discount of loan stock redemptions"
+        End Select
+        Return "This " + strPeriod + " has " + strType + ". It cannot be deleted."
     End Function
 
     Public Function strClsErrorMsgDeleteQtrDividend(ByVal strType As String) As String
-        Return "This quarter has " + strType + " payments. It cannot be deleted."
+        Return "This quarter has " + LCase(strType) + " payment records. It cannot be deleted."
     End Function
 
     Public Function strClsErrorMsgDeleteYearDividend(ByVal strType As String) As String
-        Return "This financial year has " + strType + " payments. It cannot be deleted."
+        Return "This financial year has " + LCase(strType) + " payment records. It cannot be deleted."
     End Function
 
     ''' <summary>strType is "div", "int" or "bond", as CalPayDivSchedule passes it.</summary>
@@ -325,11 +338,11 @@ Module clsErrorMsg
     End Function
 
     Public Function strClsErrorMsgToGreaterIssue(ByVal intRow As Integer) As String
-        Return "Row " + CStr(intRow) + ": the date from must be later than the issue date."
+        Return "Row " + CStr(intRow) + ": the date to must be later than the issue date."
     End Function
 
     Public Function strClsErrorMsgToGreaterCR(ByVal intRow As Integer, ByVal strDate As String) As String
-        Return "Row " + CStr(intRow) + ": the date from must be later than " + strDate + "."
+        Return "Row " + CStr(intRow) + ": the date to cannot be earlier than the latest conversion or redemption on " + strDate + "."
     End Function
 
     Public Function strClsErrorMsgToEarlierRedemp(ByVal intRow As Integer) As String
@@ -383,7 +396,7 @@ Module clsErrorMsg
     End Function
 
     Public Function strClsErrorMsgSDeleteOption(ByVal strDate As String) As String
-        Return "This subcategory has been issued on " + strDate + ". It cannot be deleted."
+        Return "Options of this subcategory were issued on " + strDate + ". It cannot be deleted."
     End Function
 
     Public Function strClsErrorMsgRNoDaily(ByVal strYear As String, Optional ByVal strQtrMon As String = "") As String
