@@ -17,7 +17,7 @@ Partial Public Class IssueConvLSFrm
                     strMsg = ClsErrorMsg.strClsErrorMsgDataLockTransaction("save", "issue date")
                 Else
                     'edit
-                    strMsg = ClsErrorMsg.strClsErrorMsgDataLockTransaction("edir", "issue date")
+                    strMsg = ClsErrorMsg.strClsErrorMsgDataLockTransaction("edit", "issue date")
                 End If
                 MsgBox(strMsg, MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, EPSLibrary.strErrorMsgTitle)
                 Return False
