@@ -1,0 +1,207 @@
+Imports System.IO
+Imports System.Runtime.InteropServices
+Imports LanleTor
+
+''' <summary>
+''' The licence jobs of LanleTor, driven through its own forms under Xvfb. Each test is a fresh install:
+''' the shipped FMerge_Info.lic and LanleTor.lic copied into a temp folder that the program is started from.
+''' </summary>
+Public Class LanleTorTests
+    Implements IDisposable
+
+    ' Under dotnet test the process is vstest's host, started from the SDK's folder, while LanleTor opens
+    ' its files beside the program (Application.StartupPath, i.e. the folder of argv[0] under Mono).
+    <DllImport("__Internal")>
+    Private Shared Function mono_runtime_set_main_args(ByVal argc As Integer, ByVal argv() As String) As Integer
+    End Function
+
+    Private Const WrongKey As String = "AAAAAAAA"
+    Private ReadOnly strFolder As String = Path.Combine(Path.GetTempPath(), "LanleTorTests-" & Guid.NewGuid().ToString("N"))
+    Private ReadOnly strArgs() As String = Environment.GetCommandLineArgs()
+    Private ReadOnly lstForms As New List(Of Form)
+
+    Public Sub New()
+        Directory.CreateDirectory(strFolder)
+        For Each strFile As String In {"LanleTor.lic", "FMerge_Info.lic"}
+            File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, strFile), Path.Combine(strFolder, strFile))
+        Next
+        mono_runtime_set_main_args(1, {Path.Combine(strFolder, "FinEPS.exe")})
+        StartProgram()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each frm As Form In lstForms
+            frm.Dispose()
+        Next
+        fs.Dispose()
+        cInfo.Dispose()
+        mono_runtime_set_main_args(strArgs.Length, strArgs)
+        Directory.Delete(strFolder, True)
+    End Sub
+
+    ''' <summary>What a new start of the program does: clsSecurityModule's fields as its initializers set them.</summary>
+    Private Sub StartProgram()
+        fs.Dispose()
+        cInfo.Dispose()
+        ExportPath = Application.StartupPath & "\LanleTor.lic"
+        sProductInfo = Application.StartupPath & "\FMerge_Info.lic"
+        fs = New FileStream(ExportPath, FileMode.Open)
+        cInfo = New FileStream(sProductInfo, FileMode.Open)
+        strUniqueKey = Nothing
+        strActivationKey = Nothing
+        dtblSecurity = Nothing
+        myLicenseStructure = New LicenseStructure
+        myApplicationProfile = New ApplicationProfile
+    End Sub
+
+    Private Function Shown(Of T As Form)(ByVal frm As T) As T
+        lstForms.Add(frm)
+        frm.Show()
+        Return frm
+    End Function
+
+    ''' <summary>Runs the action and returns the text of each message box it opened, closing each one.</summary>
+    Private Shared Function Messages(ByVal act As Action) As List(Of String)
+        Dim lstText As New List(Of String)
+        Using tmr As New Timer With {.Interval = 50}
+            AddHandler tmr.Tick, Sub()
+                                     For Each frm As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                         If frm.GetType().Name = "MessageBoxForm" Then
+                                             lstText.Add(CStr(frm.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(frm)))
+                                             frm.Close()
+                                         End If
+                                     Next
+                                 End Sub
+            tmr.Start()
+            act()
+        End Using
+        Return lstText
+    End Function
+
+    ''' <summary>The wizard as frmEPSmain opens it on a first start, moved on to its question page.</summary>
+    Private Function WizardAtQuestion() As frmActivation
+        Dim frm As frmActivation = Shown(New frmActivation With {.blnFirstTime = True})
+        frm.txtCompany.Text = "Test Co"
+        frm.txtPerson.Text = "Tester"
+        frm.btnNext.PerformClick()
+        Return frm
+    End Function
+
+    ''' <summary>After a first start, the wizard's No path to its end: Finish saves the trial record and asks for a restart.</summary>
+    Private Sub StartTrial()
+        Dim frm As frmActivation = WizardAtQuestion()
+        frm.rbtnNo.Checked = True
+        frm.btnQuestionNext.PerformClick()
+        Assert.True(frm.gboNot.Visible)
+        ' The test host is no program that Restart can start again: that refusal is the restart.
+        Assert.Throws(Of NotSupportedException)(Sub() frm.btnNotFinish.PerformClick())
+    End Sub
+
+    <Fact>
+    Public Sub FirstStartIsFirstUseAndTheWizardsNoPathStartsATrial()
+        Dim strResult() As String = Nothing
+        Assert.Empty(Messages(Sub() strResult = New clsSecurity().gf_LoadSecurity()))
+        Assert.Equal({"False", "", "First", "Standard"}, strResult)
+
+        StartTrial()
+        StartProgram()
+
+        strResult = New clsSecurity().gf_LoadSecurity()
+        Assert.Equal({"False", "", "", "Standard"}, strResult)
+        Assert.True(myLicenseStructure.TrialVersion)
+        Assert.Equal("Tester", myLicenseStructure.RegisterUser)
+        Assert.Equal(New clsSecurity().gf_LoadUniqueKey(), myLicenseStructure.RegisterUnique)
+    End Sub
+
+    <Fact>
+    Public Sub TrialOlderThan30DaysHasExpired()
+        Call New clsSecurity().gf_LoadSecurity()
+        StartTrial()
+        Dim ds As New DataSet
+        ds.ReadXml(ExportPath)
+        Dim dteStart As Date = Today.AddDays(-31)
+        ds.Tables("M_SecurityInformation").Rows(0).Item("ActivationKey") = Format(dteStart, "dd MMM yyyy")
+        ds.WriteXml(ExportPath, XmlWriteMode.WriteSchema)
+        StartProgram()
+
+        Assert.Equal({"False", Format(dteStart.AddDays(30), "dd MMM yyyy"), "", "Standard"}, New clsSecurity().gf_LoadSecurity())
+    End Sub
+
+    <Fact>
+    Public Sub WebPathIsRefusedByTheLicenceServer()
+        Try
+            LicenceServer.LicenceServer.Start(LicenceServer.LicenceServer.DefaultPrefix)
+        Catch ex As Exception When TypeOf ex Is Net.HttpListenerException OrElse TypeOf ex Is Net.Sockets.SocketException
+            ' Already listening there (started by the README's command).
+        End Try
+        Call New clsSecurity().gf_LoadSecurity()
+        Dim frm As frmActivation = WizardAtQuestion()
+        frm.txtSeries.Text = "FEPS12345"
+        frm.rbtnWeb.Checked = True
+
+        Dim lstText As List(Of String) = Messages(Sub() frm.btnQuestionNext.PerformClick())
+
+        Assert.StartsWith("INVALID: Series ID FEPS12345", Assert.Single(lstText))
+        Assert.False(frm.btnWebNext.Enabled)
+        Assert.Equal("", frm.txtKey1.Text)
+    End Sub
+
+    <Fact>
+    Public Sub TelephonePathRefusesAWrongKey()
+        Call New clsSecurity().gf_LoadSecurity()
+        Dim frm As frmActivation = WizardAtQuestion()
+        frm.txtSeries.Text = "FEPS12345"
+        frm.rbtnYes.Checked = True
+        frm.btnQuestionNext.PerformClick()
+        Assert.True(frm.gboActivate.Visible)
+        For Each txt As TextBox In {frm.txtKey1, frm.txtKey2, frm.txtKey3, frm.txtKey4}
+            txt.Text = WrongKey
+        Next
+
+        Assert.Equal({strErrInvalid}, Messages(Sub() frm.btnActivateNext.PerformClick()))
+        Assert.False(frm.gboYes.Visible)
+        StartProgram()
+        Assert.Equal("First", New clsSecurity().gf_LoadSecurity()(2))
+    End Sub
+
+    <Fact>
+    Public Sub AboutShowsATrialAsEvaluationCopyAndOpensLicenceAndCopyright()
+        Call New clsSecurity().gf_LoadSecurity()
+        StartTrial()
+        StartProgram()
+        Call New clsSecurity().gf_LoadSecurity()
+        Dim mdi As Form = Shown(New Form With {.IsMdiContainer = True})
+
+        Call New clsSecurity().pf_LoadAbout(mdi)
+
+        Dim frm As frmAbout = mdi.MdiChildren.OfType(Of frmAbout).Single()
+        Assert.Equal("FinEPS Standard Edition", frm.lblProductDetail.Text)
+        Assert.Equal(strEPSVer, frm.lblVersionDetail.Text)
+        Assert.Contains("EVALUATION DEMO COPY", frm.txtDetail.Text)
+        Assert.True(frm.lblActivate.Visible)
+        frm.btnLicense.PerformClick()
+        frm.btnCopyRight.PerformClick()
+        Assert.Single(mdi.MdiChildren.OfType(Of frmLicence))
+        Assert.Single(mdi.MdiChildren.OfType(Of frmCopyRight))
+    End Sub
+
+    <Fact>
+    Public Sub UpgradeRefusesAWrongKey()
+        Call New clsSecurity().gf_LoadSecurity()
+        Dim mdi As Form = Shown(New Form With {.IsMdiContainer = True})
+        Dim frm As frmUpgrade = Shown(New frmUpgrade With {.MdiParent = mdi, .objMdiParent = mdi})
+        frm.txtSeriesID.Text = "FEPS12345"
+        frm.rbtnYes.Checked = True
+        frm.btnNext.PerformClick()
+        Assert.True(frm.gbData.Visible)
+        For Each txt As TextBox In {frm.txtKey1, frm.txtKey2, frm.txtKey3, frm.txtKey4}
+            txt.Text = WrongKey
+        Next
+
+        Assert.Equal({strErrInvalid}, Messages(Sub() frm.btnUpgrade.PerformClick()))
+        Assert.False(frm.gbFinish.Visible)
+        StartProgram()
+        Assert.Equal("Standard", New clsSecurity().gf_LoadSecurity()(3))
+    End Sub
+
+End Class
