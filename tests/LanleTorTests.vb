@@ -60,7 +60,7 @@ Public Class LanleTorTests
         Return frm
     End Function
 
-    ''' <summary>Runs the action and returns the text of each message box it opened, closing each one.</summary>
+    ''' <summary>Runs the action and returns the text of each message box it opened (Mono's MessageBoxForm), closing each one.</summary>
     Private Shared Function Messages(ByVal act As Action) As List(Of String)
         Dim lstText As New List(Of String)
         Using tmr As New Timer With {.Interval = 50}
