@@ -8,9 +8,11 @@
 --   DATETIME dates, stored as text 'yyyy-MM-dd HH:mm:ss', read as DateTime
 --   YESNO    Access Yes/No, stored 0/1, read as Boolean
 --   TEXT     Access Text/Memo, read as String
+-- SQLite names a result column as the table declares it; abbr and path are spelt as frmSelect's
+-- grid reads them.
 CREATE TABLE tblMain (
     ID INTEGER PRIMARY KEY AUTOINCREMENT,
     CompanyName TEXT,
-    Abbr TEXT,
-    Path TEXT
+    abbr TEXT,
+    path TEXT
 );
