@@ -1,7 +1,7 @@
 Partial Public Class PrefFullMarketPriceFrm
     Inherits System.Windows.Forms.Form
 
-    Private Sub dtpExpiry_Validated(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub dtpExpiry_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles dtpExpiry.Validated
 
         ' Every period row registers six controls in htbl (ratio, from, to, two share counts,
         ' remove button), so Count / 6 gives the number of the last period row.
@@ -109,7 +109,7 @@ Partial Public Class PrefFullMarketPriceFrm
 
     End Sub
 
-    Private Sub dtpTo1_Validated(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub dtpTo1_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles dtpTo1.Validated
 
         Dim strError As String 'Store error message
         Dim s1 As Short
@@ -381,7 +381,7 @@ Partial Public Class PrefFullMarketPriceFrm
         dgvPrefRed.DataSource = dtblPreferenceRed
     End Sub
 
-    Private Sub dgvPreference_CellClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub dgvPreference_CellClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvPreference.CellClick
         ' A click on the header row has no current share, so the grids are left unchanged.
         If e.RowIndex = -1 Then
             Exit Sub

@@ -8,7 +8,7 @@ Partial Public Class PrefFullMarketPriceFrm
 
 #End Region
 
-    Private Sub dgvPreference_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub dgvPreference_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvPreference.CellDoubleClick
         ' A double-click on the column header row gives RowIndex -1, and there is no issue to load
         ' for it.
         If e.RowIndex = -1 Then Exit Sub

@@ -7,7 +7,7 @@ Partial Public Class PrefFullMarketPriceFrm
     ''' in the grid's current row. Both modes ask for confirmation, validate, and then run every
     ''' write inside one transaction on a single connection.
     ''' </summary>
-    Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
 
         If intMode = 0 Then
 

@@ -71,7 +71,7 @@ Partial Public Class PrefFullMarketPriceFrm
         Return True
     End Function
 
-    Private Sub btnNext_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnNext_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNext.Click
         If Not clsCommon.prefLSbtnValidation(htbl, Me.dtpExpiry.Text, "preference shares", False) Then
             Exit Sub
         End If
@@ -201,12 +201,12 @@ Partial Public Class PrefFullMarketPriceFrm
         End If
     End Sub
 
-    Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         ' Switches back to the browse tab without clearing the detail fields.
         Me.tcbPreference.SelectTab("tcbBrowse")
     End Sub
 
-    Private Sub tcbPreference_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub tcbPreference_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tcbPreference.Click
         Subcategory()
         ' Opening the detail tab (index 1) always starts a new issue and wipes any rows entered
         ' before.
@@ -277,11 +277,11 @@ Partial Public Class PrefFullMarketPriceFrm
 
     End Sub
 
-    Private Sub btnAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAdd.Click
         clsLibrary.ShowSubMain(Me, 2)
     End Sub
 
-    Private Sub btnDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDelete.Click
 
         Dim strDelErrMsg As String
         Dim dt As DataTable
@@ -381,15 +381,15 @@ Partial Public Class PrefFullMarketPriceFrm
         End If
     End Sub
 
-    Private Sub dgvPreference_DataBindingComplete(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewBindingCompleteEventArgs)
+    Private Sub dgvPreference_DataBindingComplete(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewBindingCompleteEventArgs) Handles dgvPreference.DataBindingComplete
         Call clsLibrary.PreferenceDataGridDataBindingComplete(Me.dgvPreference, True)
     End Sub
 
-    Private Sub dgvPreferenceS_DataBindingComplete(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewBindingCompleteEventArgs)
+    Private Sub dgvPreferenceS_DataBindingComplete(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewBindingCompleteEventArgs) Handles dgvPreferenceS.DataBindingComplete
         Call clsLibrary.preferenceConversionDataGrid(Me.dgvPreferenceS, False)
     End Sub
 
-    Private Sub dgvPrefRed_DataBindingComplete(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewBindingCompleteEventArgs)
+    Private Sub dgvPrefRed_DataBindingComplete(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewBindingCompleteEventArgs) Handles dgvPrefRed.DataBindingComplete
 
         With Me.dgvPrefRed
             '//ACTUAL DATE OF REDEMPTION
@@ -408,7 +408,7 @@ Partial Public Class PrefFullMarketPriceFrm
 
     End Sub
 
-    Private Sub btnRemove_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnRemove_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRemove1.Click
         Dim iRemoveYesNo As DialogResult
         Dim strRatio() As String
         Dim strRatio2() As String
@@ -438,7 +438,7 @@ Partial Public Class PrefFullMarketPriceFrm
         End If
     End Sub
 
-    Private Sub btnAddNew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnAddNew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAddNew.Click
         Subcategory()
         intMode = 0
         ' The form is cleared before the tab switch, so the detail tab opens already reset.
@@ -446,7 +446,7 @@ Partial Public Class PrefFullMarketPriceFrm
         Me.tcbPreference.SelectTab("tcbDetail")
     End Sub
 
-    Private Sub cboRed_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cboRed_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboRed.SelectedIndexChanged
         Dim intRowIndex As Short
         ' Choice 2 fixes the expiry far in the future, locks it and moves the last row's end date
         ' to match.
@@ -474,7 +474,7 @@ Partial Public Class PrefFullMarketPriceFrm
         End If
     End Sub
 
-    Private Sub btnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClose.Click
         clsLibrary.closeForm(Me)
     End Sub
 

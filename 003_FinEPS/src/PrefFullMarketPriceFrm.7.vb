@@ -7,7 +7,7 @@ Partial Public Class PrefFullMarketPriceFrm
     ''' Only edit mode checks. A changed share count is refused once the stored balance differs from
     ''' the stored issue size.
     ''' </summary>
-    Private Sub txtNoIssue_Validated(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtNoIssue_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtNoIssue.Validated
 
         '0: Adding Mode
         '1: Edit/View Mode
@@ -56,7 +56,7 @@ Partial Public Class PrefFullMarketPriceFrm
 
     End Sub
 
-    Private Sub txtDividend_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub txtDividend_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtDividend.TextChanged
         Call clsCommon.preftxtDividend_TextChanged(Me.txtDividend, decDividend)
     End Sub
 
