@@ -2,7 +2,7 @@ Partial Public Class IssueConvLSFrm
     Inherits System.Windows.Forms.Form
 
 
-    Private Sub btnNext_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub btnNext_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnNext.Click
         Dim dtpFrom As LorviRix.TSi_DateTimePicker
         Dim dtpTo As LorviRix.TSi_DateTimePicker
         Dim txtOS As LorviRix.TSi_TextBox
@@ -138,12 +138,12 @@ Partial Public Class IssueConvLSFrm
         End If
     End Sub
 
-    Private Sub dtpDate_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub dtpDate_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles dtpDate.LostFocus
         ' The first period always starts on the issue date.
         dtpFrom1.Value = dtpDate.Value
     End Sub
 
-    Private Sub dtpExpiry_Validated(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub dtpExpiry_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles dtpExpiry.Validated
         Dim intlastindex As Short
         Dim strNewExpirydate, strConvDate, strDI, strBondDate, strInterestDate, strLastTransHappen, strLastTransType, strOldExpiryDate As String
         Dim strMsg As String
@@ -241,7 +241,7 @@ Partial Public Class IssueConvLSFrm
 
     End Sub
 
-    Private Sub dtpTo1_Validated(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub dtpTo1_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles dtpTo1.Validated
         Dim strErrorMsg As String
         Dim i, intlastindex As Short
         Dim strConvDate, strDI, strLastDate As String

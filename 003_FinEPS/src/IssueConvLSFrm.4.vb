@@ -3,7 +3,7 @@ Imports System.Data.OleDb
 Partial Public Class IssueConvLSFrm
     Inherits System.Windows.Forms.Form
 
-    Private Sub btnSave_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub btnSave_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSave.Click
         Dim intLSID, intRow As Integer
         Dim intNewRatioID As Integer
         Dim strSQL, strSQI As String

@@ -89,7 +89,7 @@ Partial Public Class IssueConvLSFrm
         dgvLSRed.DataSource = dgvDAta 'display data gridview
     End Sub
 
-    Private Sub dgvLoanStock_CellClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub dgvLoanStock_CellClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvLoanStock.CellClick
         ' A click on the header row has RowIndex -1 and is ignored.
         If e.RowIndex = -1 Then
             Exit Sub
@@ -98,7 +98,7 @@ Partial Public Class IssueConvLSFrm
         refreshDatagridratio(dgvLoanStock.CurrentRow.Cells("ID").Value)
     End Sub
 
-    Private Sub dgvLoanStock_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub dgvLoanStock_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvLoanStock.CellDoubleClick
         If e.RowIndex = -1 Then
             Exit Sub
         End If

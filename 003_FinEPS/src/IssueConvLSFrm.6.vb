@@ -178,15 +178,15 @@ Partial Public Class IssueConvLSFrm
         If btnRemove1.Visible = True Then btnRemove1.Visible = False Else btnRemove1.Visible = False
     End Sub
 #End Region
-    Private Sub dgvLoanStock_DataBindingComplete(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewBindingCompleteEventArgs)
+    Private Sub dgvLoanStock_DataBindingComplete(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewBindingCompleteEventArgs) Handles dgvLoanStock.DataBindingComplete
         LoanStockDataGridDataBindingComplete(dgvLoanStock)
     End Sub
 
-    Private Sub dgvLoanStockLS_DataBindingComplete(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewBindingCompleteEventArgs)
+    Private Sub dgvLoanStockLS_DataBindingComplete(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewBindingCompleteEventArgs) Handles dgvLoanStockLS.DataBindingComplete
         loanStockConversionDataGridDataBindingComplete(dgvLoanStockLS, False)
     End Sub
 
-    Private Sub tcbLS_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub tcbLS_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tcbLS.Click
         SubCategory()
         ' Clicking onto the detail tab always starts a fresh add.
         If tcbLS.SelectedIndex = 1 Then
@@ -247,11 +247,11 @@ Partial Public Class IssueConvLSFrm
         If strSecurities(0) = True Then btnSave.Enabled = True Else btnSave.Enabled = False
     End Sub
 
-    Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         tcbLS.SelectTab("tcbBrowse")
     End Sub
 
-    Private Sub btnDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDelete.Click
         If MsgBox(clsYesNo.strClsYesNoDelete, _
                     MsgBoxStyle.Exclamation + MsgBoxStyle.YesNo _
                 + MsgBoxStyle.DefaultButton2, strErrorMsgTitle) = _
@@ -356,7 +356,7 @@ Partial Public Class IssueConvLSFrm
         End If
     End Sub
 
-    Private Sub btnRemove_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnRemove_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRemove1.Click
         If MsgBox(clsYesNo.strClsYesNoRemoveRow, _
                     MsgBoxStyle.Exclamation + MsgBoxStyle.YesNo _
                 + MsgBoxStyle.DefaultButton2, strErrorMsgTitle) = _
@@ -380,14 +380,14 @@ Partial Public Class IssueConvLSFrm
         End If
     End Sub
 
-    Private Sub btnaddnew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnaddnew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnaddnew.Click
         SubCategory()
         ClearObjects()
         intMode = 0
         tcbLS.SelectTab("tcbDetail")
     End Sub
 
-    Private Sub cboRed_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cboRed_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboRed.SelectedIndexChanged
         ' Selecting the option at index 2 pins the expiry date far ahead and locks it. Other
         ' options reset it to today.
         If cboRed.SelectedIndex = 2 Then
@@ -411,11 +411,11 @@ Partial Public Class IssueConvLSFrm
         End If
     End Sub
 
-    Private Sub btnAdd_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub btnAdd_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnAdd.Click
         ShowSubMain(Me, 3)
     End Sub
 
-    Private Sub dgvLSRed_DataBindingComplete(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewBindingCompleteEventArgs)
+    Private Sub dgvLSRed_DataBindingComplete(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewBindingCompleteEventArgs) Handles dgvLSRed.DataBindingComplete
         With Me.dgvLSRed
             .Columns("TransDate").HeaderText = "Actual Date Of Redemption"
             .Columns("TransDate").Width = 131
@@ -426,11 +426,11 @@ Partial Public Class IssueConvLSFrm
         End With
     End Sub
 
-    Private Sub btnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClose.Click
         closeForm(Me)
     End Sub
 
-    Private Sub txtFacevalue_Validated(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtFacevalue_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtFacevalue.Validated
         ' Only edit mode checks face value changes. Add mode and an unchanged value return at
         ' once.
         If intMode = 1 Then
@@ -461,7 +461,7 @@ Partial Public Class IssueConvLSFrm
         End If
     End Sub
 
-    Private Sub txtInterest_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtInterest_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtInterest.TextChanged
         ' Setting Text inside TextChanged raises the event again once. The second pass sees a
         ' valid value and returns.
         If Me.txtInterest.Text = "" Then Me.txtInterest.Text = CStr(0)
