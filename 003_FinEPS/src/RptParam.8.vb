@@ -74,7 +74,7 @@ Partial Public Class RptParam
     End Sub
 
 
-    Private Sub btnDisplayReport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnDisplayReport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDisplayReport.Click
         ' The form and the MDI parent stay disabled while validation and computation run. Every
         ' path must enable both again: prepareReport does this at its end, and the Else branch
         ' does it when validation fails.
@@ -91,7 +91,79 @@ Partial Public Class RptParam
     End Sub
 
 
-    Private Sub TVRpt_AfterSelect(ByVal sender As System.Object, ByVal e As System.Windows.Forms.TreeViewEventArgs)
+    ''' <summary>
+    ''' Runs the checks a report rests on, in order, and stops at the first that fails: profit or
+    ''' loss for every month (or quarter) of the period, the market prices, then the dividend,
+    ''' interest and discount schedules of the preference shares and loan stocks in the period.
+    ''' </summary>
+    Private Function btnDisplayValidation() As Boolean
+        If intPnLReportType = 0 Then
+            If Not checkMonthlyProfitLoss() Then Return False
+        Else
+            If Not checkQuarterProfitLoss() Then Return False
+        End If
+        If Not MarketPriceValidation(cuStartDate.Text, cuEndDate.Text, intMrkPriceRecordType, rdbYearToDate, rdbYearly, rdbQuarter, rdbMonth, _
+                                     CbYear, cbQuarter, cbMonth, coStartDate.Text, coEndDate.Text, dtYear) Then Return False
+        Return CheckPrefDividend("PrefShare") AndAlso CheckPrefDividendZeroAmt("PrefShare") _
+            AndAlso CheckLSDividend("LoanStock") AndAlso CheckLSDividendZeroAmt("LoanStock") _
+            AndAlso CheckDLSDividend("LoanStock") AndAlso CheckDLSDividendZeroAmt("LoanStock")
+    End Function
+
+    Private Sub RptParam_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        ' sysArL holds the Systems row: market price type, profit source (0 monthly, 1 quarterly),
+        ' market price method, impact of a rights issue on convertibles, rights issue split period.
+        Call GetSystemSettings()
+        intMrkPriceRecordType = sysArL(0)
+        intPnLReportType = sysArL(1)
+        intMrkPriceCalMethod = sysArL(2)
+        intImpactOfRIonConvSecurities = sysArL(3)
+        intRISplitPeriod = sysArL(4)
+        ' Profit entered by quarter gives no monthly report.
+        rdbMonth.Enabled = (intPnLReportType = 0)
+        arSelectedYrID = New ArrayList
+        dtYear = clsReportLibrary.BindCbYear()
+        rdbYearly.Checked = True
+    End Sub
+
+    ' Each period choice fills the combos, the six date boxes and arSelectedYrID through clsReportLibrary.
+    Private Sub rdbYearly_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rdbYearly.CheckedChanged
+        If rdbYearly.Checked Then rptRbtnYearClick(cuStartDate, cuEndDate, cuReportDate, coStartDate, coEndDate, coReportDate, dtYear, CbYear, cbMonth, cbQuarter, _
+                                                   rdbYearToDate, rdbYearly, rdbQuarter, rdbMonth, btnDisplayReport, lblQuarter, lblMonth, arSelectedYrID, "EPSReport")
+    End Sub
+
+    Private Sub rdbYearToDate_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rdbYearToDate.CheckedChanged
+        If rdbYearToDate.Checked Then rptRbtnYearToDateClick(cuStartDate, cuEndDate, cuReportDate, coStartDate, coEndDate, coReportDate, dtYear, CbYear, cbMonth, cbQuarter, _
+                                                             rdbYearToDate, rdbYearly, rdbQuarter, rdbMonth, btnDisplayReport, lblQuarter, lblMonth, arSelectedYrID, intPnLReportType, "EPSReport")
+    End Sub
+
+    Private Sub rdbQuarter_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rdbQuarter.CheckedChanged
+        If rdbQuarter.Checked Then rptRbtnQuarterClick(cuStartDate, cuEndDate, cuReportDate, coStartDate, coEndDate, coReportDate, dtYear, CbYear, cbMonth, cbQuarter, _
+                                                       rdbYearToDate, rdbYearly, rdbQuarter, rdbMonth, btnDisplayReport, lblQuarter, lblMonth, arSelectedYrID, "EPSReport")
+    End Sub
+
+    Private Sub rdbMonth_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rdbMonth.CheckedChanged
+        If rdbMonth.Checked Then rptRbtnMonthClick(cuStartDate, cuEndDate, cuReportDate, coStartDate, coEndDate, coReportDate, dtYear, CbYear, cbMonth, cbQuarter, _
+                                                   rdbYearToDate, rdbYearly, rdbQuarter, rdbMonth, btnDisplayReport, lblQuarter, lblMonth, arSelectedYrID, "EPSReport")
+    End Sub
+
+    Private Sub CbYear_SelectionChangeCommitted(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CbYear.SelectionChangeCommitted
+        cboYearSelectionCommitedChange(arSelectedYrID, cuStartDate, cuEndDate, cuReportDate, coStartDate, coEndDate, coReportDate, dtYear, CbYear, cbMonth, cbQuarter, _
+                                       rdbYearToDate, rdbYearly, rdbQuarter, rdbMonth)
+    End Sub
+
+    Private Sub cbQuarter_SelectionChangeCommitted(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cbQuarter.SelectionChangeCommitted
+        cboQuarterSelectionCommittedChange(arSelectedYrID, cuStartDate, cuEndDate, cuReportDate, coStartDate, coEndDate, coReportDate, dtYear, CbYear, cbQuarter, rdbYearToDate, rdbQuarter)
+    End Sub
+
+    Private Sub cbMonth_SelectionChangeCommitted(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cbMonth.SelectionChangeCommitted
+        cboMonthlySelectionCommittedChange(arSelectedYrID, cuStartDate, cuEndDate, cuReportDate, coStartDate, coEndDate, coReportDate, dtYear, CbYear, cbMonth, rdbYearToDate, rdbMonth)
+    End Sub
+
+    Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
+        closeForm(Me)
+    End Sub
+
+    Private Sub TVRpt_AfterSelect(ByVal sender As System.Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles TVRpt.AfterSelect
         ' sender is declared as Object, so selectedNode is resolved at run time against the tree
         ' that raised the event.
         If sender.selectedNode.ToString <> "" Then
