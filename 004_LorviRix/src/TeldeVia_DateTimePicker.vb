@@ -19,13 +19,30 @@ Public Class TeldeVia_DateTimePicker
         End Set
     End Property
 
-    Private Sub TeldeVia_DateTimePicker_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    ''' <summary>
+    ''' The screens set Text to a date in whatever format it comes, as the Windows picker takes it;
+    ''' Mono's picker parses only its own custom format, so the text is read as a date here.
+    ''' </summary>
+    Public Overrides Property Text() As String
+        Get
+            Return MyBase.Text
+        End Get
+        Set(ByVal value As String)
+            If value = "" Then
+                MyBase.Text = value
+            Else
+                Me.Value = CDate(value)
+            End If
+        End Set
+    End Property
+
+    Private Sub TeldeVia_DateTimePicker_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.GotFocus
 
         Me.BackColor = System.Drawing.Color.FromArgb(251, 215, 193)
 
     End Sub
 
-    Private Sub TeldeVia_DateTimePicker_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub TeldeVia_DateTimePicker_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
 
         If e.KeyCode = Keys.Enter Then
 
@@ -36,7 +53,7 @@ Public Class TeldeVia_DateTimePicker
 
     End Sub
 
-    Private Sub TeldeVia_DateTimePicker_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub TeldeVia_DateTimePicker_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.LostFocus
 
         Me.BackColor = System.Drawing.Color.White
 
