@@ -594,6 +594,75 @@ Handles cboWRSub.Enter
     End Sub 'txtERAdjust_TextChanged
 
 
+    Private Sub btnWRAllocate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) _
+    Handles btnWRAllocate.Click
+
+        If cboWRSub.Text <> "" Then
+            If txtWRFrom.Text = "" Then
+                MsgBox(clsErrorMsg.strClsErrorMsgOrdRevEntitlement, MsgBoxStyle.Exclamation, strErrorMsgTitle)
+            ElseIf txtWarrant.Text = "" Then
+                MsgBox(clsErrorMsg.strClsErrorMsgOrdCurrentEntitlement, MsgBoxStyle.Exclamation, strErrorMsgTitle)
+            ElseIf txtWRExerPrice.Text = "" Then
+                MsgBox(clsErrorMsg.strClsErrorMsgOrdAdExerPrice, MsgBoxStyle.Exclamation, strErrorMsgTitle)
+            ElseIf txtERAdjust.Text = "" Then
+                MsgBox(clsErrorMsg.strClsErrorMsgOrdAdMrkPrice, MsgBoxStyle.Exclamation, strErrorMsgTitle)
+            ElseIf CInt(txtWRFrom.Text) > CInt(txtWarrant.Text) Then
+                MsgBox(clsErrorMsg.strClsErrorMsgOrdCurrentMoreThanRev, MsgBoxStyle.Exclamation, strErrorMsgTitle)
+            Else
+                Call SelectWarrantReverse()
+            End If
+        End If
+    End Sub 'btnWRAllocate_Click
+
+    Private Sub btnWRAllocate_MouseHover(ByVal sender As Object, ByVal e As System.EventArgs) _
+    Handles btnWRAllocate.MouseHover
+        ToolTipReverse.SetToolTip(Me.btnWRAllocate, "Existing ratio * B / A ")
+        ToolTipReverse.Active = True
+    End Sub 'btnWRAllocate_MouseHover
+
+    Private Sub dgvWRBonus_CellEndEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) _
+    Handles dgvWRBonus.CellEndEdit
+        clsRevisedDataGridView.revisedNonPriceDataGridCellEndEdit(dgvWRBonus, e)
+    End Sub 'dgvWRBonus_CellEndEdit
+
+    Private Sub dgvWRBonus_DataBindingComplete(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewBindingCompleteEventArgs) _
+    Handles dgvWRBonus.DataBindingComplete
+        clsRevisedDataGridView.ReviseWarrantDataBinding(dgvWRBonus)
+    End Sub 'dgvWRBonus_DataBindingComplete
+
+    Private Sub dgvWrExcerPrice_CellEndEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) _
+    Handles dgvWrExcerPrice.CellEndEdit
+        clsRevisedDataGridView.revisedExercisePriceDataGridCellEndEdit(dgvWrExcerPrice, e)
+    End Sub 'dgvWrExcerPrice_CellEndEdit
+
+    Private Sub dgvWrExcerPrice_DataBindingComplete(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewBindingCompleteEventArgs) _
+    Handles dgvWrExcerPrice.DataBindingComplete
+        clsRevisedDataGridView.ReviseWarrantExerPriceDataBinding(dgvWrExcerPrice)
+    End Sub 'dgvWrExcerPrice_DataBindingComplete
+
+    Private Sub dgvWRBonus_CellValidating(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellValidatingEventArgs) _
+    Handles dgvWRBonus.CellValidating
+        clsRevisedDataGridView.revisedNonPriceDataGridCellValidating(dgvWRBonus, e)
+    End Sub 'dgvWRBonus_CellValidating
+
+    Private Sub dgvWrExcerPrice_CellValidating(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellValidatingEventArgs) _
+    Handles dgvWrExcerPrice.CellValidating
+        clsRevisedDataGridView.revisedExercisePriceDataGridCellValidating(dgvWrExcerPrice, e)
+    End Sub 'dgvWrExcerPrice_CellValidating
+
+    'warrants help
+    Private Sub wrpicbox_Click(ByVal sender As Object, ByVal e As System.EventArgs) _
+    Handles wrpicbox.Click
+        If frmReverseWr Is Nothing Then
+            Dim objfrmReverseWr As New frmReverseWrHelp
+            objfrmReverseWr.MdiParent = Me.MdiParent
+            frmReverseWr = objfrmReverseWr
+            objfrmReverseWr.Show()
+        Else
+            frmReverseWr.Activate()
+        End If
+    End Sub 'wrpicbox_Click
+
 #End Region
 
 End Class 'frmReverse

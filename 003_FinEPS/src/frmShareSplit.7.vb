@@ -510,4 +510,62 @@ Partial Public Class frmShareSplit
         End If
     End Sub
 
+    Private Sub btnWRAllocate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnWRAllocate.Click
+        If Not cboWRSub.Text = "" Then
+            If txtWRFrom.Text = "" Then
+                MsgBox(clsErrorMsg.strClsErrorMsgOrdCurrentEntitlement, MsgBoxStyle.Exclamation, strErrorMsgTitle)
+            ElseIf txtWarrant.Text = "" Then
+                MsgBox(clsErrorMsg.strClsErrorMsgOrdRevEntitlement, MsgBoxStyle.Exclamation, strErrorMsgTitle)
+            ElseIf txtWRExerPrice.Text = "" Then
+                MsgBox(clsErrorMsg.strClsErrorMsgOrdAdExerPrice, MsgBoxStyle.Exclamation, strErrorMsgTitle)
+            ElseIf txtERAdjust.Text = "" Then
+                MsgBox(clsErrorMsg.strClsErrorMsgOrdAdMrkPrice, MsgBoxStyle.Exclamation, strErrorMsgTitle)
+            ElseIf CInt(txtWRFrom.Text) > CInt(txtWarrant.Text) Then
+                MsgBox(clsErrorMsg.strClsErrorMsgOrdRevMoreThanCurrent, MsgBoxStyle.Exclamation, strErrorMsgTitle)
+            Else
+                SelectWarrantSplit()
+            End If
+        End If
+    End Sub
+
+    Private Sub btnWRAllocate_MouseHover(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnWRAllocate.MouseHover
+        ToolTipSplit.SetToolTip(btnWRAllocate, "Existing ratio * B / A ")
+        ToolTipSplit.Active = True
+    End Sub
+
+    Private Sub dgvWRBonus_CellEndEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvWRBonus.CellEndEdit
+        clsRevisedDataGridView.revisedNonPriceDataGridCellEndEdit(dgvWRBonus, e)
+    End Sub
+
+    Private Sub dgvWRBonus_DataBindingComplete(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewBindingCompleteEventArgs) Handles dgvWRBonus.DataBindingComplete
+        clsRevisedDataGridView.ReviseWarrantDataBinding(dgvWRBonus)
+    End Sub
+
+    Private Sub dgvWrExcerPrice_CellEndEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvWrExcerPrice.CellEndEdit
+        clsRevisedDataGridView.revisedExercisePriceDataGridCellEndEdit(dgvWrExcerPrice, e)
+    End Sub
+
+    Private Sub dgvWrExcerPrice_DataBindingComplete(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewBindingCompleteEventArgs) Handles dgvWrExcerPrice.DataBindingComplete
+        clsRevisedDataGridView.ReviseWarrantExerPriceDataBinding(dgvWrExcerPrice)
+    End Sub
+
+    Private Sub dgvWRBonus_CellValidating(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellValidatingEventArgs) Handles dgvWRBonus.CellValidating
+        clsRevisedDataGridView.revisedNonPriceDataGridCellValidating(dgvWRBonus, e)
+    End Sub
+
+    Private Sub dgvWrExcerPrice_CellValidating(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellValidatingEventArgs) Handles dgvWrExcerPrice.CellValidating
+        clsRevisedDataGridView.revisedExercisePriceDataGridCellValidating(dgvWrExcerPrice, e)
+    End Sub
+
+    Private Sub wrpicbox_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles wrpicbox.Click
+        If frmShareSplitWr Is Nothing Then
+            Dim f As New frmShareSplitWrHelp()
+            f.MdiParent = Me.MdiParent
+            frmShareSplitWr = f
+            f.Show()
+        Else
+            frmShareSplitWr.Activate()
+        End If
+    End Sub
+
 End Class
