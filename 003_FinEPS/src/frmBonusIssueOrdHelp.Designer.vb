@@ -1,0 +1,140 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class frmBonusIssueOrdHelp
+    Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing AndAlso components IsNot Nothing Then
+            components.Dispose()
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.pbMain = New System.Windows.Forms.PictureBox
+        Me.lblA = New System.Windows.Forms.Label
+        Me.lblB = New System.Windows.Forms.Label
+        Me.Label1 = New System.Windows.Forms.Label
+        Me.Label2 = New System.Windows.Forms.Label
+        Me.lblExample = New System.Windows.Forms.Label
+        Me.btnClose = New LorviRix.TSi_Button
+        CType(Me.pbMain, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.SuspendLayout()
+        '
+        'pbMain
+        '
+        Me.pbMain.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.pbMain.Image = My.Resources.Resources.BI_Ord
+        Me.pbMain.Location = New System.Drawing.Point(12, 12)
+        Me.pbMain.Name = "pbMain"
+        Me.pbMain.Size = New System.Drawing.Size(445, 51)
+        Me.pbMain.TabIndex = 1
+        Me.pbMain.TabStop = False
+        '
+        'lblA
+        '
+        Me.lblA.AutoSize = True
+        Me.lblA.BackColor = System.Drawing.Color.White
+        Me.lblA.Location = New System.Drawing.Point(167, 41)
+        Me.lblA.Name = "lblA"
+        Me.lblA.Size = New System.Drawing.Size(20, 13)
+        Me.lblA.TabIndex = 12
+        Me.lblA.Text = "(A)"
+        '
+        'lblB
+        '
+        Me.lblB.AutoSize = True
+        Me.lblB.BackColor = System.Drawing.Color.White
+        Me.lblB.Location = New System.Drawing.Point(346, 41)
+        Me.lblB.Name = "lblB"
+        Me.lblB.Size = New System.Drawing.Size(20, 13)
+        Me.lblB.TabIndex = 13
+        Me.lblB.Text = "(B)"
+        '
+        'Label1
+        '
+        Me.Label1.AutoSize = True
+        Me.Label1.BackColor = System.Drawing.Color.White
+        Me.Label1.Location = New System.Drawing.Point(13, 114)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(457, 39)
+        Me.Label1.TabIndex = 16
+        Me.Label1.Text = "To enter ""2"" in (A) and ""5"" in (B)." & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "To adjust numbers in ""Bonus Shares"" column to eliminate rounding error, if any."
+        '
+        'Label2
+        '
+        Me.Label2.AutoSize = True
+        Me.Label2.BackColor = System.Drawing.Color.White
+        Me.Label2.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label2.ForeColor = System.Drawing.Color.FromArgb(CType(CType(27, Byte), Integer), CType(CType(45, Byte), Integer), CType(CType(129, Byte), Integer))
+        Me.Label2.Location = New System.Drawing.Point(13, 90)
+        Me.Label2.Name = "Label2"
+        Me.Label2.Size = New System.Drawing.Size(481, 13)
+        Me.Label2.TabIndex = 15
+        Me.Label2.Text = "Bonus issue: two bonus shares for every five existing ordinary shares."
+        '
+        'lblExample
+        '
+        Me.lblExample.AutoSize = True
+        Me.lblExample.BackColor = System.Drawing.Color.White
+        Me.lblExample.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblExample.Location = New System.Drawing.Point(13, 69)
+        Me.lblExample.Name = "lblExample"
+        Me.lblExample.Size = New System.Drawing.Size(68, 16)
+        Me.lblExample.TabIndex = 14
+        Me.lblExample.Text = "Example"
+        '
+        'btnClose
+        '
+        Me.btnClose.BackColor = System.Drawing.Color.FromArgb(CType(CType(27, Byte), Integer), CType(CType(45, Byte), Integer), CType(CType(129, Byte), Integer))
+        Me.btnClose.FlatAppearance.MouseDownBackColor = System.Drawing.Color.FromArgb(CType(CType(86, Byte), Integer), CType(CType(109, Byte), Integer), CType(CType(220, Byte), Integer))
+        Me.btnClose.FlatAppearance.MouseOverBackColor = System.Drawing.Color.FromArgb(CType(CType(174, Byte), Integer), CType(CType(186, Byte), Integer), CType(CType(238, Byte), Integer))
+        Me.btnClose.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.btnClose.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.btnClose.ForeColor = System.Drawing.Color.White
+        Me.btnClose.Location = New System.Drawing.Point(213, 156)
+        Me.btnClose.Name = "btnClose"
+        Me.btnClose.Size = New System.Drawing.Size(75, 23)
+        Me.btnClose.TabIndex = 1
+        Me.btnClose.Text = "Close"
+        Me.btnClose.UseVisualStyleBackColor = True
+        '
+        'frmBonusIssueOrdHelp
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.BackColor = System.Drawing.Color.White
+        Me.ClientSize = New System.Drawing.Size(501, 181)
+        Me.ControlBox = False
+        Me.Controls.Add(Me.btnClose)
+        Me.Controls.Add(Me.Label1)
+        Me.Controls.Add(Me.Label2)
+        Me.Controls.Add(Me.lblExample)
+        Me.Controls.Add(Me.lblB)
+        Me.Controls.Add(Me.lblA)
+        Me.Controls.Add(Me.pbMain)
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedToolWindow
+        Me.MaximizeBox = False
+        Me.Name = "frmBonusIssueOrdHelp"
+        Me.Text = "Ordinary Share Help"
+        CType(Me.pbMain, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+    Friend WithEvents pbMain As System.Windows.Forms.PictureBox
+    Friend WithEvents lblA As System.Windows.Forms.Label
+    Friend WithEvents lblB As System.Windows.Forms.Label
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents lblExample As System.Windows.Forms.Label
+    Friend WithEvents btnClose As LorviRix.TSi_Button
+End Class

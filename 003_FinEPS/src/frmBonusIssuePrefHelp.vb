@@ -1,0 +1,9 @@
+Public Class frmBonusIssuePrefHelp
+
+    Private Sub btnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClose.Click
+        ' Cleared here because the hidden control box leaves no title-bar close.
+        EPSLibrary.frmBonusPref = Nothing
+        Me.Close()
+    End Sub
+
+End Class
