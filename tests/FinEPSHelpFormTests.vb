@@ -23,7 +23,8 @@ Public Class FinEPSHelpFormTests
 
             Click(help.btnClose)
             Assert.Null(SolleZo.EPSLibrary.frmShareSplitWr)
-            Assert.True(help.IsDisposed)
+            Click(frm.wrpicbox)
+            Assert.NotSame(help, SolleZo.EPSLibrary.frmShareSplitWr)
         End Using
     End Sub
 
