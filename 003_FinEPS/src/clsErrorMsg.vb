@@ -125,6 +125,15 @@ Module clsErrorMsg
     Public strClsErrorMsgShareDDivRecord As String = "This issue has dividend or interest records. It cannot be deleted."
     Public strClsErrorMsgMaxLength As String = "The value cannot be more than 20 characters."
 
+    ' Conversion and redemption of preference shares and loan stock (frmPrefShareConversion).
+    Public Function strClsErrorMsgTransDate(ByVal strTrans As String) As String
+        Return "The " + strTrans + " date must be between the issue date and the redemption date of the securities."
+    End Function
+
+    Public Function strClsErrorMsgNoConvRatio(ByVal strDate As String) As String
+        Return "There is no conversion ratio on " + strDate + "."
+    End Function
+
     'Reports
     Public strClsErrorMsgRReportType As String = "Please select the report type."
     Public strClsErrorMsgRReport As String = "Please select the report."
