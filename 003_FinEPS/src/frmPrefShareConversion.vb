@@ -211,7 +211,7 @@ Public Class frmPrefShareConversion
 
         intRatioID = 0
         If blnConvert Then
-            For Each drow As DataRow In getConvRatioForConversion(IIf(strType = "pref", "prefshare", "loanstock"), intShareID, dtpDate.Text).Rows
+            For Each drow As DataRow In getConvRatioForConversion(IIf(strType = "pref", "prefshare", "loanstock"), intShareID, formatDate(dtpDate.Value)).Rows
                 If dtpDate.Value.Date >= CDate(drow("ConvStartDate")) And dtpDate.Value.Date <= CDate(drow("ConvEndDate")) Then
                     intRatioID = drow("ID")
                     decConvFrom = drow("ConvertFrom")
@@ -266,7 +266,7 @@ Public Class frmPrefShareConversion
         Dim decBalance As Decimal = drowShare(strBalanceCol) + decOldNo
         Dim strUnit As String = IIf(strType = "pref", "preference shares", "loan stock")
 
-        If Not CheckFullMrkPrice(dtpDate.Text) Then Return False
+        If Not CheckFullMrkPrice(formatDate(dtpDate.Value)) Then Return False
 
         If blnDataLock AndAlso dtpDate.Value.Date < CDate(strDataLockYear) Then
             strMsg = strClsErrorMsgDataLockTransaction(IIf(intMode = 0, "save", "edit"), LCase(lblDate.Text))
@@ -277,11 +277,11 @@ Public Class frmPrefShareConversion
         ElseIf dtpDate.Value.Date < CDate(drowShare("IssueDate")) Or dtpDate.Value.Date > CDate(drowShare("ExpiryDate")) Then
             strMsg = strClsErrorMsgTransDate(LCase(lblTrans.Text))
         ElseIf CDec(txtNo.Text) > decBalance Then
-            strMsg = strClsErrorMsgInssuficient(dtpDate.Text, CDbl(decBalance).ToString("N2"))
+            strMsg = strClsErrorMsgInssuficient(formatDate(dtpDate.Value), CDbl(decBalance).ToString("N2"))
         ElseIf intYearID = 0 Then
             strMsg = strClsErrorMsgSNoFYR
         ElseIf blnConvert And intRatioID = 0 Then
-            strMsg = strClsErrorMsgNoConvRatio(dtpDate.Text)
+            strMsg = strClsErrorMsgNoConvRatio(formatDate(dtpDate.Value))
         ElseIf blnConvert And Not IsNumeric(txtNoOS.Text) Then
             strMsg = strClsErrMsgComNoSecurities("ordinary shares")
         End If
