@@ -423,4 +423,10 @@ Module clsErrorMsg
         Return "The weekly market prices from " + strStartDate + " to " + strEndDate + " are not complete."
     End Function
 
+    ' Market price entry (frmDaily, frmDailyRange) and its listing (frmListingDaily).
+    Public strClsErrorMsgMPPrice As String = "Please enter the market price."
+    Public strClsErrorMsgMPPriceZero As String = "The market price cannot be zero."
+    Public strClsErrorMsgMPSameDate As String = "The market price of this date already exists."
+    Public strClsErrorMsgMPEndDate As String = "The end date cannot be earlier than the start date."
+
 End Module
