@@ -148,7 +148,7 @@ Public Class frmDaily
         Dim strWeeks() As String
 
         If blnWeekly Then
-            strWeeks = getWeekDate("01 Jan " & dtpDate.Value.Year, dtpDate.Text, dtpDate.Value.Year)
+            strWeeks = getWeekDate("01 Jan " & dtpDate.Value.Year, clsLibrary.formatDate(dtpDate.Value), dtpDate.Value.Year)
             If CDate(strWeeks(strWeeks.Length - 1)) <> dtpDate.Value.Date Then dtpDate.Text = strWeeks(strWeeks.Length - 1)
         End If
     End Sub
