@@ -466,7 +466,7 @@ Partial Public Class frmShareSplit
     End Sub
 
     Private Sub btnWRDisplay_MouseHover(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnWRDisplay.MouseHover
-        ToolTipSplit.SetToolTip(btnWRAllocate, "Existing ratio * B / A ")
+        ToolTipSplit.SetToolTip(btnWRDisplay, "Existing ratio * B / A ")
         ToolTipSplit.Active = True
 
     End Sub
