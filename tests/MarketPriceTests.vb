@@ -1,0 +1,208 @@
+Imports System.IO
+Imports FinEPS
+Imports SolleZo
+
+''' <summary>
+''' The market price screens (issue 17): frmDaily, frmDailyRange and frmListingDaily, opened by
+''' mdlMenu.ShowForm on a company database copied from the template eps2.mdb into a temp folder,
+''' with the admin's rights as frmSplashLogin leaves them.
+''' </summary>
+<Collection("FinEPS company")>
+Public Class MarketPriceTests
+    Implements IDisposable
+
+    Private ReadOnly strFolder As String = Path.Combine(Path.GetTempPath(), "MarketPrice-" & Guid.NewGuid().ToString("N"))
+    Private ReadOnly lstForms As New List(Of Form)
+
+    Public Sub New()
+        ' The template beside FinEPS.exe, built with it (003_FinEPS/src/bin/<Configuration>/net48).
+        Dim strBin As String = AppDomain.CurrentDomain.BaseDirectory.TrimEnd(Path.DirectorySeparatorChar)
+        Dim strTemplate As String = Path.Combine(strBin, "..", "..", "..", "..", "003_FinEPS", "src", "bin", Path.GetFileName(Path.GetDirectoryName(strBin)), "net48", "eps2.mdb")
+        Directory.CreateDirectory(strFolder)
+        strApplicationPath = Path.Combine(strFolder, "TST.mdb")
+        File.Copy(strTemplate, strApplicationPath)
+
+        ' What frmSplashLogin leaves behind for the admin: the group's rights and no data lock.
+        dtLoginAction.Rows.Clear()
+        dtLoginAction.Columns.Clear()
+        dtLoginAction.Merge(dtblMain("SELECT formCode, SaveAction, UpdateAction, DeleteAction, ViewAction, UserSetup.UserID " &
+                                     "FROM SecuritiesTrans INNER JOIN UserSetup ON SecuritiesTrans.GroupID = UserSetup.GroupID " &
+                                     "WHERE SecuritiesTrans.GroupID = ? AND UserSetup.UserID = ?", 1, "admin"))
+        blnDataLock = False
+        strDataLockYear = "01 Jan 1888"
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each frm As Form In lstForms
+            frm.Dispose()
+        Next
+        Directory.Delete(strFolder, True)
+    End Sub
+
+    ''' <summary>The screen as the menu opens it: mdlMenu.ShowForm by class name, a child of frmMDI.</summary>
+    Private Function Opened(Of T As Form)() As T
+        Dim frmMain As frmMDI = FinEPS.My.MyProject.Forms.frmMDI
+        ' As after the login: the main window is shown, its menus set from the rights.
+        If Not frmMain.Visible Then frmMain.Show()
+        Assert.Equal(GetType(T).Name, ShowForm(GetType(T).Name, frmMain)(0))
+        lstForms.Add(frmMain.MdiChildren.OfType(Of T).Single())
+        Return lstForms.Last()
+    End Function
+
+    ''' <summary>
+    ''' Runs the action and returns the text of each message box it opened (Mono's MessageBoxForm),
+    ''' answering No to the question strNo and Yes to any other.
+    ''' </summary>
+    Private Shared Function Messages(ByVal act As Action, Optional ByVal strNo As String = Nothing) As List(Of String)
+        Dim lstText As New List(Of String)
+        Using tmr As New Timer With {.Interval = 50}
+            AddHandler tmr.Tick, Sub()
+                                     For Each frm As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                         If frm.GetType().Name = "MessageBoxForm" Then
+                                             Dim strText As String = CStr(frm.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(frm))
+                                             lstText.Add(strText)
+                                             Dim btnAnswer As Button = frm.Controls.OfType(Of Button).FirstOrDefault(Function(btn) btn.Text.Replace("&", "") = If(strText = strNo, "No", "Yes"))
+                                             If btnAnswer IsNot Nothing Then btnAnswer.PerformClick() Else frm.Close()
+                                         End If
+                                     Next
+                                 End Sub
+            tmr.Start()
+            act()
+        End Using
+        Return lstText
+    End Function
+
+    ''' <summary>frmDailyRange: the days from dteStart to dteEnd listed, each trading day priced dblPrice, then Save.</summary>
+    Private Function SaveRange(ByVal dteStart As Date, ByVal dteEnd As Date, ByVal dblPrice As Double, Optional ByVal strNo As String = Nothing) As List(Of String)
+        Dim frm As frmDailyRange = Opened(Of frmDailyRange)()
+        frm.dtpStart.Value = dteStart
+        frm.dtpEnd.Value = dteEnd
+        frm.btnFill.PerformClick()
+        For Each dgvRow As DataGridViewRow In frm.dgvDaily.Rows
+            If dgvRow.Cells("TradingDay").Value = True Then dgvRow.Cells("MarketPrice").Value = dblPrice
+        Next
+        Dim lstText As List(Of String) = Messages(Sub() frm.btnSave.PerformClick(), strNo)
+        frm.btnClose.PerformClick()
+        Return lstText
+    End Function
+
+    Private Shared Function DailyComplete(ByVal strStart As String, ByVal strEnd As String) As List(Of String)
+        Dim lstText As List(Of String) = Nothing
+        Dim blnPass As Boolean
+        Using rbtn As New RadioButton With {.Text = "Year to Date Report"}
+            lstText = Messages(Sub() blnPass = checkDailyMarketPrice(strStart, strEnd, rbtn))
+        End Using
+        If blnPass Then Assert.Empty(lstText) Else Assert.NotEmpty(lstText)
+        Return lstText
+    End Function
+
+    <Fact>
+    Public Sub RangeCompletesThePeriodAndTheListingShowsItsPrices()
+        Assert.Equal({strClsErrorMsgRNoYearToDateDaily("01 Mar 2024", "31 Mar 2024")}, DailyComplete("01 Mar 2024", "31 Mar 2024"))
+
+        Assert.Equal({clsYesNo.strClsYesNoDailyRange}, SaveRange(#3/1/2024#, #3/31/2024#, 2.5))
+        Assert.Empty(DailyComplete("01 Mar 2024", "31 Mar 2024"))
+        ' Saturdays and Sundays are kept as non-trading days without a price.
+        Assert.Equal(21, CInt(dtblMain("SELECT Count(ID) FROM MarketPriceDaily WHERE TradingDay = Yes AND MarketPrice = 2.5").Rows(0)(0)))
+
+        Dim frm As frmListingDaily = Opened(Of frmListingDaily)()
+        frm.dtpStart.Value = #3/1/2024#
+        frm.dtpEnd.Value = #3/7/2024#
+        Assert.Empty(Messages(Sub() frm.btnDisplayReport.PerformClick()))
+        Assert.True(frm.rptVw.Enabled)
+        ' The report path starts at the test host's folder; the definitions that ship beside
+        ' FinEPS.exe are copied beside the tests.
+        Dim strReport As String = frm.rptVw.LocalReport.ReportPath.Substring(Application.StartupPath.Length)
+        Assert.True(File.Exists(AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c, "\"c) & strReport), strReport)
+        Dim rds As Microsoft.Reporting.WinForms.ReportDataSource = frm.rptVw.LocalReport.DataSources.Single()
+        Assert.Equal("ds_dtMarketPrice", rds.Name)
+        Dim dtblListing As DataTable = rds.Value
+        Assert.Equal(2 + 7, dtblListing.Rows.Count)
+        Assert.Equal({"01 Mar 2024", "Friday", "Yes", "2.5000"}, dtblListing.Rows(2).ItemArray.Take(4).Select(Function(o) o.ToString()).ToArray())
+        Assert.Equal({"02 Mar 2024", "Saturday", "No", ""}, dtblListing.Rows(3).ItemArray.Take(4).Select(Function(o) o.ToString()).ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub DayEnteredTwiceIsRefusedAndARangeOverItOverwritesOnlyAfterThePrompt()
+        Dim frm As frmDaily = Opened(Of frmDaily)()
+        For intTimes As Integer = 1 To 2
+            frm.btnNew.PerformClick()
+            frm.dtpDate.Value = #3/4/2024#
+            frm.txtMarketPrice.Text = "1.2500"
+            Dim lstText As List(Of String) = Messages(Sub() frm.btn_save.PerformClick())
+            If intTimes = 1 Then
+                Assert.Equal({clsYesNo.strClsYesNoDaily}, lstText)
+            Else
+                Assert.Equal({clsYesNo.strClsYesNoDaily, clsErrorMsg.strClsErrorMsgMPSameDate}, lstText)
+            End If
+        Next
+        Assert.Equal(1, frm.dgvDaily.Rows.Count)
+
+        ' The range holds the day entered: No keeps it, Yes overwrites it.
+        Assert.Equal({clsYesNo.strClsYesNoDailyRange, clsYesNo.strClsYesNODailyRangeWithData},
+                     SaveRange(#3/1/2024#, #3/10/2024#, 3, clsYesNo.strClsYesNODailyRangeWithData))
+        Assert.Equal({"1.25"}, dtblMain("SELECT MarketPrice FROM MarketPriceDaily").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString()))
+        Assert.Equal({clsYesNo.strClsYesNoDailyRange, clsYesNo.strClsYesNODailyRangeWithData}, SaveRange(#3/1/2024#, #3/10/2024#, 3))
+        Assert.Equal(10, CInt(dtblMain("SELECT Count(ID) FROM MarketPriceDaily").Rows(0)(0)))
+        Assert.Equal(3.0, CDbl(dtblMain("SELECT MarketPrice FROM MarketPriceDaily WHERE PriceDate = ?", #3/4/2024#).Rows(0)(0)))
+    End Sub
+
+    <Fact>
+    Public Sub DayIsEditedToANonTradingDayAndDeleted()
+        Dim frm As frmDaily = Opened(Of frmDaily)()
+        frm.btnNew.PerformClick()
+        frm.dtpDate.Value = #3/9/2024#
+        frm.txtMarketPrice.Text = "1.5"
+        Messages(Sub() frm.btn_save.PerformClick())
+
+        frm.dgvDaily.CurrentCell = frm.dgvDaily.Rows(0).Cells("PriceDate")
+        frm.GetType().GetMethod("dgvDaily_CellDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm, {frm.dgvDaily, New DataGridViewCellEventArgs(1, 0)})
+        Assert.False(frm.dtpDate.Enabled)
+        Assert.Equal("1.5000", frm.txtMarketPrice.Text)
+        frm.chkTradingDay.Checked = False
+        Assert.Equal({clsYesNo.strClsYesNoChanges}, Messages(Sub() frm.btn_save.PerformClick()))
+        Dim drow As DataRow = dtblMain("SELECT TradingDay, MarketPrice FROM MarketPriceDaily").Rows.Cast(Of DataRow).Single()
+        Assert.False(drow("TradingDay"))
+        Assert.True(IsDBNull(drow("MarketPrice")))
+
+        Assert.Equal({clsYesNo.strClsYesNoMPDelete}, Messages(Sub() frm.btnDelete.PerformClick()))
+        Assert.Equal(0, frm.dgvDaily.Rows.Count)
+        Assert.False(frm.btnDelete.Enabled)
+    End Sub
+
+    <Fact>
+    Public Sub WeeklySettingPricesTheWeekFromItsStart()
+        Using conn As New OleDb.OleDbConnection(New constr().ConnectDB())
+            conn.Open()
+            Call New OleDb.OleDbCommand("UPDATE Systems SET MarketPriceType = 1", conn).ExecuteNonQuery()
+        End Using
+        Dim frm As frmDaily = Opened(Of frmDaily)()
+        Assert.False(frm.chkTradingDay.Visible)
+        frm.btnNew.PerformClick()
+        ' Wednesday 13 March 2024 is in the week from Sunday 10 March.
+        frm.dtpDate.Value = #3/13/2024#
+        Assert.Equal(#3/10/2024#, frm.dtpDate.Value.Date)
+        frm.txtMarketPrice.Text = "4"
+        Assert.Equal({clsYesNo.strClsYesNoWeekly}, Messages(Sub() frm.btn_save.PerformClick()))
+        Assert.Equal(4.0, CDbl(dtblMain("SELECT MarketPrice FROM MarketPriceWeekly WHERE WeekStart = ?", #3/10/2024#).Rows(0)(0)))
+        Using rbtn As New RadioButton With {.Text = "Year to Date Report"}
+            Assert.True(checkWeeklyMarketPrice("10 Mar 2024", "16 Mar 2024", rbtn))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TradingDayWithoutAPriceIsRefusedAndNothingIsWritten()
+        Dim frm As frmDailyRange = Opened(Of frmDailyRange)()
+        frm.dtpStart.Value = #3/4/2024#
+        frm.dtpEnd.Value = #3/5/2024#
+        frm.btnFill.PerformClick()
+        frm.dgvDaily.Rows(0).Cells("MarketPrice").Value = 2
+        Assert.Equal({clsYesNo.strClsYesNoDailyRange, clsErrorMsg.strClsErrorMsgMPPrice}, Messages(Sub() frm.btnSave.PerformClick()))
+        Assert.Equal(1, frm.dgvDaily.CurrentCell.RowIndex)
+        Assert.Equal(0, CInt(dtblMain("SELECT Count(ID) FROM MarketPriceDaily").Rows(0)(0)))
+
+        frm.dtpEnd.Value = #3/3/2024#
+        Assert.Equal({clsErrorMsg.strClsErrorMsgMPEndDate}, Messages(Sub() frm.btnFill.PerformClick()))
+    End Sub
+
+End Class
