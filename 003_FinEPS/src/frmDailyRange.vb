@@ -47,7 +47,7 @@ Public Class frmDailyRange
         With Me.dgvDaily
             .Columns("PriceDate").HeaderText = "Date"
             .Columns("PriceDate").ReadOnly = True
-            .Columns("PriceDate").Width = 150
+            .Columns("PriceDate").Width = 180
             .Columns("PriceDate").DefaultCellStyle.Format = "dd MMM yyyy (dddd)"
             .Columns("TradingDay").HeaderText = "Trading Day"
             .Columns("MarketPrice").HeaderText = "Market Price"
