@@ -237,7 +237,8 @@ Namespace Global.System.Data.OleDb
                                 intSuffix += 1
                                 strUnique = strName & intSuffix
                             End While
-                            cols(i) = If(dt.Columns(strUnique), dt.Columns.Add(strUnique, AccessSql.ColumnType(rd.GetDataTypeName(i), rd.GetFieldType(i), lstRows.Select(Function(r) r(i)))))
+                            Dim intCol As Integer = i
+                            cols(i) = If(dt.Columns(strUnique), dt.Columns.Add(strUnique, AccessSql.ColumnType(rd.GetDataTypeName(i), rd.GetFieldType(i), lstRows.Select(Function(r) r(intCol)))))
                         Next
                         For Each values In lstRows
                             Dim row As DataRow = dt.NewRow()
