@@ -189,9 +189,11 @@ Namespace Global.System.Data.OleDb
                     cur.Add(New Node(s.Substring(i, j - i)))
                 ElseIf c = "#"c Then
                     j = s.IndexOf("#"c, i + 1)
-                    If j < 0 Then j = s.Length - 1
                     Dim dDate As Date
-                    If ParseDate(s.Substring(i + 1, j - i - 1), dDate) Then
+                    If j < 0 Then
+                        j = s.Length - 1
+                        cur.Add(New Node(s.Substring(i)))
+                    ElseIf ParseDate(s.Substring(i + 1, j - i - 1), dDate) Then
                         cur.Add(New Node("'" & dDate.ToString(StoredDateFormat, CultureInfo.InvariantCulture) & "'"))
                     Else
                         cur.Add(New Node(s.Substring(i, j - i + 1)))
@@ -257,9 +259,20 @@ Namespace Global.System.Data.OleDb
                         seq.RemoveRange(i + 1, k - i)
                     End If
                 End If
-                ' 'text' + x -> 'text' || x
+                ' IIf(c, x) -> IIf(c, x, NULL)
+                If seq(i).IsWord("IIf") Then
+                    Dim k As Integer = NextToken(seq, i)
+                    If k < seq.Count AndAlso seq(k).IsGroup AndAlso seq(k).Children.Where(Function(n) n.Text = ",").Count() = 1 Then
+                        seq(k).Children.Add(New Node(", NULL"))
+                    End If
+                End If
+                ' A unary + is dropped; 'text' + x -> 'text' || x
                 If seq(i).Text = "+" Then
                     Dim p As Integer = PrevToken(seq, i), k As Integer = NextToken(seq, i)
+                    If k < seq.Count AndAlso seq(k).Text = "+" Then
+                        seq.RemoveAt(k)
+                        k = NextToken(seq, i)
+                    End If
                     If (p >= 0 AndAlso IsString(seq(p))) OrElse (k < seq.Count AndAlso IsString(seq(k))) Then seq(i) = New Node("||")
                 End If
                 i += 1
