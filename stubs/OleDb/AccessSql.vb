@@ -164,6 +164,7 @@ Namespace Global.System.Data.OleDb
         Friend Shared Function Translate(ByVal strSql As String) As String
             Dim root As New Node(Tokenize(strSql))
             Rewrite(root.Children)
+            QualifyRepeatedNames(root.Children)
             Dim sb As New StringBuilder
             For Each n In root.Children
                 n.WriteTo(sb)
@@ -318,6 +319,32 @@ Namespace Global.System.Data.OleDb
                     If blnEnd Then Return
                 Else
                     Substitute(seq, i, aliases)
+                End If
+            Next
+        End Sub
+
+        ' Where two result columns share a name (MainCategory.Name, SubCategory.Name), Access names them
+        ' "MainCategory.Name" and "SubCategory.Name"; SQLite would call both Name.
+        Private Shared Sub QualifyRepeatedNames(ByVal seq As List(Of Node))
+            Dim intSelect As Integer = seq.FindIndex(Function(n) n.IsWord("SELECT"))
+            If intSelect < 0 Then Return
+            Dim items As New List(Of List(Of Node)), ends As New List(Of Integer)
+            Dim intStart As Integer = intSelect + 1
+            For i As Integer = intSelect + 1 To seq.Count
+                If i = seq.Count OrElse seq(i).IsWord("FROM") OrElse seq(i).IsWord("UNION") OrElse seq(i).Text = "," Then
+                    items.Add(seq.GetRange(intStart, i - intStart).Where(Function(n) Not n.IsSpace).ToList())
+                    ends.Add(i)
+                    intStart = i + 1
+                    If i = seq.Count OrElse seq(i).Text <> "," Then Exit For
+                End If
+            Next
+            If items.Any(Function(it) it.Any(Function(n) n.Text = "*")) Then Return
+            Dim names = items.Select(Function(it) If(it.Count > 0, it.Last().Text, "")).ToList()
+            For k As Integer = items.Count - 1 To 0 Step -1
+                Dim item = items(k)
+                If item.Count = 3 AndAlso item(0).IsName AndAlso item(1).Text = "." AndAlso item(2).IsName AndAlso
+                    names.Where(Function(x) x.Equals(item(2).Text, StringComparison.OrdinalIgnoreCase)).Count() > 1 Then
+                    seq.Insert(ends(k), New Node(" AS """ & item(0).Text & "." & item(2).Text & """ "))
                 End If
             Next
         End Sub
