@@ -20,7 +20,9 @@ Public Class OleDbTests
                     "CREATE TABLE ShareRevisionOption(ID INTEGER PRIMARY KEY AUTOINCREMENT, OrdShareID LONG, OptionID LONG, OptionsFrom LONG, OptionsTo LONG, OptionsExecPrice CURRENCY);" &
                     "CREATE TABLE Options(ID INTEGER PRIMARY KEY AUTOINCREMENT, SubCategoryID LONG);" &
                     "CREATE TABLE PaymentMethod(ID INTEGER PRIMARY KEY AUTOINCREMENT, ShareId LONG, PaymentDate DATETIME);" &
-                    "CREATE TABLE PrefTrans(ID INTEGER PRIMARY KEY AUTOINCREMENT, PresShareID LONG, TransDate DATETIME);" &
+                    "CREATE TABLE PrefTrans(ID INTEGER PRIMARY KEY AUTOINCREMENT, PresShareID LONG, TransDate DATETIME, NoOfPrefShares DOUBLE);" &
+                    "CREATE TABLE PrefRedemption(ID INTEGER PRIMARY KEY AUTOINCREMENT, PresShareID LONG, TransDate DATETIME, NoOfPrefShares DOUBLE);" &
+                    "CREATE TABLE PrefShare(ID INTEGER PRIMARY KEY AUTOINCREMENT, IssueDate DATETIME, ExpiryDate DATETIME, NoOfShares DOUBLE, TypeOfShareID LONG, SubCategoryID LONG);" &
                     "CREATE TABLE Systems(ID INTEGER PRIMARY KEY AUTOINCREMENT, DataLock YESNO, LatestLockYearID LONG, LatestNonLockYearDate DATETIME, DeleteCutOffDate DATETIME, TypeOfShareId LONG);" &
                     "CREATE TABLE MarketPriceDaily(ID INTEGER PRIMARY KEY AUTOINCREMENT, PriceDate DATETIME, TradingDay YESNO);" &
                     "INSERT INTO SubCategory(Name) VALUES('Ordinary');" &
@@ -35,6 +37,11 @@ Public Class OleDbTests
                     "INSERT INTO PaymentMethod(ShareId, PaymentDate) VALUES(1, '2020-01-10 00:00:00');" &
                     "INSERT INTO PaymentMethod(ShareId, PaymentDate) VALUES(1, '2020-06-30 00:00:00');" &
                     "INSERT INTO PaymentMethod(ShareId, PaymentDate) VALUES(1, '2020-02-28 00:00:00');" &
+                    "INSERT INTO PrefShare(IssueDate, ExpiryDate, NoOfShares, TypeOfShareID, SubCategoryID) VALUES('2019-06-01 00:00:00', '2025-01-01 00:00:00', 1000, 9, 1);" &
+                    "INSERT INTO PrefShare(IssueDate, ExpiryDate, NoOfShares, TypeOfShareID, SubCategoryID) VALUES('2020-02-01 00:00:00', '2020-06-30 00:00:00', 500, 9, 1);" &
+                    "INSERT INTO PrefTrans(PresShareID, TransDate, NoOfPrefShares) VALUES(1, '2020-05-01 00:00:00', 300);" &
+                    "INSERT INTO PrefTrans(PresShareID, TransDate, NoOfPrefShares) VALUES(1, '2021-02-01 00:00:00', 100);" &
+                    "INSERT INTO PrefRedemption(PresShareID, TransDate, NoOfPrefShares) VALUES(2, '2020-03-01 00:00:00', 500);" &
                     "INSERT INTO Systems(DataLock, LatestLockYearID, TypeOfShareId) VALUES(0, 0, 0);" &
                     "INSERT INTO MarketPriceDaily(PriceDate, TradingDay) VALUES('2020-01-02 00:00:00', 1);" &
                     "INSERT INTO MarketPriceDaily(PriceDate, TradingDay) VALUES('2020-01-03 00:00:00', 0);" &
@@ -195,6 +202,43 @@ Public Class OleDbTests
         dt = dtblMain("SELECT a.PriceDate, a.TradingDay FROM MarketPriceDaily AS a " &
             "WHERE (a.TradingDay = Yes AND a.PriceDate >= #" & strCrStartDate & "# AND a.PriceDate <= #" & strCrEndDate & "#) ORDER BY a.PriceDate")
         Assert.Equal(2, dt.Rows.Count)
+    End Sub
+
+    ' clsAntiDilution: aliases of earlier items reused in the select list, IsNull(), a trailing ";", and a
+    ' computed date column that the program's own DataTable filter compares with a date column.
+    <Fact>
+    Public Sub SelectListAliases_IsNull_InAntiDilutionStatement()
+        Dim CurrentYearEndDate As Date = CDate("31 Dec 2020"), CurrentYearStartDate As Date = CDate("01 Jan 2020")
+        Dim startDateStr As String = "#" & Format(CurrentYearEndDate, "dd MMM yyyy") & "#"
+        Dim sqlStr As String = "SELECT PrefShare.ID AS TransId, iif(PrefShare.ExpiryDate >" &
+                    startDateStr & "," & startDateStr &
+                    ",PrefShare.ExpiryDate) AS TransDate, " &
+                      "PrefShare.NoOfShares AS TransAmt, " &
+                      "PrefShare.TypeOfShareID AS TransType, " &
+                      "PrefShare.ID AS ShareId, " &
+                      "SubCategory.Name AS ShareCategory, " &
+                      "PrefShare.ExpiryDate AS ShareExpiryDate, " &
+                      "PrefShare.IssueDate AS ShareIssueDate, " &
+                      "(SELECT iif(isNull(sum(PrefTrans.NoOfPrefShares)),0,sum(PrefTrans.NoOfPrefShares)) from PrefTrans where " &
+                               "PrefTrans.PresShareID =  PrefShare.ID And " &
+                               "PrefTrans.TransDate<= #" & Format(CurrentYearEndDate, "dd MMM yyyy") & "# ) AS conversion, " &
+                               "(Select iif(isNull(sum(NOOfPrefShares)),0,sum(NoOfPrefShares)) from PrefRedemption where  " &
+                               "PrefRedemption.PresShareID = PrefShare.ID And " &
+                               "PrefRedemption.TransDate<= #" & Format(CurrentYearEndDate, "dd MMM yyyy") & "#) AS Redempted, " &
+                      "(TransAmt-conversion-Redempted) AS balance " &
+                      "FROM PrefShare INNER JOIN SubCategory ON PrefShare.SubCategoryID=SubCategory.ID " &
+                      "WHERE(((PrefShare.IssueDate) <= #" &
+                      Format(CurrentYearEndDate, "dd MMM yyyy") &
+                      "#) And ((PrefShare.ExpiryDate) >= #" &
+                      Format(CurrentYearStartDate, "dd MMM yyyy") &
+                      "#)) and PrefShare.TypeOfShareID = 9 ; "
+        Dim dt As DataTable = dtblMain(sqlStr)
+        Assert.Equal(2, dt.Rows.Count)
+        Assert.Equal(New Date(2020, 12, 31), dt.Rows(0)("TransDate"))
+        Assert.Equal(700.0, dt.Rows(0)("balance"))
+        Assert.Equal(0.0, dt.Rows(1)("balance"))
+        Dim drows() As DataRow = dt.Select("(balance <= 0) or (TransDate = ShareIssueDate)")
+        Assert.Equal(2, drows.Single()("ShareId"))
     End Sub
 
     ' clsRevise: & joins text.
