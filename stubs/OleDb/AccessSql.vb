@@ -13,7 +13,8 @@
 '   TEXT, MEMO, VARCHAR, CHAR and anything else                     -> String
 '     (Access compares text without case: declare text columns COLLATE NOCASE)
 ' A computed column (no declared type) takes its type from its values: whole numbers -> Int32 (Int64 when
-' too large), other numbers -> Double, text in the stored date format -> DateTime, else String.
+' too large), other numbers -> Double, text in the stored date format -> DateTime, else String; with no
+' value at all, Double.
 Imports System.Globalization
 Imports System.Text
 Imports System.Text.RegularExpressions
@@ -77,7 +78,8 @@ Namespace Global.System.Data.OleDb
                     Return GetType(Boolean)
                 Case ""
                     Dim present = values.Where(Function(v) Not IsDBNull(v) AndAlso v IsNot Nothing).ToList()
-                    If present.Count = 0 Then Return If(sqliteType Is GetType(Long), GetType(Integer), sqliteType)
+                    ' No value to go by: a number, so that Compute and Select still work on the empty column.
+                    If present.Count = 0 Then Return If(sqliteType Is GetType(Long), GetType(Integer), If(sqliteType Is GetType(Object), GetType(Double), sqliteType))
                     If present.All(Function(v) TypeOf v Is Long) Then
                         Return If(present.All(Function(v) CLng(v) >= Integer.MinValue AndAlso CLng(v) <= Integer.MaxValue), GetType(Integer), GetType(Long))
                     End If
