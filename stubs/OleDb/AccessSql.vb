@@ -11,6 +11,7 @@
 '   DATETIME, DATE                                                  -> DateTime
 '   YESNO, BIT, BOOLEAN, LOGICAL                                    -> Boolean
 '   TEXT, MEMO, VARCHAR, CHAR and anything else                     -> String
+'     (declare text and memo columns TEXT: SQLite gives MEMO numeric affinity, so '0123' would turn to 123)
 '     (Access compares text without case: declare text columns COLLATE NOCASE)
 ' A computed column (no declared type) takes its type from its values: whole numbers -> Int32 (Int64 when
 ' too large), other numbers -> Double, text in the stored date format -> DateTime, else String; with no
@@ -26,7 +27,7 @@ Namespace Global.System.Data.OleDb
 
         Friend Const StoredDateFormat As String = "yyyy-MM-dd HH:mm:ss"
         Private Shared ReadOnly StoredDatePattern As New Regex("^\d{4}-\d{2}-\d{2} \d{2}:\d{2}:\d{2}$")
-        Private Shared ReadOnly InvariantDateFormats() As String = {"yyyy-MM-dd HH:mm:ss", "yyyy/MM/dd HH:mm:ss", "yyyy-MM-dd", "yyyy/MM/dd", "dd MMM yyyy", "d MMM yyyy", "M/d/yyyy", "M/d/yyyy H:mm:ss", "M/d/yyyy h:mm:ss tt"}
+        Private Shared ReadOnly InvariantDateFormats() As String = {"yyyy-MM-dd HH:mm:ss", "yyyy/MM/dd HH:mm:ss", "yyyy-MM-dd", "yyyy/MM/dd", "dd MMM yyyy", "d MMM yyyy", "M/d/yyyy", "M/d/yyyy H:mm:ss", "M/d/yyyy h:mm:ss tt", "d/M/yyyy", "d/M/yyyy H:mm:ss"}
 
         Shared Sub New()
             SqliteFunction.RegisterFunction(GetType(AccessStrFunction))
@@ -45,7 +46,8 @@ Namespace Global.System.Data.OleDb
         End Function
 
         ' The text between # and #: the program writes dd MMM yyyy (current culture), yyyy/MM/dd HH:mm:ss,
-        ' yyyy-MM-dd HH:mm:ss, US month/day/year and CStr of a Date.
+        ' yyyy-MM-dd HH:mm:ss, US month/day/year and CStr of a Date. As in Access, a/b/yyyy is month/day
+        ' unless a is above 12.
         Friend Shared Function ParseDate(ByVal strText As String, ByRef dDate As Date) As Boolean
             strText = strText.Trim()
             Return Date.TryParseExact(strText, {"dd MMM yyyy", "d MMM yyyy"}, CultureInfo.CurrentCulture, DateTimeStyles.AllowWhiteSpaces, dDate) OrElse
