@@ -1,8 +1,11 @@
 Imports System.Data.OleDb
 Imports System.Globalization
 Imports Mono.Data.Sqlite
+Imports FinEPS
+Imports SolleZo
 
-' The OleDb stand-in (stubs/OleDb) on a small SQLite company database, through SQL copied from the program.
+' The OleDb stand-in (stubs/OleDb) on a small SQLite company database, through the program's data helpers
+' (clsLibrary, EPSLibrary) and, where a screen opens its own connection, its code copied as it stands.
 Public Class OleDbTests
     Implements IDisposable
 
@@ -10,7 +13,8 @@ Public Class OleDbTests
     Private ReadOnly strConn As String
 
     Public Sub New()
-        strConn = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & strFile & ";Jet OLEDB:Database Password=YOUR_EPS_DB_PASSWORD;"
+        EPSLibrary.strApplicationPath = strFile
+        strConn = New constr().ConnectDB()
         Using conn As New SqliteConnection("Data Source=" & strFile)
             conn.Open()
             Using cmd = conn.CreateCommand()
@@ -55,20 +59,7 @@ Public Class OleDbTests
         IO.File.Delete(strFile)
     End Sub
 
-    ' As clsLibrary.dtblMain does it: one connection for one statement.
-    Private Function dtblMain(ByVal strSelectCmd As String) As DataTable
-        dtblMain = New DataTable
-        Dim db_connection As New OleDbConnection(strConn)
-        Dim db_command As New OleDbCommand(strSelectCmd, db_connection)
-        db_connection.Open()
-        Try
-            Dim oleData = New OleDbDataAdapter(db_command)
-            oleData.Fill(dtblMain)
-        Finally
-            db_connection.Close()
-        End Try
-    End Function
-
+    ' As frmLock runs its UPDATE: its own connection for one statement.
     Private Sub ExecuteNonQuery(ByVal strSQL As String)
         Dim conn As New OleDbConnection(strConn)
         Dim cmd As New OleDbCommand(strSQL, conn)
@@ -105,8 +96,7 @@ Public Class OleDbTests
         Assert.Equal(0.5D, dt.Rows(0)("ExerPriceRatio"))
 
         ' clsIssuePrefLoanStock: the US-order constant, coming back as a date from a computed column.
-        dt = dtblMain("SELECT IIf(Max(TransDate) <> Null, Max(TransDate), #1/1/1799#) AS TransDate " & "FROM PrefTrans WHERE PresShareID = " & 1)
-        Assert.Equal(New Date(1799, 1, 1), dt.Rows(0)("TransDate"))
+        Assert.Equal("01 Jan 1799", SelectDateToStringFromDB("SELECT IIf(Max(TransDate) <> Null, Max(TransDate), #1/1/1799#) AS TransDate " & "FROM PrefTrans WHERE PresShareID = " & 1))
     End Sub
 
     <Fact>
@@ -188,7 +178,7 @@ Public Class OleDbTests
         End Try
 
         Assert.True(blnCaught)
-        Assert.Equal(4, dtblMain("SELECT COUNT(*) FROM OrdShare").Rows(0)(0))
+        Assert.Equal(4, SelectInt32FromDB("SELECT COUNT(ID) FROM OrdShare"))
     End Sub
 
     ' clsAvergareMarketPrice: a Yes/No column compared with True and with Yes.
