@@ -168,7 +168,7 @@ Namespace Global.System.Data.OleDb
         Friend Shared Function Translate(ByVal strSql As String) As String
             Dim root As New Node(Tokenize(strSql))
             Rewrite(root.Children)
-            QualifyRepeatedNames(root.Children)
+            NameColumns(root.Children)
             Dim sb As New StringBuilder
             For Each n In root.Children
                 n.WriteTo(sb)
@@ -328,28 +328,34 @@ Namespace Global.System.Data.OleDb
         End Sub
 
         ' Where two result columns share a name (MainCategory.Name, SubCategory.Name), Access names them
-        ' "MainCategory.Name" and "SubCategory.Name"; SQLite would call both Name.
-        Private Shared Sub QualifyRepeatedNames(ByVal seq As List(Of Node))
-            Dim intSelect As Integer = seq.FindIndex(Function(n) n.IsWord("SELECT"))
-            If intSelect < 0 Then Return
-            Dim items As New List(Of List(Of Node)), ends As New List(Of Integer)
-            Dim intStart As Integer = intSelect + 1
-            For i As Integer = intSelect + 1 To seq.Count
-                If i = seq.Count OrElse seq(i).IsWord("FROM") OrElse seq(i).IsWord("UNION") OrElse seq(i).Text = "," Then
-                    items.Add(seq.GetRange(intStart, i - intStart).Where(Function(n) Not n.IsSpace).ToList())
-                    ends.Add(i)
-                    intStart = i + 1
-                    If i = seq.Count OrElse seq(i).Text <> "," Then Exit For
-                End If
-            Next
-            If items.Any(Function(it) it.Any(Function(n) n.Text = "*")) Then Return
-            Dim names = items.Select(Function(it) If(it.Count > 0, it.Last().Text, "")).ToList()
-            For k As Integer = items.Count - 1 To 0 Step -1
-                Dim item = items(k)
-                If item.Count = 3 AndAlso item(0).IsName AndAlso item(1).Text = "." AndAlso item(2).IsName AndAlso
-                    names.Where(Function(x) x.Equals(item(2).Text, StringComparison.OrdinalIgnoreCase)).Count() > 1 Then
-                    seq.Insert(ends(k), New Node(" AS """ & item(0).Text & "." & item(2).Text & """ "))
-                End If
+        ' "MainCategory.Name" and "SubCategory.Name"; SQLite would call both Name. In a UNION, a final
+        ' ORDER BY ID finds OrdShare.ID in Access; SQLite needs it named: OrdShare.ID AS ID.
+        Private Shared Sub NameColumns(ByVal seq As List(Of Node))
+            Dim blnUnion As Boolean = seq.Any(Function(n) n.IsWord("UNION"))
+            Dim selects = Enumerable.Range(0, seq.Count).Where(Function(i) seq(i).IsWord("SELECT")).ToList()
+            For s As Integer = selects.Count - 1 To 0 Step -1
+                Dim items As New List(Of List(Of Node)), ends As New List(Of Integer)
+                Dim intStart As Integer = selects(s) + 1
+                For i As Integer = selects(s) + 1 To seq.Count
+                    If i = seq.Count OrElse seq(i).IsWord("FROM") OrElse seq(i).IsWord("UNION") OrElse seq(i).Text = "," Then
+                        items.Add(seq.GetRange(intStart, i - intStart).Where(Function(n) Not n.IsSpace).ToList())
+                        ends.Add(i)
+                        intStart = i + 1
+                        If i = seq.Count OrElse seq(i).Text <> "," Then Exit For
+                    End If
+                Next
+                If items.Any(Function(it) it.Any(Function(n) n.Text = "*")) Then Continue For
+                Dim names = items.Select(Function(it) If(it.Count > 0, it.Last().Text, "")).ToList()
+                For k As Integer = items.Count - 1 To 0 Step -1
+                    Dim item = items(k)
+                    If item.Count = 3 AndAlso item(0).IsName AndAlso item(1).Text = "." AndAlso item(2).IsName Then
+                        If s = 0 AndAlso names.Where(Function(x) x.Equals(item(2).Text, StringComparison.OrdinalIgnoreCase)).Count() > 1 Then
+                            seq.Insert(ends(k), New Node(" AS """ & item(0).Text & "." & item(2).Text & """ "))
+                        ElseIf blnUnion Then
+                            seq.Insert(ends(k), New Node(" AS " & item(2).Text & " "))
+                        End If
+                    End If
+                Next
             Next
         End Sub
 
