@@ -19,7 +19,7 @@ Public Class OleDbTests
             conn.Open()
             Using cmd = conn.CreateCommand()
                 cmd.CommandText = "CREATE TABLE SubCategory(ID INTEGER PRIMARY KEY AUTOINCREMENT, Name TEXT);" &
-                    "CREATE TABLE OrdShare(ID INTEGER PRIMARY KEY AUTOINCREMENT, IssueDate DATETIME, SubCategoryID LONG, TypeOfShareID LONG, NoOfShares DOUBLE, IssuePrice CURRENCY, CumRightPrice CURRENCY);" &
+                    "CREATE TABLE OrdShare(ID INTEGER PRIMARY KEY AUTOINCREMENT, IssueDate DATETIME, SubCategoryID LONG, TypeOfShareID LONG, NoOfShares DOUBLE, IssuePrice CURRENCY, CumRightPrice CURRENCY, Remark TEXT);" &
                     "CREATE TABLE ShareRevisionOrd(ID INTEGER PRIMARY KEY AUTOINCREMENT, OrdShareID LONG, OrdShareFrom LONG, OrdShareTo LONG, RevisionType LONG);" &
                     "CREATE TABLE ShareRevisionOption(ID INTEGER PRIMARY KEY AUTOINCREMENT, OrdShareID LONG, OptionID LONG, OptionsFrom LONG, OptionsTo LONG, OptionsExecPrice CURRENCY);" &
                     "CREATE TABLE Options(ID INTEGER PRIMARY KEY AUTOINCREMENT, SubCategoryID LONG);" &
@@ -27,6 +27,8 @@ Public Class OleDbTests
                     "CREATE TABLE PrefTrans(ID INTEGER PRIMARY KEY AUTOINCREMENT, PresShareID LONG, TransDate DATETIME, NoOfPrefShares DOUBLE);" &
                     "CREATE TABLE PrefRedemption(ID INTEGER PRIMARY KEY AUTOINCREMENT, PresShareID LONG, TransDate DATETIME, NoOfPrefShares DOUBLE);" &
                     "CREATE TABLE PrefShare(ID INTEGER PRIMARY KEY AUTOINCREMENT, IssueDate DATETIME, ExpiryDate DATETIME, NoOfShares DOUBLE, TypeOfShareID LONG, SubCategoryID LONG);" &
+                    "CREATE TABLE PeriodQuarter(ID INTEGER PRIMARY KEY AUTOINCREMENT, Description TEXT, YearID INTEGER, StartDate DATETIME, EndDate DATETIME, NoOfDays INTEGER, ReportDate DATETIME);" &
+                    "INSERT INTO PeriodQuarter(Description, YearID, StartDate, EndDate, NoOfDays) VALUES('Q1', 3, '2020-01-01 00:00:00', '2020-03-31 00:00:00', 91);" &
                     "CREATE TABLE Systems(ID INTEGER PRIMARY KEY AUTOINCREMENT, DataLock YESNO, LatestLockYearID LONG, LatestNonLockYearDate DATETIME, DeleteCutOffDate DATETIME, TypeOfShareId LONG);" &
                     "CREATE TABLE MarketPriceDaily(ID INTEGER PRIMARY KEY AUTOINCREMENT, PriceDate DATETIME, TradingDay YESNO);" &
                     "INSERT INTO SubCategory(Name) VALUES('Ordinary');" &
@@ -229,6 +231,21 @@ Public Class OleDbTests
         Assert.Equal(0.0, dt.Rows(1)("balance"))
         Dim drows() As DataRow = dt.Select("(balance <= 0) or (TransDate = ShareIssueDate)")
         Assert.Equal(2, drows.Single()("ShareId"))
+    End Sub
+
+    ' Days.findQuarter: + joins text (after a stray unary +) and Format() of a date; BizAcquisitionFrm:
+    ' Format() of a number with a grouping mask.
+    <Fact>
+    Public Sub FormatAndPlus_BuildTheTextAccessBuilds()
+        Dim objDays As New Days
+        objDays.GetQYearID = 3
+        Assert.Equal("Q1 2020", objDays.findQuarter().Rows(0)("Description"))
+        ExecuteNonQuery("UPDATE OrdShare SET NoOfShares = 1234567, TypeOfShareID = 7 WHERE ID = 1")
+        Dim dt As DataTable = dtblMain("SELECT OrdShare.ID as OID, Name, IssueDate, FORMAT(NoOfShares, '###,###,###,###,###,###') AS NoOfShares, Remark " &
+                    "FROM SubCategory INNER JOIN OrdShare ON SubCategory.ID = OrdShare.SubCategoryID " &
+                    "WHERE TypeOfShareID = 7 " &
+                    "ORDER BY IssueDate")
+        Assert.Equal("1,234,567", dt.Rows(0)("NoOfShares"))
     End Sub
 
     ' clsRevise: & joins text.
