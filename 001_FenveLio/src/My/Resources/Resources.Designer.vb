@@ -125,16 +125,6 @@ Namespace My.Resources
         End Property
         
         '''<summary>
-        '''  Looks up a localized resource of type System.Byte[].
-        '''</summary>
-        Friend ReadOnly Property LanleTor() As Byte()
-            Get
-                Dim obj As Object = ResourceManager.GetObject("LanleTor", resourceCulture)
-                Return CType(obj,Byte())
-            End Get
-        End Property
-        
-        '''<summary>
         '''  Looks up a localized string.
         '''</summary>
         Friend ReadOnly Property LatestVersion() As String
