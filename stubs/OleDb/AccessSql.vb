@@ -280,6 +280,20 @@ Namespace Global.System.Data.OleDb
                     End If
                     If (p >= 0 AndAlso IsString(seq(p))) OrElse (k < seq.Count AndAlso IsString(seq(k))) Then seq(i) = New Node("||")
                 End If
+                ' x BETWEEN a AND b takes its bounds in either order, as in Access: BETWEEN min(a, b) AND max(a, b)
+                ' (not where a bound holds a "?" marker, which would then be bound twice)
+                If seq(i).IsWord("BETWEEN") Then
+                    Dim a As Integer = NextToken(seq, i)
+                    Dim k As Integer = If(a < seq.Count, seq.FindIndex(a, Function(n) n.IsWord("AND")), -1)
+                    Dim b As Integer = If(k < 0, seq.Count, NextToken(seq, k))
+                    If b < seq.Count AndAlso Not seq.GetRange(a, b - a + 1).Any(Function(n) n.Text = "?") Then
+                        Dim lstLow As List(Of Node) = seq.GetRange(a, PrevToken(seq, k) - a + 1)
+                        Dim lstBounds As New List(Of Node) From {New Node("min"), New Node(lstLow.Concat({New Node(", "), seq(b)}).ToList()), New Node(" AND "),
+                                                                 New Node("max"), New Node(lstLow.Select(Function(n) n.Clone()).Concat({New Node(", "), seq(b).Clone()}).ToList())}
+                        seq.RemoveRange(a, b - a + 1)
+                        seq.InsertRange(a, lstBounds)
+                    End If
+                End If
                 i += 1
             End While
             ' An ORDER BY ending a UNION branch other than the last is dropped.
