@@ -570,10 +570,11 @@ Public Class clsExercisePerpareReport
                             Next
                             intExerOrdinaryShares = 0
                             intExerNoOfConverrible = 0
-                            tDr = .theDataTable.Select("colExtra7 = '" & intDr & "'")
-                            For intCount = 0 To tDr.Length - 1
-                                intExerNoOfConverrible = intExerNoOfConverrible + CDbl(tDr(intCount)("colExtra2"))
-                                intExerOrdinaryShares = intExerOrdinaryShares + CDbl(tDr(intCount)("colExtra3"))
+                            ' Summed from dt1, this year's rows: the current year's section above carries the
+                            ' same period tags in colExtra7.
+                            For intCount = 0 To dt1.Rows.Count - 1
+                                intExerNoOfConverrible = intExerNoOfConverrible + dt1.Rows(intCount)("NoOfCovOption")
+                                intExerOrdinaryShares = intExerOrdinaryShares + dt1.Rows(intCount)("NoOfOrdShares")
                             Next
                             .AddDtReportRow("", "", "", "", "", "", formatInteger(intExerNoOfConverrible), formatInteger(intExerOrdinaryShares), "", "", "", "", "Total")
                         Else
