@@ -1,0 +1,212 @@
+Imports System.IO
+Imports System.Data.OleDb
+Imports FinEPS
+Imports SolleZo
+
+''' <summary>
+''' The option/warrant reports (issue 18): frmRptExercise and frmRptMovement, opened as mdlMenu.ShowForm
+''' opens them, on a company database copied from the template eps2.mdb into a temp folder, with the
+''' financial years 2023 and 2024, a daily market price for each of their days, and an option of 10,000
+''' issued on 1 Mar 2023 (through clsIssueOptionWarrant) and exercised 3,000 in May 2023 and 2,000 in
+''' May 2024; logged in as the template's admin on a trial copy.
+''' </summary>
+<Collection("FinEPS company")>
+Public Class OptionReportTests
+    Implements IDisposable
+
+    Private ReadOnly strFolder As String = Path.Combine(Path.GetTempPath(), "OptionReport-" & Guid.NewGuid().ToString("N"))
+    Private ReadOnly lstForms As New List(Of Form)
+    Private ReadOnly intSubID As Integer
+
+    Public Sub New()
+        ' The template beside FinEPS.exe, built with it (003_FinEPS/src/bin/<Configuration>/net48).
+        Dim strBin As String = AppDomain.CurrentDomain.BaseDirectory.TrimEnd(Path.DirectorySeparatorChar)
+        Dim strTemplate As String = Path.Combine(strBin, "..", "..", "..", "..", "003_FinEPS", "src", "bin", Path.GetFileName(Path.GetDirectoryName(strBin)), "net48", "eps2.mdb")
+        Directory.CreateDirectory(strFolder)
+        strApplicationPath = Path.Combine(strFolder, "TST.mdb")
+        File.Copy(strTemplate, strApplicationPath)
+
+        Using conn As New OleDbConnection(New constr().ConnectDB())
+            conn.Open()
+            Dim trans As OleDbTransaction = conn.BeginTransaction()
+            ' The years, quarters and months as frmFiscalYear writes them.
+            For intYear As Integer = 2023 To 2024
+                Dim intYearID As Integer = Execute(conn, trans, "INSERT INTO PeriodYear(FiscalYear, TaxRate, ReportDate, Description, StartDate, EndDate, NoOfDays) VALUES(?, ?, ?, ?, ?, ?, ?)",
+                                                   "FY" & intYear, 24, New Date(intYear + 1, 4, 30), "FY" & intYear, New Date(intYear, 1, 1), New Date(intYear, 12, 31), 365)
+                For intQuarter As Integer = 0 To 3
+                    Dim dtQuarter As New Date(intYear, intQuarter * 3 + 1, 1)
+                    Dim intQuarterID As Integer = Execute(conn, trans, "INSERT INTO PeriodQuarter(Description, YearID, StartDate, EndDate, NoOfDays, ReportDate) VALUES(?, ?, ?, ?, ?, ?)",
+                                                          "Quarter " & intQuarter + 1, intYearID, dtQuarter, dtQuarter.AddMonths(3).AddDays(-1), (dtQuarter.AddMonths(3) - dtQuarter).Days, dtQuarter.AddMonths(5).AddDays(-1))
+                    For intMonth As Integer = 0 To 2
+                        Dim dtMonth As Date = dtQuarter.AddMonths(intMonth)
+                        Execute(conn, trans, "INSERT INTO PeriodMonth(Description, YearID, QuarterId, StartDate, EndDate, NoOfDays) VALUES(?, ?, ?, ?, ?, ?)",
+                                MonthName(dtMonth.Month), intYearID, intQuarterID, dtMonth, dtMonth.AddMonths(1).AddDays(-1), Date.DaysInMonth(intYear, dtMonth.Month))
+                    Next
+                Next
+            Next
+            Dim dtDay As Date = #1/1/2023#
+            While dtDay <= #12/31/2024#
+                Dim blnTrading As Boolean = dtDay.DayOfWeek <> DayOfWeek.Saturday AndAlso dtDay.DayOfWeek <> DayOfWeek.Sunday
+                Execute(conn, trans, "INSERT INTO MarketPriceDaily(PriceDate, TradingDay, MarketPrice) VALUES(?, ?, ?)", dtDay, blnTrading, If(blnTrading, 2 + dtDay.Month / 100, 0))
+                dtDay = dtDay.AddDays(1)
+            End While
+            intSubID = Execute(conn, trans, "INSERT INTO SubCategory(Name, Description, MainCategoryID, NewCategory) VALUES(?, ?, 4, 1)", "ESOS", "ESOS")
+            trans.Commit()
+        End Using
+
+        ' What frmSplashLogin leaves behind for the admin: the group's rights and no data lock; the
+        ' licence check leaves a trial copy.
+        dtLoginAction.Rows.Clear()
+        dtLoginAction.Columns.Clear()
+        dtLoginAction.Merge(dtblMain("SELECT formCode, SaveAction, UpdateAction, DeleteAction, ViewAction, UserSetup.UserID " &
+                                     "FROM SecuritiesTrans INNER JOIN UserSetup ON SecuritiesTrans.GroupID = UserSetup.GroupID " &
+                                     "WHERE SecuritiesTrans.GroupID = 1 AND UserSetup.UserID = 'admin'"))
+        blnDataLock = False
+        blnTrialVersion = True
+
+        ' The option as its issue screen saves it: one exercise-price and ratio period over its life.
+        Dim htbl As New Hashtable From {{"dtpFrom1", New TextBox With {.Text = "01 Mar 2023"}}, {"dtpTo1", New TextBox With {.Text = "31 Dec 2026"}},
+                                        {"txtPrice1", New TextBox With {.Text = "1.5"}}, {"txtNoPS1", New TextBox With {.Text = "1"}}, {"txtNoOS1", New TextBox With {.Text = "1"}}}
+        Assert.True(New clsIssueOptionWarrant().optionWarrantSaveRecord("01 Mar 2023", intSubID, 15, "10000", "31 Dec 2026", 1, htbl, 4))
+        Exercise(#5/15/2023#, 3000)
+        Exercise(#5/15/2024#, 2000)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each frm As Form In lstForms
+            frm.Dispose()
+        Next
+        blnTrialVersion = False
+        Directory.Delete(strFolder, True)
+    End Sub
+
+    ''' <summary>Runs an insert with its values and gives back the new row's ID.</summary>
+    Private Shared Function Execute(ByVal conn As OleDbConnection, ByVal trans As OleDbTransaction, ByVal strSQL As String, ByVal ParamArray values() As Object) As Integer
+        Dim cmd As New OleDbCommand(strSQL, conn) With {.Transaction = trans}
+        For Each value As Object In values
+            cmd.Parameters.AddWithValue("?", value)
+        Next
+        cmd.ExecuteNonQuery()
+        cmd.CommandText = "SELECT @@IDENTITY"
+        cmd.Parameters.Clear()
+        Return CInt(cmd.ExecuteScalar())
+    End Function
+
+    ''' <summary>An exercise of option 1 at its 1 : 1 ratio and price 1.50, the rows the exercise screen writes.</summary>
+    Private Shared Sub Exercise(ByVal dtDate As Date, ByVal intNo As Integer)
+        Using conn As New OleDbConnection(New constr().ConnectDB())
+            conn.Open()
+            Dim trans As OleDbTransaction = conn.BeginTransaction()
+            Dim intTransID As Integer = Execute(conn, trans, "INSERT INTO OptionTrans(OptionID, TransDate, NoOfCovOption, NoOfOrdShares, ActualConvRatioFrom, ActualConvRatioTo, OptionsRatioId, AntiDilution, MethodOfComputation, TypeOfShareID) " &
+                                                "VALUES(1, ?, ?, ?, 1, 1, 1, 0, 0, 13)", dtDate, intNo, intNo)
+            Execute(conn, trans, "INSERT INTO OptionTransHistoryExcercisePrice(OptionID, OptionTransID, Price) VALUES(1, ?, 1.5)", intTransID)
+            trans.Commit()
+        End Using
+    End Sub
+
+    ''' <summary>The screen as the menu opens it: mdlMenu.ShowForm by class name, a child of frmMDI.</summary>
+    Private Function Opened(Of T As Form)() As T
+        Dim frmMain As frmMDI = FinEPS.My.MyProject.Forms.frmMDI
+        If Not frmMain.Visible Then frmMain.Show()
+        Assert.Equal(GetType(T).Name, ShowForm(GetType(T).Name, frmMain)(0))
+        lstForms.Add(frmMain.MdiChildren.OfType(Of T).Single())
+        Return CType(lstForms.Last(), T)
+    End Function
+
+    ''' <summary>Picks a financial year as the user does: the item chosen, then SelectionChangeCommitted.</summary>
+    Private Shared Sub PickYear(ByVal cbo As ComboBox, ByVal strYear As String)
+        cbo.SelectedIndex = cbo.FindStringExact(strYear)
+        GetType(ComboBox).GetMethod("OnSelectionChangeCommitted", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(cbo, {EventArgs.Empty})
+    End Sub
+
+    ''' <summary>Runs the action and returns the text of each message box it opened (Mono's MessageBoxForm), closing each one.</summary>
+    Private Shared Function Messages(ByVal act As Action) As List(Of String)
+        Dim lstText As New List(Of String)
+        Using tmr As New Timer With {.Interval = 50}
+            AddHandler tmr.Tick, Sub()
+                                     For Each frm As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                         If frm.GetType().Name = "MessageBoxForm" Then
+                                             lstText.Add(CStr(frm.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(frm)))
+                                             frm.Close()
+                                         End If
+                                     Next
+                                 End Sub
+            tmr.Start()
+            act()
+        End Using
+        Return lstText
+    End Function
+
+    ''' <summary>Display Report on FY2024, and the data source the viewer got, with its report definition beside the program.</summary>
+    Private Function Displayed(ByVal frm As Form, ByVal rptVw As Microsoft.Reporting.WinForms.ReportViewer, ByVal btnDisplay As Button, ByVal cboYear As ComboBox, ByVal strSource As String) As DataTable
+        PickYear(cboYear, "FY2024")
+        Assert.Empty(Messages(Sub() btnDisplay.PerformClick()))
+        Assert.True(frm.Enabled)
+        Assert.True(rptVw.Enabled)
+        ' A trial copy views the report but cannot print or export it.
+        Assert.False(rptVw.ShowPrintButton)
+        Dim rds As Microsoft.Reporting.WinForms.ReportDataSource = rptVw.LocalReport.DataSources.Single()
+        Assert.Equal(strSource, rds.Name)
+        ' The path starts at the test host's folder; the definitions that ship beside FinEPS.exe are
+        ' copied beside the tests.
+        Dim strReport As String = rptVw.LocalReport.ReportPath.Substring(Application.StartupPath.Length).Replace("\", Path.DirectorySeparatorChar)
+        Assert.Contains("Name=""" & strSource & """", File.ReadAllText(AppDomain.CurrentDomain.BaseDirectory.TrimEnd(Path.DirectorySeparatorChar) & strReport))
+        Return CType(rds.Value, DataTable)
+    End Function
+
+    Private Shared Function Row(ByVal dtbl As DataTable, ByVal strDesc As String) As Object()
+        Return dtbl.Rows.Cast(Of DataRow).Single(Function(dr) CStr(dr("colReportDesc")) = strDesc).ItemArray
+    End Function
+
+    <Fact>
+    Public Sub YearlyExerciseReportListsTheExerciseOfEachYear()
+        Dim frm As frmRptExercise = Opened(Of frmRptExercise)()
+        Assert.Equal("Details of Option/Warrant Exercise", frm.Text)
+        Dim dtbl As DataTable = Displayed(frm, frm.rptVw, frm.btnDisplayReport, frm.CbYear, "ds_dtblExerciseReport")
+
+        Assert.Equal("FinEPS Details of Option Exercised Report", frm.rptVw.LocalReport.Parameters("ReportName"))
+        Dim lstTitles = dtbl.Rows.Cast(Of DataRow).Where(Function(dr) CStr(dr("colExtra8")) = "Title" AndAlso CStr(dr("colCYrBas")) = "").Select(Function(dr) CStr(dr("colReportDesc"))).ToList()
+        Assert.Equal({"Details of option exercised for the period ended 31 Dec 2024", "Details of option exercised for the period ended 31 Dec 2023"}, lstTitles)
+        ' Each year: its two title rows, then each month with its total line.
+        Assert.Equal(2 * (2 + 12 * 2), dtbl.Rows.Count)
+        Dim objMay() As Object = Row(dtbl, "01 May 2024 - 31 May 2024")
+        Assert.Equal({"2.0500 - 2.0500", "ESOS issued on 01 Mar 2023", "Auto", "1.50", "1 : 1.000000", "2,000", "2,000"}, objMay.Skip(1).Take(7).Select(Function(o) CStr(o)))
+        ' The total line under each period counts that year's exercises only.
+        Dim lstRows = dtbl.Rows.Cast(Of DataRow).ToList()
+        For Each strPeriod As String In {"01 May 2024 - 31 May 2024", "01 May 2023 - 31 May 2023"}
+            Dim intRow As Integer = lstRows.FindIndex(Function(dr) CStr(dr("colReportDesc")) = strPeriod)
+            Assert.Equal({lstRows(intRow)("colExtra2"), "Total"}, {lstRows(intRow + 1)("colExtra2"), lstRows(intRow + 1)("colExtra8")})
+        Next
+        Assert.Equal("3,000", CStr(Row(dtbl, "01 May 2023 - 31 May 2023")(7)))
+        Assert.Equal(" - ", CStr(Row(dtbl, "01 Jun 2024 - 30 Jun 2024")(2)))
+    End Sub
+
+    <Fact>
+    Public Sub MovementReportShowsOpeningExercisedAndClosingBalances()
+        Dim frm As frmRptMovement = Opened(Of frmRptMovement)()
+        Dim dtbl As DataTable = Displayed(frm, frm.rptVw, frm.btnDisplayReport, frm.CbYear, "ds_dtblMovementReport")
+
+        Dim lstLines = dtbl.Rows.Cast(Of DataRow).Where(Function(dr) CStr(dr("colReportDesc")) = "ESOS").ToList()
+        Assert.Equal(2, lstLines.Count)
+        ' FY2024: 7,000 brought forward, 2,000 exercised, 5,000 carried; FY2023: 10,000 granted, 3,000 exercised.
+        Assert.Equal({"7,000", "0", "(2,000)", "0", "5,000"}, {"colExtra2", "colExtra3", "colExtra4", "colExtra5", "colExtra6"}.Select(Function(c) CStr(lstLines(0)(c))))
+        Assert.Equal({"0", "10,000", "(3,000)", "0", "7,000"}, {"colExtra2", "colExtra3", "colExtra4", "colExtra5", "colExtra6"}.Select(Function(c) CStr(lstLines(1)(c))))
+        Assert.Equal({"01 Mar 2023", "31 Dec 2026", "1.5000"}, {"colCYrBas", "colCYrDil", "colPYrBas"}.Select(Function(c) CStr(lstLines(0)(c))))
+        Assert.Equal("As at 01 Jan 2024", CStr(dtbl.Rows(1)("colExtra2")))
+    End Sub
+
+    <Fact>
+    Public Sub PeriodWithoutItsMarketPricesIsRefused()
+        Using conn As New OleDbConnection(New constr().ConnectDB())
+            conn.Open()
+            Call New OleDbCommand("DELETE FROM MarketPriceDaily WHERE PriceDate >= #01 Dec 2024#", conn).ExecuteNonQuery()
+        End Using
+        For Each frm As Form In {CType(Opened(Of frmRptExercise)(), Form), Opened(Of frmRptMovement)()}
+            Dim btnDisplay As Button = CType(frm.Controls("btnDisplayReport"), Button)
+            PickYear(CType(frm.Controls("gbCriteria").Controls("CbYear"), ComboBox), "FY2024")
+            Assert.Equal({clsErrorMsg.strClsErrorMsgRNoDaily("FY2024")}, Messages(Sub() btnDisplay.PerformClick()))
+            Assert.True(frm.Enabled)
+            Assert.False(CType(frm.Controls("rptVw"), Control).Enabled)
+        Next
+    End Sub
+End Class
