@@ -56,11 +56,16 @@ Public Class OptionReportTests
 
         ' What frmSplashLogin leaves behind for the admin: the group's rights and no data lock; the
         ' licence check leaves a trial copy.
-        dtLoginAction.Rows.Clear()
-        dtLoginAction.Columns.Clear()
-        dtLoginAction.Merge(dtblMain("SELECT formCode, SaveAction, UpdateAction, DeleteAction, ViewAction, UserSetup.UserID " &
-                                     "FROM SecuritiesTrans INNER JOIN UserSetup ON SecuritiesTrans.GroupID = UserSetup.GroupID " &
-                                     "WHERE SecuritiesTrans.GroupID = 1 AND UserSetup.UserID = 'admin'"))
+        Using conn As New OleDbConnection(New constr().ConnectDB())
+            Dim cmd As New OleDbCommand("SELECT formCode, SaveAction, UpdateAction, DeleteAction, ViewAction, UserSetup.UserID " &
+                                        "FROM SecuritiesTrans INNER JOIN UserSetup ON SecuritiesTrans.GroupID = UserSetup.GroupID " &
+                                        "WHERE SecuritiesTrans.GroupID= 1 and UserSetup.UserID = ?", conn)
+            cmd.Parameters.AddWithValue("@UserID", "admin")
+            conn.Open()
+            dtLoginAction.Rows.Clear()
+            dtLoginAction.Columns.Clear()
+            Call New OleDbDataAdapter(cmd).Fill(dtLoginAction)
+        End Using
         blnDataLock = False
         blnTrialVersion = True
 
@@ -199,7 +204,9 @@ Public Class OptionReportTests
     Public Sub PeriodWithoutItsMarketPricesIsRefused()
         Using conn As New OleDbConnection(New constr().ConnectDB())
             conn.Open()
-            Call New OleDbCommand("DELETE FROM MarketPriceDaily WHERE PriceDate >= #01 Dec 2024#", conn).ExecuteNonQuery()
+            Dim cmd As New OleDbCommand("DELETE FROM MarketPriceDaily WHERE PriceDate >= ?", conn)
+            cmd.Parameters.AddWithValue("?", #12/1/2024#)
+            cmd.ExecuteNonQuery()
         End Using
         For Each frm As Form In {CType(Opened(Of frmRptExercise)(), Form), Opened(Of frmRptMovement)()}
             Dim btnDisplay As Button = CType(frm.Controls("btnDisplayReport"), Button)
