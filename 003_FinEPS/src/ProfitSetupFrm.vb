@@ -73,7 +73,7 @@ Public Class ProfitSetupFrm
         Next
     End Sub
 
-    Private Sub cboYear_SelectionChangeCommitted(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboYear.SelectionChangeCommitted
+    Private Sub cboYear_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboYear.SelectedIndexChanged
         Call FillPeriods()
     End Sub
 

@@ -113,7 +113,7 @@ Public Class frmDividend
         Next
     End Sub
 
-    Private Sub cboYear_SelectionChangeCommitted(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboYear.SelectionChangeCommitted, cboSub.SelectionChangeCommitted
+    Private Sub cboYearOrSub_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboYear.SelectedIndexChanged, cboSub.SelectedIndexChanged
         Call FillSchedule()
     End Sub
 
