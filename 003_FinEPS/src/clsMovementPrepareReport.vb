@@ -321,7 +321,7 @@ Public Class clsMovementPrepareReport
         ' transactions contributes 0 rather than Null.
         strSQL = "SELECT IIf(SUM(OptionTrans.NoOfCovOption) > 0, SUM(OptionTrans.NoOfCovOption), 0) AS SumData FROM OptionTrans " & _
            "WHERE OptionID = " & intID & " AND TransDate <= #" & strPreviousDate & "# " & _
-           "UNION SELECT IIf(SUM(OptionRedemption.NoOfOption) > 0, SUM(OptionRedemption.NoOfOption), 0) AS SumData " & _
+           "UNION ALL SELECT IIf(SUM(OptionRedemption.NoOfOption) > 0, SUM(OptionRedemption.NoOfOption), 0) AS SumData " & _
            "FROM OptionRedemption WHERE OptionID = " & intID & " AND TransDate <= #" & _
            strPreviousDate & "#"
         dtblBFTrans = clsLibrary.dtblMain(strSQL)
