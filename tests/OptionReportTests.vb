@@ -188,14 +188,19 @@ Public Class OptionReportTests
 
     <Fact>
     Public Sub MovementReportShowsOpeningExercisedAndClosingBalances()
+        ' As many lapse in August 2023 as were exercised in May 2023.
+        Using conn As New OleDbConnection(New constr().ConnectDB())
+            conn.Open()
+            Execute(conn, Nothing, "INSERT INTO OptionRedemption(OptionID, TransDate, NoOfOption, TypeOfShareID) VALUES(1, ?, 3000, 20)", #8/15/2023#)
+        End Using
         Dim frm As frmRptMovement = Opened(Of frmRptMovement)()
         Dim dtbl As DataTable = Displayed(frm, frm.rptVw, frm.btnDisplayReport, frm.CbYear, "ds_dtblMovementReport")
 
         Dim lstLines = dtbl.Rows.Cast(Of DataRow).Where(Function(dr) CStr(dr("colReportDesc")) = "ESOS").ToList()
         Assert.Equal(2, lstLines.Count)
-        ' FY2024: 7,000 brought forward, 2,000 exercised, 5,000 carried; FY2023: 10,000 granted, 3,000 exercised.
-        Assert.Equal({"7,000", "0", "(2,000)", "0", "5,000"}, {"colExtra2", "colExtra3", "colExtra4", "colExtra5", "colExtra6"}.Select(Function(c) CStr(lstLines(0)(c))))
-        Assert.Equal({"0", "10,000", "(3,000)", "0", "7,000"}, {"colExtra2", "colExtra3", "colExtra4", "colExtra5", "colExtra6"}.Select(Function(c) CStr(lstLines(1)(c))))
+        ' FY2024: 4,000 brought forward, 2,000 exercised, 2,000 carried; FY2023: 10,000 granted, 3,000 exercised, 3,000 lapsed.
+        Assert.Equal({"4,000", "0", "(2,000)", "0", "2,000"}, {"colExtra2", "colExtra3", "colExtra4", "colExtra5", "colExtra6"}.Select(Function(c) CStr(lstLines(0)(c))))
+        Assert.Equal({"0", "10,000", "(3,000)", "(3,000)", "4,000"}, {"colExtra2", "colExtra3", "colExtra4", "colExtra5", "colExtra6"}.Select(Function(c) CStr(lstLines(1)(c))))
         Assert.Equal({"01 Mar 2023", "31 Dec 2026", "1.5000"}, {"colCYrBas", "colCYrDil", "colPYrBas"}.Select(Function(c) CStr(lstLines(0)(c))))
         Assert.Equal("As at 01 Jan 2024", CStr(dtbl.Rows(1)("colExtra2")))
     End Sub
