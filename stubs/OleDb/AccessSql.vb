@@ -286,11 +286,17 @@ Namespace Global.System.Data.OleDb
                     Dim a As Integer = NextToken(seq, i)
                     Dim k As Integer = If(a < seq.Count, seq.FindIndex(a, Function(n) n.IsWord("AND")), -1)
                     Dim b As Integer = If(k < 0, seq.Count, NextToken(seq, k))
-                    If b < seq.Count AndAlso Not seq.GetRange(a, b - a + 1).Any(Function(n) n.Text = "?") Then
+                    ' the upper bound ends after its qualified name (Table.Column)
+                    Dim e As Integer = b
+                    While e + 2 < seq.Count AndAlso seq(e + 1).Text = "."
+                        e += 2
+                    End While
+                    If b < seq.Count AndAlso Not seq.GetRange(a, e - a + 1).Any(Function(n) n.Text = "?") Then
                         Dim lstLow As List(Of Node) = seq.GetRange(a, PrevToken(seq, k) - a + 1)
-                        Dim lstBounds As New List(Of Node) From {New Node("min"), New Node(lstLow.Concat({New Node(", "), seq(b)}).ToList()), New Node(" AND "),
-                                                                 New Node("max"), New Node(lstLow.Select(Function(n) n.Clone()).Concat({New Node(", "), seq(b).Clone()}).ToList())}
-                        seq.RemoveRange(a, b - a + 1)
+                        Dim lstHigh As List(Of Node) = seq.GetRange(b, e - b + 1)
+                        Dim lstBounds As New List(Of Node) From {New Node("min"), New Node(lstLow.Concat({New Node(", ")}).Concat(lstHigh).ToList()), New Node(" AND "),
+                                                                 New Node("max"), New Node(lstLow.Concat({New Node(", ")}).Concat(lstHigh).Select(Function(n) n.Clone()).ToList())}
+                        seq.RemoveRange(a, e - a + 1)
                         seq.InsertRange(a, lstBounds)
                     End If
                 End If
