@@ -1,0 +1,160 @@
+Imports System.IO
+Imports System.Data.OleDb
+Imports FinEPS
+Imports SolleZo
+Imports Microsoft.Reporting.WinForms
+
+''' <summary>
+''' The report screens (issue 8): RptParam and frmOtherListingRpt opened from the menu, their Display
+''' and what the viewer is given, on a company database copied from the template eps2.mdb into a temp
+''' folder with the financial year 2024, 1,000,000 ordinary shares at full market price and a profit
+''' of 1,000 a month, logged in as the template's admin on a trial copy.
+''' </summary>
+<Collection("FinEPS company")>
+Public Class ReportTests
+    Implements IDisposable
+
+    Private ReadOnly strFolder As String = Path.Combine(Path.GetTempPath(), "Report-" & Guid.NewGuid().ToString("N"))
+    Private ReadOnly lstForms As New List(Of Form)
+
+    Public Sub New()
+        Dim strBin As String = AppDomain.CurrentDomain.BaseDirectory.TrimEnd(Path.DirectorySeparatorChar)
+        Dim strTemplate As String = Path.Combine(strBin, "..", "..", "..", "..", "003_FinEPS", "src", "bin", Path.GetFileName(Path.GetDirectoryName(strBin)), "net48", "eps2.mdb")
+        Directory.CreateDirectory(strFolder)
+        strApplicationPath = Path.Combine(strFolder, "TST.mdb")
+        File.Copy(strTemplate, strApplicationPath)
+
+        Dim lstSQL As New List(Of String) From {
+            "INSERT INTO PeriodYear(FiscalYear, Description, StartDate, EndDate, NoOfDays, ReportDate, TaxRate) VALUES('FY2024', 'FY2024', #01 Jan 2024#, #31 Dec 2024#, 366, #30 Apr 2025#, 24)",
+            "INSERT INTO OrdShare(IssueDate, NoOfShares, IssuePrice, SubCategoryID, TypeOfShareID, PaymentMethod) VALUES(#01 Jan 2024#, 1000000, 1, 1, 1, 1)",
+            "INSERT INTO PaymentMethod(ShareID, PaymentDate, PaymentAmount) VALUES(1, #01 Jan 2024#, 1000000)"}
+        For intMonth As Integer = 1 To 12
+            Dim dtStart As New Date(2024, intMonth, 1)
+            If intMonth Mod 3 = 1 Then
+                lstSQL.Add(String.Format("INSERT INTO PeriodQuarter(Description, YearID, StartDate, EndDate, NoOfDays, ReportDate) VALUES('Quarter {0}', 1, #{1:dd MMM yyyy}#, #{2:dd MMM yyyy}#, {3}, #{4:dd MMM yyyy}#)",
+                                         (intMonth + 2) \ 3, dtStart, dtStart.AddMonths(3).AddDays(-1), (dtStart.AddMonths(3) - dtStart).Days, dtStart.AddMonths(5).AddDays(-1)))
+            End If
+            lstSQL.Add(String.Format("INSERT INTO PeriodMonth(Description, YearID, QuarterId, StartDate, EndDate, NoOfDays) VALUES('{0}', 1, {1}, #{2:dd MMM yyyy}#, #{3:dd MMM yyyy}#, {4})",
+                                     MonthName(intMonth), (intMonth + 2) \ 3, dtStart, dtStart.AddMonths(1).AddDays(-1), Date.DaysInMonth(2024, intMonth)))
+            lstSQL.Add("INSERT INTO OperationProfitOrLoss(YearId, QuarterId, MonthId, ProfitCon, ProfitDcon, Total) VALUES(1, 0, " & intMonth & ", 1000, 0, 1000)")
+        Next
+        Execute(lstSQL.ToArray())
+
+        ' What frmSplashLogin leaves behind for the admin: the group's rights; the licence check leaves a trial copy.
+        Dim dtblRights As DataTable = dtblMain("SELECT formCode, SaveAction, UpdateAction, DeleteAction, ViewAction, UserSetup.UserID " &
+                                               "FROM SecuritiesTrans INNER JOIN UserSetup ON SecuritiesTrans.GroupID = UserSetup.GroupID " &
+                                               "WHERE SecuritiesTrans.GroupID = ? AND UserSetup.UserID = ?", 1, "admin")
+        dtLoginAction.Rows.Clear()
+        dtLoginAction.Columns.Clear()
+        dtLoginAction.Merge(dtblRights)
+        blnDataLock = False
+        blnTrialVersion = True
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each frm As Form In lstForms
+            frm.Dispose()
+        Next
+        blnTrialVersion = False
+        Directory.Delete(strFolder, True)
+    End Sub
+
+    Private Shared Sub Execute(ByVal ParamArray strSQL() As String)
+        Using conn As New OleDbConnection(New constr().ConnectDB())
+            conn.Open()
+            For Each strOne As String In strSQL
+                Call New OleDbCommand(strOne, conn).ExecuteNonQuery()
+            Next
+        End Using
+    End Sub
+
+    ''' <summary>The screen as the menu opens it: mdlMenu.ShowForm by class name, a child of frmMDI.</summary>
+    Private Function Opened(Of T As Form)() As T
+        Dim frmMain As frmMDI = FinEPS.My.MyProject.Forms.frmMDI
+        If Not frmMain.Visible Then frmMain.Show()
+        Assert.Equal(GetType(T).Name, ShowForm(GetType(T).Name, frmMain)(0))
+        lstForms.Add(frmMain.MdiChildren.OfType(Of T).Single())
+        Return CType(lstForms.Last(), T)
+    End Function
+
+    ''' <summary>Runs the action and returns the text of each message box it opened (Mono's MessageBoxForm), closing each one.</summary>
+    Private Shared Function Messages(ByVal act As Action) As List(Of String)
+        Dim lstText As New List(Of String)
+        Using tmr As New Timer With {.Interval = 50}
+            AddHandler tmr.Tick, Sub()
+                                     For Each frm As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                         If frm.GetType().Name = "MessageBoxForm" Then
+                                             lstText.Add(CStr(frm.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(frm)))
+                                             frm.Close()
+                                         End If
+                                     Next
+                                 End Sub
+            tmr.Start()
+            act()
+        End Using
+        Return lstText
+    End Function
+
+    ''' <summary>The one data source the viewer shows, after checking that its report definition beside the program declares it.</summary>
+    Private Shared Function Shown(ByVal rptVw As ReportViewer, ByVal strReportName As String) As ReportDataSource
+        Assert.True(rptVw.Enabled)
+        Assert.Equal(strReportName, rptVw.LocalReport.Parameters("ReportName"))
+        Dim rds As ReportDataSource = rptVw.LocalReport.DataSources.Single()
+        ' The path starts at the test host's folder; the definitions beside FinEPS.exe are copied beside the tests.
+        Dim strReport As String = BinFolder() & rptVw.LocalReport.ReportPath.Substring(Application.StartupPath.Length).Replace("\", Path.DirectorySeparatorChar)
+        Assert.Contains("<DataSet Name=""" & rds.Name & """>", File.ReadAllText(strReport))
+        Return rds
+    End Function
+
+    Private Shared Function BinFolder() As String
+        Return AppDomain.CurrentDomain.BaseDirectory.TrimEnd(Path.DirectorySeparatorChar)
+    End Function
+
+    <Fact>
+    Public Sub OtherListingReportOfEachModeReachesTheViewer()
+        Execute("INSERT INTO Options(SubCategoryID, IssueDate, NoOfOption, ExpiryDate, TypeOfShareID) VALUES(1, #01 Mar 2024#, 5000, #31 Dec 2026#, 15)",
+                "INSERT INTO OptionTrans(OptionID, TransDate, NoOfCovOption, NoOfOrdShares, MethodOfComputation, TypeOfShareID) VALUES(1, #15 May 2024#, 2000, 2000, 0, 13)")
+        Dim frm As frmOtherListingRpt = Opened(Of frmOtherListingRpt)()
+        ' Each mode, a report of it and a value its rows show.
+        For Each objCase In {Tuple.Create(frm.rbtnSetup, "Subcategories Of Securities Setup", "Ordinary Share"),
+                             Tuple.Create(frm.rbtnIssuance, "Full Market Price", "1,000,000"),
+                             Tuple.Create(frm.rbtnConversion, "Option to Ordinary Share Conversion", "2,000"),
+                             Tuple.Create(frm.rbtnTransaction, "Net Profit and Loss Data Entry", "1,000.00")}
+            objCase.Item1.Checked = True
+            frm.cboReport.SelectedIndex = frm.cboReport.FindStringExact(objCase.Item2)
+            If frm.cboFiscalYear.Visible Then frm.cboFiscalYear.SelectedIndex = 1
+            Assert.Empty(Messages(Sub() frm.btnDisplayReport.PerformClick()))
+            Dim rds As ReportDataSource = Shown(frm.rptVw, "FinEPS " & objCase.Item2 & " Listing Report")
+            Assert.Equal("ds_dtblOtherListingReport", rds.Name)
+            Assert.Contains(CType(rds.Value, DataTable).Rows.Cast(Of DataRow), Function(dr) dr.ItemArray.Contains(objCase.Item3))
+            ' A trial copy views the report but cannot print or export it.
+            Assert.False(frm.rptVw.ShowPrintButton OrElse frm.rptVw.ShowExportButton)
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub OtherListingDefinitionsDeclareTheDataSourceTheScreenPasses()
+        For Each strReport As String In Directory.GetFiles(Path.Combine(BinFolder(), "rdlc", "FinEPS Other Listing Report"))
+            Assert.Contains("<DataSet Name=""ds_dtblOtherListingReport"">", File.ReadAllText(strReport))
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub EpsReportAndEachOfItsTopicsReachTheViewer()
+        Dim frm As RptParam = Opened(Of RptParam)()
+        Assert.Empty(Messages(Sub() frm.btnDisplayReport.PerformClick()))
+        Dim rds As ReportDataSource = Shown(frm.rptVwMain, "FinEPS EPS Report")
+        Assert.Equal("ds_dtEPS", rds.Name)
+        Assert.Contains(CType(rds.Value, DataTable).Rows.Cast(Of DataRow), Function(dr) CStr(dr("colReportDesc")).StartsWith("Basic earning per share"))
+        Assert.False(frm.rptVwMain.ShowPrintButton OrElse frm.rptVwMain.ShowExportButton)
+        ' Each topic of the tree shows its own table under its own definition.
+        Dim lstPaths As New List(Of String)
+        For Each tn As TreeNode In frm.TVRpt.Nodes
+            frm.TVRpt.SelectedNode = tn
+            Shown(frm.rptVwMain, CStr(frm.rptVwMain.LocalReport.Parameters("ReportName")))
+            lstPaths.Add(frm.rptVwMain.LocalReport.ReportPath)
+        Next
+        Assert.Equal(frm.TVRpt.Nodes.Count, lstPaths.Distinct().Count())
+    End Sub
+
+End Class
