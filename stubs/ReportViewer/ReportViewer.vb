@@ -83,7 +83,7 @@ Namespace Microsoft.Reporting.WinForms
             lblHeader.Text = String.Join(vbCrLf, LocalReport.Parameters.Select(Function(p) p.Key & ": " & p.Value))
             For Each rds As ReportDataSource In LocalReport.DataSources
                 pnlBody.Controls.Add(New Label With {.Text = rds.Name, .AutoSize = True})
-                pnlBody.Controls.Add(New DataGridView With {.DataSource = rds.Value, .ReadOnly = True, .Width = Math.Max(200, Width - 30), .Height = Math.Max(120, Height - 80)})
+                pnlBody.Controls.Add(New DataGridView With {.DataSource = rds.Value, .ReadOnly = True, .AllowUserToAddRows = False, .Width = Math.Max(200, Width - 30), .Height = Math.Max(120, Height - 80)})
             Next
         End Sub
 
