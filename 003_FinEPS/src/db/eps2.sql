@@ -166,6 +166,7 @@ CREATE TABLE MarketPriceDaily (
 
 CREATE TABLE MarketPriceWeekly (
     ID INTEGER PRIMARY KEY AUTOINCREMENT,
+    MarketPrice DOUBLE,
     WeekStart DATETIME
 );
 
