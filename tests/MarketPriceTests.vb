@@ -22,7 +22,8 @@ Public Class MarketPriceTests
         strApplicationPath = Path.Combine(strFolder, "TST.mdb")
         File.Copy(strTemplate, strApplicationPath)
 
-        ' What frmSplashLogin leaves behind for the admin: the group's rights and no data lock.
+        ' What frmSplashLogin leaves behind for the admin: the group's rights and no data lock; the
+        ' licence check leaves a trial copy.
         dtLoginAction.Rows.Clear()
         dtLoginAction.Columns.Clear()
         dtLoginAction.Merge(dtblMain("SELECT formCode, SaveAction, UpdateAction, DeleteAction, ViewAction, UserSetup.UserID " &
@@ -30,12 +31,14 @@ Public Class MarketPriceTests
                                      "WHERE SecuritiesTrans.GroupID = ? AND UserSetup.UserID = ?", 1, "admin"))
         blnDataLock = False
         strDataLockYear = "01 Jan 1888"
+        blnTrialVersion = True
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
         For Each frm As Form In lstForms
             frm.Dispose()
         Next
+        blnTrialVersion = False
         Directory.Delete(strFolder, True)
     End Sub
 
@@ -110,6 +113,7 @@ Public Class MarketPriceTests
         frm.dtpEnd.Value = #3/7/2024#
         Assert.Empty(Messages(Sub() frm.btnDisplayReport.PerformClick()))
         Assert.True(frm.rptVw.Enabled)
+        Assert.False(frm.rptVw.ShowPrintButton Or frm.rptVw.ShowExportButton)
         ' The report path starts at the test host's folder; the definitions that ship beside
         ' FinEPS.exe are copied beside the tests.
         Dim strReport As String = frm.rptVw.LocalReport.ReportPath.Substring(Application.StartupPath.Length)
