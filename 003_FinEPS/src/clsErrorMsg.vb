@@ -30,6 +30,7 @@ Module clsErrorMsg
     Public strClsErrorMsgOverwite As String = "This company already exists. Do you want to overwrite it with the restored file?"
     Public strClsErrorMsgSNotFile As String = "The selected file is not a company back up file."
     Public strClsErrorMsgSRSSuccess As String = "The company file has been restored successfully."
+    Public strClsErrorMsgSDeleteSuccess As String = "The company has been deleted successfully."
     Public strClsErrorMsgSSelectRestore As String = "Please select the file to restore."
     Public strClsErrorMsgSelect As String = "Please select the location to restore the company file."
     Public strClsErrorMsgInvalid As String = "The selected file is not a valid company back up file."
@@ -47,6 +48,9 @@ Module clsErrorMsg
     Public strClsErrorMsgSDeleteAdmin As String = "The System Administrator group cannot be deleted."
     Public strClsErrorMsgSDeleteGroup As String = "This user group still has users. Please remove them before deleting the group."
     Public strClsErrorMsgSNoPermission As String = "The System Administrator group cannot be edited."
+    Public strClsErrorMsgSUserName As String = "Please enter the user name."
+    Public strClsErrorMsgSSameUserID As String = "This user ID already exists. Please enter another user ID."
+    Public strClsErrorMsgSDeleteAdminUser As String = "The admin user cannot be deleted."
 
     'Data lock
     Public strClsErrorMsgDataLockOpen As String = "Please close all other opened screens before locking the data."
