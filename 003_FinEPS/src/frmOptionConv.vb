@@ -1,0 +1,247 @@
+Imports System.Data.OleDb
+
+''' <summary>
+''' Exercise of Option. Options of the issue selected on the Summary tab are exercised into ordinary
+''' shares at the exercise ratio and price in force on the date of exercise. Each exercise is an
+''' OptionTrans row (TypeOfShareID 13) with its price in OptionTransHistoryExcercisePrice, and
+''' Options.AmtConverted and OptionBalance follow it. frmWarrantConv is this screen with the
+''' warrant's types.
+''' </summary>
+Public Class frmOptionConv
+    Dim intMode As Integer = 0
+    Dim ITransaction As IDbTransaction
+    Dim db_conn As New constr
+    Dim strSecurities() As Object
+    ' Options.TypeOfShareID of the issues (15 / 16), OptionTrans.TypeOfShareID of their exercises
+    ' (13 / 14) and the word the helpers take ("Option" / "Warrant").
+    Dim intIssueType, intConvType As Short
+    Dim strType As String
+    ' The issue selected on the Summary tab and the exercise being edited (0 for a new one).
+    Dim intOptionID, intTransID As Integer
+    ' The OptionRatio row, ratio and price in force on the date of exercise.
+    Dim intRatioID As Integer
+    Dim dblRatioFrom, dblRatioTo, dblPrice As Double
+    ' The issue's balance, and the options of the exercise being edited, which return to it.
+    Dim dblBalance, dblOwn As Double
+
+    Public Sub New()
+        Me.New(15, 13, "Option", "OpConvert")
+    End Sub
+
+    Protected Sub New(ByVal intIssue As Short, ByVal intConv As Short, ByVal strWord As String, ByVal strRight As String)
+        intIssueType = intIssue
+        intConvType = intConv
+        strType = strWord
+        strSecurities = EPSLibrary.LoginAction(strRight)
+        InitializeComponent()
+    End Sub
+
+    Private Sub frmOptionConv_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        RefreshDataGrid()
+    End Sub
+
+    Private Sub RefreshDataGrid()
+        Dim dgvTable As DataTable = EPSLibrary.optionWarrantRefreshDG("Conversion", intIssueType)
+        dgvOption.DataSource = dgvTable
+        ' The first issue is selected until another row is clicked.
+        If dgvTable.Rows.Count > 0 Then intOptionID = dgvTable.Rows(0).Item("ID") Else intOptionID = 0
+        btnaddnew.Enabled = (strSecurities(0) = True AndAlso intOptionID <> 0)
+        refreshDataGridConv()
+    End Sub
+
+    Private Sub refreshDataGridConv()
+        Dim dgvTable As DataTable = clsLibrary.optionWarrantConversionDataTable(intOptionID, intIssueType)
+        dgvConv.DataSource = dgvTable
+        btnDelete.Enabled = (strSecurities(2) = True AndAlso dgvTable.Rows.Count > 0)
+    End Sub
+
+    Private Sub dgvOption_DataBindingComplete(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewBindingCompleteEventArgs) Handles dgvOption.DataBindingComplete
+        If intIssueType = 15 Then clsLibrary.OptionDataGridDataBindingComplete(dgvOption) Else clsLibrary.WarrantDataGridDataBindingComplete(dgvOption)
+    End Sub
+
+    Private Sub dgvConv_DataBindingComplete(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewBindingCompleteEventArgs) Handles dgvConv.DataBindingComplete
+        clsLibrary.OptionWarrantConvertDataGridBindingComplete(dgvConv, strType)
+    End Sub
+
+    Private Sub dgvOption_CellClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvOption.CellClick
+        If e.RowIndex = -1 Then Exit Sub
+        intOptionID = dgvOption.Rows(e.RowIndex).Cells("ID").Value
+        refreshDataGridConv()
+    End Sub
+
+    Private Sub btnaddnew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnaddnew.Click
+        intMode = 0
+        intTransID = 0
+        LoadDetail(0)
+        txtNoOption.Text = ""
+        btnSave.Enabled = (strSecurities(0) = True)
+        tcbConv.SelectTab("tcbDetail")
+    End Sub
+
+    Private Sub dgvConv_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvConv.CellDoubleClick
+        If e.RowIndex = -1 Then Exit Sub
+        intMode = 1
+        With dgvConv.Rows(e.RowIndex)
+            intTransID = .Cells("ID").Value
+            LoadDetail(.Cells("NoOfCovOption").Value)
+            dtpDate.Value = .Cells("TransDate").Value
+            txtNoOption.Text = CDbl(.Cells("NoOfCovOption").Value).ToString("N0")
+        End With
+        btnSave.Enabled = (strSecurities(1) = True)
+        tcbConv.SelectTab("tcbDetail")
+    End Sub
+
+    ''' <summary>
+    ''' Shows the selected issue. The date of exercise can only be picked within its exercise
+    ''' periods, which run on from one another up to the expiry date.
+    ''' </summary>
+    Private Sub LoadDetail(ByVal dblEdited As Double)
+        Dim dtblRatio As DataTable = EPSLibrary.getConvRatioForConversion(LCase(strType) & "ratio", intOptionID, clsLibrary.formatDate(dtpDate.Value))
+        txtSub.Text = CType(dgvOption.DataSource, DataTable).Select("ID = " & intOptionID)(0).Item("Name")
+        With EPSLibrary.optionWarrantSelectDetail(intOptionID).Rows(0)
+            txtIssueDate.Text = clsLibrary.formatDate(.Item("IssueDate"))
+            dblBalance = .Item("OptionBalance")
+        End With
+        dblOwn = dblEdited
+        txtBalance.Text = dblBalance.ToString("N0")
+        dtpDate.MinDate = DateTimePicker.MinimumDateTime
+        dtpDate.MaxDate = DateTimePicker.MaximumDateTime
+        dtpDate.MinDate = dtblRatio.Compute("Min(ConvStartDate)", "")
+        dtpDate.MaxDate = dtblRatio.Compute("Max(ConvEndDate)", "")
+        dtpDate_ValueChanged(Nothing, Nothing)
+    End Sub
+
+    ''' <summary>
+    ''' The exercise ratio and price in force on the date, as revised by the later bonus issues,
+    ''' share splits and rights issues before it.
+    ''' </summary>
+    Private Sub dtpDate_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles dtpDate.ValueChanged
+        If intOptionID = 0 Then Exit Sub
+        For Each drow As DataRow In EPSLibrary.getConvRatioForConversion(LCase(strType) & "ratio", intOptionID, clsLibrary.formatDate(dtpDate.Value)).Rows
+            If dtpDate.Value.Date >= drow("ConvStartDate") AndAlso dtpDate.Value.Date <= drow("ConvEndDate") Then
+                intRatioID = drow("ID")
+                dblRatioFrom = drow("ConvertFrom")
+                dblRatioTo = drow("ConvertTo")
+            End If
+        Next
+        For Each drow As DataRow In EPSLibrary.GetBSRViewDataTable(LCase(strType) & "price", intOptionID).Rows
+            If dtpDate.Value.Date >= drow("DateFrom") AndAlso dtpDate.Value.Date <= drow("DateTo") Then dblPrice = drow("ConvertPrice")
+        Next
+        txtRatio.Text = dblRatioFrom & " : " & dblRatioTo
+        txtPrice.Text = dblPrice.ToString("N2")
+        txtNoOption_TextChanged(Nothing, Nothing)
+    End Sub
+
+    Private Sub txtNoOption_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtNoOption.TextChanged
+        ' x options give y ordinary shares; a fraction of a share is not issued.
+        If IsNumeric(txtNoOption.Text) AndAlso dblRatioFrom > 0 Then
+            txtNoOS.Text = Int(CDbl(txtNoOption.Text) * dblRatioTo / dblRatioFrom).ToString("N0")
+        Else
+            txtNoOS.Text = ""
+        End If
+    End Sub
+
+    Private Function btnSaveValidation() As Boolean
+        Dim strMsg As String = ""
+        If EPSLibrary.blnDataLock AndAlso dtpDate.Value.Date < CDate(EPSLibrary.strDataLockYear) Then
+            strMsg = clsErrorMsg.strClsErrorMsgDataLockTransaction(IIf(intMode = 0, "save", "edit"), "exercise date")
+        ElseIf Not IsNumeric(txtNoOption.Text) Then
+            strMsg = clsErrorMsg.strClsErrMsgComNoSecurities(LCase(strType) & "s")
+        ElseIf CDbl(txtNoOption.Text) = 0 Then
+            strMsg = clsErrorMsg.strClsErrMsgComSecuritiesZero(LCase(strType) & "s")
+        ElseIf CDbl(txtNoOption.Text) > dblBalance + dblOwn Then
+            strMsg = clsErrorMsg.strClsErrorMsgInssuficient(clsLibrary.formatDate(dtpDate.Value), (dblBalance + dblOwn).ToString("N0"))
+        End If
+        If strMsg = "" Then Return True
+        MsgBox(strMsg, MsgBoxStyle.Exclamation, EPSLibrary.strErrorMsgTitle)
+        Return False
+    End Function
+
+    Private Sub SetParameters(ByVal dbCmd As OleDbCommand, ByVal strSQL As String, ByVal ParamArray objValues() As Object)
+        dbCmd.CommandText = strSQL
+        dbCmd.Parameters.Clear()
+        For Each objValue As Object In objValues
+            dbCmd.Parameters.AddWithValue("?", objValue)
+        Next
+    End Sub
+
+    Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
+        If MsgBox(IIf(intMode = 0, clsYesNo.strClsYesNoConversion, clsYesNo.strClsYesNoChanges), MsgBoxStyle.YesNo + MsgBoxStyle.Question, EPSLibrary.strErrorMsgTitle) <> MsgBoxResult.Yes Then Exit Sub
+        If btnSaveValidation() = False Then Exit Sub
+        Dim dblNo As Double = CDbl(txtNoOption.Text)
+        Dim dblNoOS As Double = CDbl(txtNoOS.Text)
+
+        Dim dbCon As New OleDbConnection(db_conn.ConnectDB())
+        Dim dbCmd As New OleDbCommand("", dbCon)
+        dbCon.Open()
+        ITransaction = dbCon.BeginTransaction
+        dbCmd.Transaction = ITransaction
+        Try
+            If intMode = 0 Then
+                SetParameters(dbCmd, "INSERT INTO OptionTrans(OptionID, TransDate, NoOfCovOption, NoOfOrdShares, ActualConvRatioFrom, ActualConvRatioTo, OptionsRatioId, AntiDilution, MethodOfComputation, TypeOfShareID) VALUES(?, ?, ?, ?, ?, ?, ?, 0, 0, ?)", _
+                              intOptionID, dtpDate.Value.Date, dblNo, dblNoOS, dblRatioFrom, dblRatioTo, intRatioID, intConvType)
+                dbCmd.ExecuteNonQuery()
+                SetParameters(dbCmd, "SELECT @@IDENTITY")
+                intTransID = dbCmd.ExecuteScalar()
+                SetParameters(dbCmd, "INSERT INTO OptionTransHistoryExcercisePrice(OptionID, OptionTransID, Price) VALUES(?, ?, ?)", intOptionID, intTransID, dblPrice)
+            Else
+                SetParameters(dbCmd, "UPDATE OptionTrans SET TransDate = ?, NoOfCovOption = ?, NoOfOrdShares = ?, ActualConvRatioFrom = ?, ActualConvRatioTo = ?, OptionsRatioId = ? WHERE ID = ?", _
+                              dtpDate.Value.Date, dblNo, dblNoOS, dblRatioFrom, dblRatioTo, intRatioID, intTransID)
+                dbCmd.ExecuteNonQuery()
+                SetParameters(dbCmd, "UPDATE OptionTransHistoryExcercisePrice SET Price = ? WHERE OptionTransID = ?", dblPrice, intTransID)
+            End If
+            dbCmd.ExecuteNonQuery()
+            SetParameters(dbCmd, "UPDATE Options SET AmtConverted = IIf(IsNull(AmtConverted), 0, AmtConverted) + ?, OptionBalance = OptionBalance - ? WHERE ID = ?", dblNo - dblOwn, dblNo - dblOwn, intOptionID)
+            dbCmd.ExecuteNonQuery()
+            ITransaction.Commit()
+        Catch eb As OleDbException
+            MsgBox(eb.ToString, MsgBoxStyle.Critical, EPSLibrary.strErrorMsgTitle)
+            ITransaction.Rollback()
+            Throw
+        Finally
+            dbCmd.Dispose()
+            dbCon.Close()
+        End Try
+        RefreshDataGrid()
+        tcbConv.SelectTab("tcbBrowse")
+    End Sub
+
+    Private Sub btnDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDelete.Click
+        If dgvConv.CurrentRow Is Nothing Then Exit Sub
+        If MsgBox(clsYesNo.strClsYesNoConvDelete, MsgBoxStyle.Exclamation + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, EPSLibrary.strErrorMsgTitle) <> MsgBoxResult.Yes Then Exit Sub
+        Dim intID As Integer = dgvConv.CurrentRow.Cells("ID").Value
+        Dim dblNo As Double = dgvConv.CurrentRow.Cells("NoOfCovOption").Value
+
+        Dim dbCon As New OleDbConnection(db_conn.ConnectDB())
+        Dim dbCmd As New OleDbCommand("", dbCon)
+        dbCon.Open()
+        ITransaction = dbCon.BeginTransaction
+        dbCmd.Transaction = ITransaction
+        Try
+            SetParameters(dbCmd, "DELETE FROM OptionTransHistoryExcercisePrice WHERE OptionTransID = ?", intID)
+            dbCmd.ExecuteNonQuery()
+            SetParameters(dbCmd, "DELETE FROM OptionTrans WHERE ID = ?", intID)
+            dbCmd.ExecuteNonQuery()
+            SetParameters(dbCmd, "UPDATE Options SET AmtConverted = AmtConverted - ?, OptionBalance = OptionBalance + ? WHERE ID = ?", dblNo, dblNo, intOptionID)
+            dbCmd.ExecuteNonQuery()
+            ITransaction.Commit()
+        Catch eb As OleDbException
+            MsgBox(eb.ToString, MsgBoxStyle.Critical, EPSLibrary.strErrorMsgTitle)
+            ITransaction.Rollback()
+            Throw
+        Finally
+            dbCmd.Dispose()
+            dbCon.Close()
+        End Try
+        RefreshDataGrid()
+    End Sub
+
+    Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
+        tcbConv.SelectTab("tcbBrowse")
+    End Sub
+
+    Private Sub btnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClose.Click
+        clsLibrary.closeForm(Me)
+    End Sub
+
+End Class
