@@ -41,7 +41,8 @@ Public Class OptionWarrantScreensTests
             Next
         End Using
 
-        ' What frmSplashLogin leaves behind for the admin: the company file and the group's rights.
+        ' What frmSplashLogin leaves behind for the admin: the company file, the group's rights and no
+        ' data lock; the licence check leaves a trial copy.
         Dim dtblRights As DataTable = dtblMain("SELECT formCode, SaveAction, UpdateAction, DeleteAction, ViewAction, UserSetup.UserID " &
                                                "FROM SecuritiesTrans INNER JOIN UserSetup ON SecuritiesTrans.GroupID = UserSetup.GroupID " &
                                                "WHERE SecuritiesTrans.GroupID = ? AND UserSetup.UserID = ?", 1, "admin")
@@ -49,6 +50,7 @@ Public Class OptionWarrantScreensTests
         dtLoginAction.Columns.Clear()
         dtLoginAction.Merge(dtblRights)
         blnDataLock = False
+        blnTrialVersion = True
 
         intOptionID = Issued(2, 15, 4)
         intWarrantID = Issued(3, 16, 5)
@@ -58,6 +60,7 @@ Public Class OptionWarrantScreensTests
         For Each frm As Form In lstForms
             frm.Dispose()
         Next
+        blnTrialVersion = False
         Directory.Delete(strFolder, True)
     End Sub
 
@@ -74,12 +77,14 @@ Public Class OptionWarrantScreensTests
         Return CInt(dtblMain("SELECT Max(ID) FROM Options").Rows(0)(0))
     End Function
 
-    ''' <summary>As mdlMenu.ShowForm builds a screen: by its class name in the FinEPS assembly.</summary>
+    ''' <summary>The screen as the menu opens it: mdlMenu.ShowForm by class name, a child of frmMDI.</summary>
     Private Function Opened(Of T As Form)() As T
-        Dim frm As T = CType(AppDomain.CurrentDomain.CreateInstanceAndUnwrap("FinEPS", "FinEPS." & GetType(T).Name), T)
-        lstForms.Add(frm)
-        frm.Show()
-        Return frm
+        Dim frmMain As frmMDI = FinEPS.My.MyProject.Forms.frmMDI
+        ' As after the login: the main window is shown, its menus set from the rights.
+        If Not frmMain.Visible Then frmMain.Show()
+        Assert.Equal(GetType(T).Name, ShowForm(GetType(T).Name, frmMain)(0))
+        lstForms.Add(frmMain.MdiChildren.OfType(Of T).Single())
+        Return lstForms.Last()
     End Function
 
     ''' <summary>Runs the action and returns the text of each message box it opened (Mono's MessageBoxForm), answering Yes where it asks.</summary>
