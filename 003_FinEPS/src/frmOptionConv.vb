@@ -112,8 +112,8 @@ Public Class frmOptionConv
     End Sub
 
     ''' <summary>
-    ''' The exercise ratio and price in force on the date, as revised by the later bonus issues,
-    ''' share splits and rights issues before it.
+    ''' The exercise ratio and price in force on the date, as revised by the bonus issues, share
+    ''' splits and rights issues up to it.
     ''' </summary>
     Private Sub dtpDate_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles dtpDate.ValueChanged
         If intOptionID = 0 Then Exit Sub
