@@ -239,11 +239,11 @@ Partial Public Class frmUser
             Return False
         End If
         If txtConfirm.Text = "" Then
-            MsgBox(clsErrorMsg.strClsErrorMsgSNerifyPW, MsgBoxStyle.Exclamation, strErrorMsgTitle)
+            MsgBox(clsErrorMsg.strClsErrorMsgSRecomfirm, MsgBoxStyle.Exclamation, strErrorMsgTitle)
             Return False
         End If
         If txtPassword.Text <> txtConfirm.Text Then
-            MsgBox(clsErrorMsg.strClsErrorMsgSRecomfirm, MsgBoxStyle.Exclamation, strErrorMsgTitle)
+            MsgBox(clsErrorMsg.strClsErrorMsgSNerifyPW, MsgBoxStyle.Exclamation, strErrorMsgTitle)
             Return False
         End If
         Return True
