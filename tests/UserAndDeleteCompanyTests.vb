@@ -219,7 +219,7 @@ Public Class UserAndDeleteCompanyTests
         frm.txtName.Text = "Clerk"
         frm.txtPassword.Text = "clerkpw"
         frm.txtConfirm.Text = "clerkpx"
-        Assert.Equal({strClsErrorMsgSRecomfirm}, Messages(Sub() frm.btnSave.PerformClick(), DialogResult.Yes))
+        Assert.Equal({strClsErrorMsgSNerifyPW}, Messages(Sub() frm.btnSave.PerformClick(), DialogResult.Yes))
 
         Assert.Equal({"admin"}, frm.dgvUser.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("UserID").Value)))
         Assert.Empty(LogIn("admin", AdminPassword))
