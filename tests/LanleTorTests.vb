@@ -1,5 +1,4 @@
 Imports System.IO
-Imports System.Runtime.InteropServices
 Imports LanleTor
 
 ''' <summary>
@@ -9,73 +8,21 @@ Imports LanleTor
 Public Class LanleTorTests
     Implements IDisposable
 
-    ' Under dotnet test the process is vstest's host, started from the SDK's folder, while LanleTor opens
-    ' its files beside the program (Application.StartupPath, i.e. the folder of argv[0] under Mono).
-    <DllImport("__Internal")>
-    Private Shared Function mono_runtime_set_main_args(ByVal argc As Integer, ByVal argv() As String) As Integer
-    End Function
-
     Private Const WrongKey As String = "AAAAAAAA"
-    Private ReadOnly strFolder As String = Path.Combine(Path.GetTempPath(), "LanleTorTests-" & Guid.NewGuid().ToString("N"))
-    Private ReadOnly strArgs() As String = Environment.GetCommandLineArgs()
+    Private ReadOnly start As New StartFolder
     Private ReadOnly lstForms As New List(Of Form)
-
-    Public Sub New()
-        Directory.CreateDirectory(strFolder)
-        For Each strFile As String In {"LanleTor.lic", "FMerge_Info.lic"}
-            File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, strFile), Path.Combine(strFolder, strFile))
-        Next
-        mono_runtime_set_main_args(1, {Path.Combine(strFolder, "FinEPS.exe")})
-        StartProgram()
-    End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
         For Each frm As Form In lstForms
             frm.Dispose()
         Next
-        fs.Dispose()
-        cInfo.Dispose()
-        mono_runtime_set_main_args(strArgs.Length, strArgs)
-        Directory.Delete(strFolder, True)
-    End Sub
-
-    ''' <summary>What a new start of the program does: clsSecurityModule's fields as its initializers set them.</summary>
-    Private Sub StartProgram()
-        fs.Dispose()
-        cInfo.Dispose()
-        ExportPath = Application.StartupPath & "\LanleTor.lic"
-        sProductInfo = Application.StartupPath & "\FMerge_Info.lic"
-        fs = New FileStream(ExportPath, FileMode.Open)
-        cInfo = New FileStream(sProductInfo, FileMode.Open)
-        strUniqueKey = Nothing
-        strActivationKey = Nothing
-        dtblSecurity = Nothing
-        myLicenseStructure = New LicenseStructure
-        myApplicationProfile = New ApplicationProfile
+        start.Dispose()
     End Sub
 
     Private Function Shown(Of T As Form)(ByVal frm As T) As T
         lstForms.Add(frm)
         frm.Show()
         Return frm
-    End Function
-
-    ''' <summary>Runs the action and returns the text of each message box it opened (Mono's MessageBoxForm), closing each one.</summary>
-    Private Shared Function Messages(ByVal act As Action) As List(Of String)
-        Dim lstText As New List(Of String)
-        Using tmr As New Timer With {.Interval = 50}
-            AddHandler tmr.Tick, Sub()
-                                     For Each frm As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                         If frm.GetType().Name = "MessageBoxForm" Then
-                                             lstText.Add(CStr(frm.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(frm)))
-                                             frm.Close()
-                                         End If
-                                     Next
-                                 End Sub
-            tmr.Start()
-            act()
-        End Using
-        Return lstText
     End Function
 
     ''' <summary>The wizard as frmEPSmain opens it on a first start, moved on to its question page.</summary>
@@ -104,7 +51,7 @@ Public Class LanleTorTests
         Assert.Equal({"False", "", "First", "Standard"}, strResult)
 
         StartTrial()
-        StartProgram()
+        start.StartProgram()
 
         strResult = New clsSecurity().gf_LoadSecurity()
         Assert.Equal({"False", "", "", "Standard"}, strResult)
@@ -122,7 +69,7 @@ Public Class LanleTorTests
         Dim dteStart As Date = Today.AddDays(-31)
         ds.Tables("M_SecurityInformation").Rows(0).Item("ActivationKey") = Format(dteStart, "dd MMM yyyy")
         ds.WriteXml(ExportPath, XmlWriteMode.WriteSchema)
-        StartProgram()
+        start.StartProgram()
 
         Assert.Equal({"False", Format(dteStart.AddDays(30), "dd MMM yyyy"), "", "Standard"}, New clsSecurity().gf_LoadSecurity())
     End Sub
@@ -160,7 +107,7 @@ Public Class LanleTorTests
 
         Assert.Equal({strErrInvalid}, Messages(Sub() frm.btnActivateNext.PerformClick()))
         Assert.False(frm.gboYes.Visible)
-        StartProgram()
+        start.StartProgram()
         Assert.Equal("First", New clsSecurity().gf_LoadSecurity()(2))
     End Sub
 
@@ -168,7 +115,7 @@ Public Class LanleTorTests
     Public Sub AboutShowsATrialAsEvaluationCopyAndOpensLicenceAndCopyright()
         Call New clsSecurity().gf_LoadSecurity()
         StartTrial()
-        StartProgram()
+        start.StartProgram()
         Call New clsSecurity().gf_LoadSecurity()
         Dim mdi As Form = Shown(New Form With {.IsMdiContainer = True})
 
@@ -200,7 +147,7 @@ Public Class LanleTorTests
 
         Assert.Equal({strErrInvalid}, Messages(Sub() frm.btnUpgrade.PerformClick()))
         Assert.False(frm.gbFinish.Visible)
-        StartProgram()
+        start.StartProgram()
         Assert.Equal("Standard", New clsSecurity().gf_LoadSecurity()(3))
     End Sub
 

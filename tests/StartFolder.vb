@@ -1,0 +1,74 @@
+Imports System.IO
+Imports System.Runtime.InteropServices
+Imports LanleTor
+
+''' <summary>
+''' A fresh install for the licence tests: the shipped FMerge_Info.lic and LanleTor.lic copied into a temp folder that
+''' the program is started from.
+''' </summary>
+Friend Class StartFolder
+    Implements IDisposable
+
+    ' Under dotnet test the process is vstest's host, started from the SDK's folder, while LanleTor opens
+    ' its files beside the program (Application.StartupPath, i.e. the folder of argv[0] under Mono).
+    <DllImport("__Internal")>
+    Private Shared Function mono_runtime_set_main_args(ByVal argc As Integer, ByVal argv() As String) As Integer
+    End Function
+
+    Friend ReadOnly strFolder As String = Path.Combine(Path.GetTempPath(), "StartFolder-" & Guid.NewGuid().ToString("N"))
+    Private ReadOnly strArgs() As String = Environment.GetCommandLineArgs()
+
+    Friend Sub New()
+        Directory.CreateDirectory(strFolder)
+        For Each strFile As String In {"LanleTor.lic", "FMerge_Info.lic"}
+            File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, strFile), Path.Combine(strFolder, strFile))
+        Next
+        mono_runtime_set_main_args(1, {Path.Combine(strFolder, "FinEPS.exe")})
+        StartProgram()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        fs.Dispose()
+        cInfo.Dispose()
+        mono_runtime_set_main_args(strArgs.Length, strArgs)
+        Directory.Delete(strFolder, True)
+    End Sub
+
+    ''' <summary>What a new start of the program does: clsSecurityModule's fields as its initializers set them.</summary>
+    Friend Sub StartProgram()
+        fs.Dispose()
+        cInfo.Dispose()
+        ExportPath = Application.StartupPath & "\LanleTor.lic"
+        sProductInfo = Application.StartupPath & "\FMerge_Info.lic"
+        fs = New FileStream(ExportPath, FileMode.Open)
+        cInfo = New FileStream(sProductInfo, FileMode.Open)
+        strUniqueKey = Nothing
+        strActivationKey = Nothing
+        dtblSecurity = Nothing
+        myLicenseStructure = New LicenseStructure
+        myApplicationProfile = New ApplicationProfile
+    End Sub
+
+End Class
+
+Friend Module MessageBoxes
+
+    ''' <summary>Runs the action and returns the text of each message box it opened (Mono's MessageBoxForm), closing each one.</summary>
+    Friend Function Messages(ByVal act As Action) As List(Of String)
+        Dim lstText As New List(Of String)
+        Using tmr As New Timer With {.Interval = 50}
+            AddHandler tmr.Tick, Sub()
+                                     For Each frm As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                         If frm.GetType().Name = "MessageBoxForm" Then
+                                             lstText.Add(CStr(frm.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(frm)))
+                                             frm.Close()
+                                         End If
+                                     Next
+                                 End Sub
+            tmr.Start()
+            act()
+        End Using
+        Return lstText
+    End Function
+
+End Module
