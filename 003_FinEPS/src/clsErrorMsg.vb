@@ -18,8 +18,8 @@ Module clsErrorMsg
     Public strClsErrorMsgNAbbr As String = "Please enter the company abbreviation."
     Public strClsErrorMsgNPath As String = "Please select the location of the company file."
     Public strClsErrorMsgNPW As String = "Please enter the password."
-    Public strClsErrorMsgSNerifyPW As String = "Please verify the password."
-    Public strClsErrorMsgSRecomfirm As String = "The password and the verified password are not the same. Please enter again."
+    Public strClsErrorMsgSNerifyPW As String = "The password and the verified password are not the same. Please enter again."
+    Public strClsErrorMsgSRecomfirm As String = "Please verify the password."
     Public strClsErrorMsgSSameAbbr As String = "This company abbreviation already exists. Please enter another abbreviation."
     Public strClsErrorMsgSSameName As String = "This company name already exists. Please enter another name."
     Public strClsErrorMsgWrong As String = "The selected file is not a valid company file."
@@ -30,6 +30,7 @@ Module clsErrorMsg
     Public strClsErrorMsgOverwite As String = "This company already exists. Do you want to overwrite it with the restored file?"
     Public strClsErrorMsgSNotFile As String = "The selected file is not a company back up file."
     Public strClsErrorMsgSRSSuccess As String = "The company file has been restored successfully."
+    Public strClsErrorMsgSDeleteSuccess As String = "The company has been deleted successfully."
     Public strClsErrorMsgSSelectRestore As String = "Please select the file to restore."
     Public strClsErrorMsgSelect As String = "Please select the location to restore the company file."
     Public strClsErrorMsgInvalid As String = "The selected file is not a valid company back up file."
@@ -47,6 +48,9 @@ Module clsErrorMsg
     Public strClsErrorMsgSDeleteAdmin As String = "The System Administrator group cannot be deleted."
     Public strClsErrorMsgSDeleteGroup As String = "This user group still has users. Please remove them before deleting the group."
     Public strClsErrorMsgSNoPermission As String = "The System Administrator group cannot be edited."
+    Public strClsErrorMsgSUserName As String = "Please enter the user name."
+    Public strClsErrorMsgSSameUserID As String = "This user ID already exists. Please enter another user ID."
+    Public strClsErrorMsgSDeleteAdminUser As String = "The admin user cannot be deleted."
 
     'Data lock
     Public strClsErrorMsgDataLockOpen As String = "Please close all other opened screens before locking the data."
@@ -124,6 +128,15 @@ Module clsErrorMsg
     Public strClsErrorMsgOrdRedempMoreThanDI As String = "The redemption date must be later than the issue date."
     Public strClsErrorMsgShareDDivRecord As String = "This issue has dividend or interest records. It cannot be deleted."
     Public strClsErrorMsgMaxLength As String = "The value cannot be more than 20 characters."
+
+    ' Conversion and redemption of preference shares and loan stock (frmPrefShareConversion).
+    Public Function strClsErrorMsgTransDate(ByVal strTrans As String) As String
+        Return "The " + strTrans + " date must be between the issue date and the redemption date of the securities."
+    End Function
+
+    Public Function strClsErrorMsgNoConvRatio(ByVal strDate As String) As String
+        Return "There is no conversion ratio on " + strDate + "."
+    End Function
 
     'Reports
     Public strClsErrorMsgRReportType As String = "Please select the report type."
@@ -422,5 +435,11 @@ Module clsErrorMsg
     Public Function strClsErrorMsgRYearToDateWeekly(ByVal strStartDate As String, ByVal strEndDate As String) As String
         Return "The weekly market prices from " + strStartDate + " to " + strEndDate + " are not complete."
     End Function
+
+    ' Market price entry (frmDaily, frmDailyRange) and its listing (frmListingDaily).
+    Public strClsErrorMsgMPPrice As String = "Please enter the market price."
+    Public strClsErrorMsgMPPriceZero As String = "The market price cannot be zero."
+    Public strClsErrorMsgMPSameDate As String = "The market price of this date already exists."
+    Public strClsErrorMsgMPEndDate As String = "The end date cannot be earlier than the start date."
 
 End Module

@@ -166,6 +166,7 @@ CREATE TABLE MarketPriceDaily (
 
 CREATE TABLE MarketPriceWeekly (
     ID INTEGER PRIMARY KEY AUTOINCREMENT,
+    MarketPrice DOUBLE,
     WeekStart DATETIME
 );
 
@@ -203,9 +204,7 @@ CREATE TABLE OptionRatio (
     ConvFrom DOUBLE,
     ConvStartDate DATETIME,
     ConvTo DOUBLE,
-    IssueDate DATETIME,
-    OptionID INTEGER,
-    TypeOfShareID INTEGER
+    OptionID INTEGER
 );
 
 CREATE TABLE OptionRatioRevised (
