@@ -32,7 +32,7 @@ Public Class DatabaseTests
 
     Public Sub Dispose() Implements IDisposable.Dispose
         ' Closing the menu asks whether to close the program; the answers are not looked at here.
-        MessagesOf(Sub()
+        Messages(Sub()
                        For Each frm As Form In Application.OpenForms.Cast(Of Form).ToList()
                            frm.Dispose()
                        Next
@@ -40,24 +40,6 @@ Public Class DatabaseTests
         mono_runtime_set_main_args(strArgs.Length, strArgs)
         Directory.Delete(strFolder, True)
     End Sub
-
-    ' Runs a click and answers every message box it shows with OK, returning their texts.
-    Private Shared Function MessagesOf(ByVal click As Action) As List(Of String)
-        Dim lstShown As New List(Of String)
-        Using tmr As New Timer With {.Interval = 50}
-            AddHandler tmr.Tick, Sub()
-                                     For Each frm As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                         If frm.GetType().Name = "MessageBoxForm" AndAlso frm.Visible Then
-                                             lstShown.Add(CStr(frm.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(frm)))
-                                             frm.Close()
-                                         End If
-                                     Next
-                                 End Sub
-            tmr.Start()
-            click()
-        End Using
-        Return lstShown
-    End Function
 
     Private Sub NewCompany(ByVal strPassword As String)
         Dim frm As New frmNewCompany
@@ -68,7 +50,7 @@ Public Class DatabaseTests
         frm.txtPath.Text = strFolder
         frm.txtPassword.Text = strPassword
         frm.txtRecomfirm.Text = strPassword
-        Assert.Empty(MessagesOf(Sub() frm.btnFinish.PerformClick()))
+        Assert.Empty(Messages(Sub() frm.btnFinish.PerformClick()))
     End Sub
 
     <Fact>
@@ -99,13 +81,13 @@ Public Class DatabaseTests
             Assert.True(.Visible)
             .txtID.Text = ""
             .txtPassword.Text = "secret"
-            Assert.Equal({clsErrorMsg.strClsErrorMsgSUserID}, MessagesOf(Sub() .btnLogin.PerformClick()))
+            Assert.Equal({clsErrorMsg.strClsErrorMsgSUserID}, Messages(Sub() .btnLogin.PerformClick()))
             .txtID.Text = "admin"
             .txtPassword.Text = "wrong"
-            Assert.Equal({clsErrorMsg.strClsErrorMsgSVerifyIDandPW}, MessagesOf(Sub() .btnLogin.PerformClick()))
+            Assert.Equal({clsErrorMsg.strClsErrorMsgSVerifyIDandPW}, Messages(Sub() .btnLogin.PerformClick()))
             Assert.False(FinEPS.My.MyProject.Forms.frmMDI.Visible)
             .txtPassword.Text = "secret"
-            Assert.Empty(MessagesOf(Sub() .btnLogin.PerformClick()))
+            Assert.Empty(Messages(Sub() .btnLogin.PerformClick()))
         End With
         Assert.True(FinEPS.My.MyProject.Forms.frmMDI.Visible)
         Assert.True(EPSLibrary.confirmUser("secret", "admin"))
