@@ -809,10 +809,11 @@ Public Class frmQuarterAndMonth
                     MsgBox(clsErrorMsg.strClsErrorMsgSLastQuarSameFED, MsgBoxStyle.Exclamation, strErrorMsgTitle)
                 Else
                     blnChange = False
-                    ' The form is hidden rather than closed, so its public tables stay readable.
-                    ' Tag 123 matches neither the 0 flow nor the 1 flow.
+                    ' A dialog is closed, not disposed, so its public tables stay readable; under
+                    ' Mono a hidden dialog leaves the menu disabled. Tag 123 matches neither the 0
+                    ' flow nor the 1 flow.
                     Me.Tag = 123
-                    Me.Hide()
+                    Me.Close()
                 End If
             Else
                 MsgBox(clsErrorMsg.strClsErrorMsgSNoQuarAndMonth, MsgBoxStyle.Exclamation, strErrorMsgTitle)
