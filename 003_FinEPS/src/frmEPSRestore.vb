@@ -34,7 +34,7 @@ Public Class frmEPSRestore
         If OpenFileDialog.ShowDialog() = Windows.Forms.DialogResult.OK Then
             Dim strBranches As String = OpenFileDialog.FileName
             Dim strChieldPath As String = ""
-            Dim SourceArray As String() = Split(Trim(strBranches), "\")
+            Dim SourceArray As String() = Split(Trim(strBranches), Path.DirectorySeparatorChar)
             Dim intIndex As Int16 = SourceArray.Length
             Dim intCount As Int16
             Dim strCut As String = SourceArray(intIndex - 1)
@@ -97,7 +97,7 @@ Public Class frmEPSRestore
 
             Dim strBranchPath As String = txtLocation.Text
             Dim TargetPath As String = txtSelectLocation.Text
-            Dim SourceArray As String() = Split(Trim(strBranchPath), "\")
+            Dim SourceArray As String() = Split(Trim(strBranchPath), Path.DirectorySeparatorChar)
             Dim intIndex As Int16 = SourceArray.Length
             Dim strCut As String = SourceArray(intIndex - 1)
             Dim strCutFileArray As String() = Split(Trim(strCut), "_")

@@ -85,7 +85,7 @@ Public Class frmNetwork
         Dim i As Integer
         ' The abbreviation is the file name up to its first dot, so "\\srv\data\ABC.mdb" gives
         ' "ABC". With no backslash, LastIndexOf returns -1 and Remove(0, 0) keeps the whole name.
-        i = tempString.LastIndexOf("\")
+        i = tempString.LastIndexOf(IO.Path.DirectorySeparatorChar)
         tempString = tempString.Remove(0, i + 1)
         Dim strSplit() As String
         strSplit = Split(Trim(tempString), ".")

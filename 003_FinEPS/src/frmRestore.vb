@@ -62,7 +62,7 @@ Public Class frmRestore
         OpenFileDialog.Filter = "Back up files (*.bak)|*.bak"
         If OpenFileDialog.ShowDialog = Windows.Forms.DialogResult.OK Then
             strUpLoadFile = OpenFileDialog.FileName
-            strArrArrayStr = Split(Trim(strUpLoadFile), "\")
+            strArrArrayStr = Split(Trim(strUpLoadFile), Path.DirectorySeparatorChar)
             indx = strArrArrayStr.Length
             strBackUpFile = CStr(strArrArrayStr(indx - 1))
             strArrArrayBackUp = Split(Trim(strBackUpFile), "_")

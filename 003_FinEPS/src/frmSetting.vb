@@ -40,7 +40,7 @@ Public Class frmSetting
             .Add("ID", GetType(Integer))
             .Add("ShareID", GetType(Integer))
             .Add("Name", GetType(String))
-            .Add("SubCategory", GetType(String))
+            .Add("Subcategory", GetType(String))
             .Add("IssueDate", GetType(String))
             .Add("ShareImpact", GetType(Boolean))
         End With

@@ -270,8 +270,16 @@ Namespace Global.System.Data.OleDb
             objCommand = selectCommand
         End Sub
 
+        ' As the real adapter does, a closed connection is opened for the fill and closed after it.
         Public Function Fill(ByVal dataTable As DataTable) As Integer
-            Return objCommand.Fill(dataTable)
+            Dim conn As OleDbConnection = objCommand.Connection
+            If conn.SqlConn IsNot Nothing Then Return objCommand.Fill(dataTable)
+            conn.Open()
+            Try
+                Return objCommand.Fill(dataTable)
+            Finally
+                conn.Close()
+            End Try
         End Function
 
         Public Sub Dispose() Implements IDisposable.Dispose
