@@ -1,33 +1,26 @@
 Imports System.IO
 Imports System.Reflection
-Imports System.Runtime.InteropServices
 Imports FinEPS
 Imports SolleZo
 
-' New company and login through the screens' own code. Each test is a fresh install: EPSsys.mdb and
-' the template eps2.mdb, as the build makes them, in a temp folder the program is started from; the
-' company file goes to the same folder. The tests begin behind the licence check (frmEPSmain).
+' The jobs of the first window and of the menu's setup screens through the screens' own code. Each
+' test is a fresh install: the licence files, EPSsys.mdb and the template eps2.mdb, as the build makes
+' them, in a temp folder the program is started from, behind the licence check as a trial copy
+' (frmEPSmain); the company file goes to the same folder.
+<Collection("FinEPS company")>
 Public Class DatabaseTests
     Implements IDisposable
 
-    ' Under dotnet test the process is vstest's host, while the program opens its databases beside
-    ' itself (Application.StartupPath, i.e. the folder of argv[0] under Mono).
-    <DllImport("__Internal")>
-    Private Shared Function mono_runtime_set_main_args(ByVal argc As Integer, ByVal argv() As String) As Integer
-    End Function
-
-    Private ReadOnly strFolder As String = Path.Combine(Path.GetTempPath(), "DatabaseTests-" & Guid.NewGuid().ToString("N"))
-    Private ReadOnly strArgs() As String = Environment.GetCommandLineArgs()
+    Private ReadOnly start As New StartFolder
     Private Const strAbbr As String = "ABC"
 
     Public Sub New()
-        Directory.CreateDirectory(strFolder)
         For Each strFile As String In {"EPSsys.mdb", "eps2.mdb"}
-            File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, strFile), Path.Combine(strFolder, strFile))
+            File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, strFile), Path.Combine(start.strFolder, strFile))
         Next
-        mono_runtime_set_main_args(1, {Path.Combine(strFolder, "FinEPS.exe")})
-        ' What a new start of the program sets.
-        EPSLibrary.strOriginalEPS2ApplicationPath = Application.StartupPath & "\eps2.mdb"
+        start.StartTrial()
+        FinEPS.My.MyProject.Forms.frmEPSmain.Show()
+        Assert.True(blnTrialVersion)
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -37,21 +30,112 @@ Public Class DatabaseTests
                            frm.Dispose()
                        Next
                    End Sub)
-        mono_runtime_set_main_args(strArgs.Length, strArgs)
-        Directory.Delete(strFolder, True)
+        blnTrialVersion = False
+        blnDataLock = False
+        start.Dispose()
     End Sub
 
+    Private Shared ReadOnly Property mdi As frmMDI
+        Get
+            Return FinEPS.My.MyProject.Forms.frmMDI
+        End Get
+    End Property
+
     Private Sub NewCompany(ByVal strPassword As String)
-        Dim frm As New frmNewCompany
-        frm.Show()
+        FinEPS.My.MyProject.Forms.frmEPSmain.btnNew.PerformClick()
+        Dim frm As frmNewCompany = FinEPS.My.MyProject.Forms.frmNewCompany
         frm.btnPn1Next.PerformClick()
         frm.txtName.Text = "Company " & strAbbr
         frm.txtAbbr.Text = strAbbr
-        frm.txtPath.Text = strFolder
+        frm.txtPath.Text = start.strFolder
         frm.txtPassword.Text = strPassword
         frm.txtRecomfirm.Text = strPassword
         Assert.Empty(Messages(Sub() frm.btnFinish.PerformClick()))
     End Sub
+
+    ''' <summary>The screen of a menu item, as mdlMenu.ShowForm opens it under frmMDI.</summary>
+    Private Shared Function Opened(Of T As Form)(ByVal mnuItem As ToolStripMenuItem) As T
+        mnuItem.PerformClick()
+        Return mdi.MdiChildren.OfType(Of T).Single()
+    End Function
+
+    ''' <summary>
+    ''' Fiscal Year setup's new year as it comes up (1 Jan to 31 Dec of this year): Next opens its quarters in
+    ''' frmQuarterAndMonth, where the four proposed quarters are saved one by one, then Save & Back; then Save.
+    ''' </summary>
+    Private Shared Function FiscalYear() As frmFiscalYear
+        Dim frm As frmFiscalYear = Opened(Of frmFiscalYear)(mdi.FiscalYearSetupToolStripMenuItem1)
+        frm.txtFiscalYear.Text = "FY" & Now.Year
+        frm.txtTaxRate.Text = "24"
+        Using tmr As New Timer With {.Interval = 50}
+            AddHandler tmr.Tick, Sub()
+                                     Dim frmQuarter As frmQuarterAndMonth = Application.OpenForms.OfType(Of frmQuarterAndMonth).SingleOrDefault()
+                                     If frmQuarter Is Nothing OrElse Not frmQuarter.Visible Then Exit Sub
+                                     tmr.Stop()
+                                     frmQuarter.btnAdd.PerformClick()
+                                     For intQuarter As Integer = 2 To 4
+                                         frmQuarter.btnNew.PerformClick()
+                                         frmQuarter.btnAdd.PerformClick()
+                                     Next
+                                     frmQuarter.cmdSave.PerformClick()
+                                 End Sub
+            tmr.Start()
+            Assert.Equal({clsYesNo.strClsYesNoNewQuarter}, Messages(Sub() frm.btnNext.PerformClick(), DialogResult.Yes))
+        End Using
+        Assert.Equal({clsYesNo.strClsYesNoFinancialYear}, Messages(Sub() frm.btnSave.PerformClick(), DialogResult.Yes))
+        Return frm
+    End Function
+
+    ''' <summary>A new option subcategory in Subcategory setup, Save answered Yes; returns the messages.</summary>
+    Private Shared Function AddSubcategory(ByVal frm As subCategoryFrm, ByVal strName As String) As List(Of String)
+        frm.btnNew.PerformClick()
+        frm.cboMain.SelectedValue = 4
+        frm.txtSub.Text = strName
+        Return Messages(Sub() frm.btnSave.PerformClick(), DialogResult.Yes)
+    End Function
+
+    ''' <summary>
+    ''' Runs the action, answering the file or folder dialog it opens (Mono's own dialog form) with the path as a user
+    ''' picks it; returns the messages.
+    ''' </summary>
+    Private Shared Function Chosen(ByVal dlg As CommonDialog, ByVal strPath As String, ByVal act As Action) As List(Of String)
+        Dim flags As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
+        ' The dialog opens at the chosen file's folder (Mono's default, the desktop folder, may not exist here).
+        If TypeOf dlg Is FileDialog Then CType(dlg, FileDialog).InitialDirectory = Path.GetDirectoryName(strPath)
+        If TypeOf dlg Is FolderBrowserDialog Then CType(dlg, FolderBrowserDialog).SelectedPath = strPath
+        Using tmr As New Timer With {.Interval = 50}
+            AddHandler tmr.Tick, Sub()
+                                     Dim frm As Form = CType(GetType(CommonDialog).GetField("form", flags).GetValue(dlg), Form)
+                                     ' Until the dialog is up and takes the click.
+                                     If frm Is Nothing OrElse Not frm.Visible Then Exit Sub
+                                     If TypeOf dlg Is FileDialog Then
+                                         CType(GetType(FileDialog).GetField("fileNameComboBox", flags).GetValue(dlg), ComboBox).Text = strPath
+                                         CType(GetType(FileDialog).GetField("openSaveButton", flags).GetValue(dlg), Button).PerformClick()
+                                     Else
+                                         CType(GetType(FolderBrowserDialog).GetField("okButton", flags).GetValue(dlg), Button).PerformClick()
+                                     End If
+                                 End Sub
+            tmr.Start()
+            Return Messages(act)
+        End Using
+    End Function
+
+    ''' <summary>
+    ''' The company file made by New company, as another machine has it: this machine's company list is a fresh one
+    ''' and the first window is up.
+    ''' </summary>
+    Private Function CompanyOfAnotherMachine() As String
+        NewCompany("secret")
+        Dim strFile As String = Path.Combine(start.strFolder, strAbbr & ".mdb")
+        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "EPSsys.mdb"), Path.Combine(start.strFolder, "EPSsys.mdb"), True)
+        mdi.Hide()
+        FinEPS.My.MyProject.Forms.frmEPSmain.Show()
+        Return strFile
+    End Function
+
+    Private Shared Function CompanyList() As String()
+        Return clsLibrary.dtblSysMain("SELECT CompanyName, Abbr, Path FROM tblMain").Rows.Cast(Of DataRow).Select(Function(r) String.Join("|", r.ItemArray)).ToArray()
+    End Function
 
     <Fact>
     Public Sub NewCompanyIsRegisteredCopiedFromTheTemplateAndOpensTheMenu()
@@ -59,16 +143,16 @@ Public Class DatabaseTests
 
         Dim dtbl As DataTable = clsLibrary.dtblSysMain("SELECT CompanyName, Path FROM tblMain WHERE Abbr = '" & strAbbr & "'")
         Assert.Equal(1, dtbl.Rows.Count)
-        Assert.Equal(strFolder & "\" & strAbbr & ".mdb", dtbl.Rows(0)("Path"))
-        Assert.True(File.Exists(Path.Combine(strFolder, strAbbr & ".mdb")))
+        Assert.Equal(start.strFolder & "\" & strAbbr & ".mdb", dtbl.Rows(0)("Path"))
+        Assert.True(File.Exists(Path.Combine(start.strFolder, strAbbr & ".mdb")))
         Assert.Equal("Company " & strAbbr, clsLibrary.dtblMain("SELECT CompanyName FROM Systems").Rows(0)("CompanyName"))
-        Assert.True(FinEPS.My.MyProject.Forms.frmMDI.Visible)
+        Assert.True(mdi.Visible)
     End Sub
 
     <Fact>
     Public Sub OpenCompanyLogsInWithItsPasswordOnly()
         NewCompany("secret")
-        FinEPS.My.MyProject.Forms.frmMDI.Hide()
+        mdi.Hide()
 
         Dim frmSel As New frmSelect
         frmSel.Show()
@@ -85,12 +169,164 @@ Public Class DatabaseTests
             .txtID.Text = "admin"
             .txtPassword.Text = "wrong"
             Assert.Equal({clsErrorMsg.strClsErrorMsgSVerifyIDandPW}, Messages(Sub() .btnLogin.PerformClick()))
-            Assert.False(FinEPS.My.MyProject.Forms.frmMDI.Visible)
+            Assert.False(mdi.Visible)
             .txtPassword.Text = "secret"
             Assert.Empty(Messages(Sub() .btnLogin.PerformClick()))
         End With
-        Assert.True(FinEPS.My.MyProject.Forms.frmMDI.Visible)
+        Assert.True(mdi.Visible)
         Assert.True(EPSLibrary.confirmUser("secret", "admin"))
+    End Sub
+
+    <Fact>
+    Public Sub FiscalYearSetupSavesTheYearWithItsQuartersAndMonthsAndOpensTheMenu()
+        NewCompany("secret")
+        Assert.False(mdi.CompanyProfileToolStripMenuItem.Enabled)
+
+        Dim frm As frmFiscalYear = FiscalYear()
+
+        Assert.Equal("FY" & Now.Year, Assert.Single(frm.dgvFiscal.Rows.Cast(Of DataGridViewRow)).Cells("FiscalYear").Value)
+        Dim dtblQuarter As DataTable = clsLibrary.dtblMain("SELECT Description, StartDate, EndDate FROM PeriodQuarter ORDER BY StartDate")
+        Assert.Equal({"Quarter 1", "Quarter 2", "Quarter 3", "Quarter 4"}, dtblQuarter.Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))))
+        Assert.Equal({New Date(Now.Year, 10, 1), New Date(Now.Year, 12, 31)}, {dtblQuarter.Rows(3)(1), dtblQuarter.Rows(3)(2)})
+        Assert.Equal(12, clsLibrary.SelectInt32FromDB("SELECT COUNT(*) FROM PeriodMonth"))
+        Assert.True(mdi.CompanyProfileToolStripMenuItem.Enabled)
+    End Sub
+
+    <Fact>
+    Public Sub CompanyProfileRenamesTheCompanyInItsFileAndTheCompanyList()
+        NewCompany("secret")
+        FiscalYear()
+        Dim frm As frmCompany = Opened(Of frmCompany)(mdi.CompanyProfileToolStripMenuItem)
+        Assert.Equal("Company " & strAbbr, frm.txtName.Text)
+        frm.txtName.Text = "Renamed Co"
+        frm.txtAccountant.Text = "A. Accountant"
+
+        Assert.Empty(Messages(Sub() frm.btnSave.PerformClick()))
+
+        Assert.Equal({"Renamed Co", "A. Accountant"}, clsLibrary.dtblMain("SELECT CompanyName, Accountant FROM Systems").Rows(0).ItemArray)
+        Assert.Equal({"Renamed Co|" & strAbbr & "|" & strApplicationPath}, CompanyList())
+        Assert.Equal("Renamed Co", strCompanyName)
+    End Sub
+
+    <Fact>
+    Public Sub SubcategorySetupAddsASubcategoryAndRefusesItsNameTwice()
+        NewCompany("secret")
+        FiscalYear()
+        Dim frm As subCategoryFrm = Opened(Of subCategoryFrm)(mdi.SubCategoryOfSecuritiesSetupToolStripMenuItem)
+
+        Assert.Equal({clsYesNo.strClsYesNoSubCategory}, AddSubcategory(frm, "ESOS"))
+        Assert.Equal({clsYesNo.strClsYesNoSubCategory, clsErrorMsg.strClsErrorMsgSSameSub}, AddSubcategory(frm, "ESOS"))
+
+        Assert.Equal({"Ordinary Share", "ESOS"}, frm.dgvSub.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("SubCategory.Name").Value)))
+        Assert.Equal(4, clsLibrary.SelectInt32FromDB("SELECT MainCategoryID FROM SubCategory WHERE Name = 'ESOS'"))
+    End Sub
+
+    <Fact>
+    Public Sub SystemSettingsAreSavedAndShownAgain()
+        NewCompany("secret")
+        FiscalYear()
+        Dim frm As SystemSettingsFrm = Opened(Of SystemSettingsFrm)(mdi.SystemSettingToolStripMenuItem)
+        Assert.Equal({True, True, True, True}, {frm.rboMon.Checked, frm.rbtnSpecify.Checked, frm.rbtnConvSecuritiesYes.Checked, frm.rbtnSplit.Checked})
+        frm.rboQtr.Checked = True
+        frm.rbtnConvSecuritiesNo.Checked = True
+        frm.rbtnNoSplit.Checked = True
+
+        Assert.Equal({clsYesNo.strClsYesNoChanges}, Messages(Sub() frm.btnSave.PerformClick(), DialogResult.Yes))
+
+        frm = Opened(Of SystemSettingsFrm)(mdi.SystemSettingToolStripMenuItem)
+        Assert.Equal({True, True, True, True}, {frm.rboQtr.Checked, frm.rbtnSpecify.Checked, frm.rbtnConvSecuritiesNo.Checked, frm.rbtnNoSplit.Checked})
+    End Sub
+
+    <Fact>
+    Public Sub BonusElementSettingDisablesTheImpactOfAnIssue()
+        NewCompany("secret")
+        FiscalYear()
+        AddSubcategory(Opened(Of subCategoryFrm)(mdi.SubCategoryOfSecuritiesSetupToolStripMenuItem), "ESOS")
+        Issued(clsLibrary.SelectInt32FromDB("SELECT ID FROM SubCategory WHERE Name = 'ESOS'"), 15, 4)
+        Dim frm As frmSetting = Opened(Of frmSetting)(mdi.SystemSettingForImpactOfBonusElementToolStripMenuItem1)
+        Dim row As DataGridViewRow = Assert.Single(frm.dgvSetting.Rows.Cast(Of DataGridViewRow))
+        Assert.Equal({"Option", "ESOS", "01 Jan 2024", False}, {row.Cells("Name").Value, row.Cells("Subcategory").Value, row.Cells("IssueDate").Value, row.Cells("ShareImpact").Value})
+        row.Cells("ShareImpact").Value = True
+
+        Assert.Equal({clsYesNo.strClsYesNoChanges}, Messages(Sub() frm.btnSave.PerformClick(), DialogResult.Yes))
+
+        Assert.Equal(1, clsLibrary.SelectInt32FromDB("SELECT ShareImpact FROM ImpactOfRevise"))
+    End Sub
+
+    <Fact>
+    Public Sub DataLockLocksTheYearAndHidesItFromFiscalYearSetup()
+        NewCompany("secret")
+        FiscalYear().btnClose.PerformClick()
+        Dim frm As frmLock = Opened(Of frmLock)(mdi.DataLockToolStripMenuItem1)
+        ' The tick as the grid commits it when the user leaves the cell.
+        frm.dgvLock.Rows(0).Cells("DataLock").Value = True
+        frm.BindingContext(frm.dgvLock.DataSource).EndCurrentEdit()
+
+        Assert.Equal({clsYesNo.strClsYesNoChanges}, Messages(Sub() frm.btnOk.PerformClick(), DialogResult.Yes))
+
+        Assert.True(blnDataLock)
+        Assert.Equal({True, 1}, clsLibrary.dtblMain("SELECT DataLock, LatestLockYearID FROM Systems").Rows(0).ItemArray)
+        Assert.Empty(Opened(Of frmFiscalYear)(mdi.FiscalYearSetupToolStripMenuItem1).dgvFiscal.Rows)
+    End Sub
+
+    <Fact>
+    Public Sub RestoreIsRefusedInATrialCopy()
+        NewCompany("secret")
+        Dim frm As frmRestore = Opened(Of frmRestore)(mdi.SystemRestoreToolStripMenuItem1)
+
+        Assert.Equal({clsErrorMsg.strClsErrorMsgTrailNotAvailable}, Messages(Sub() frm.btnYes.PerformClick()))
+
+        Assert.False(frm.gboData.Visible)
+    End Sub
+
+    <Fact>
+    Public Sub UserGroupSetupSavesAGroupWithARightsRowForEachScreen()
+        NewCompany("secret")
+        Dim frm As frmUserGroup = Opened(Of frmUserGroup)(mdi.UserGroupSetupToolStripMenuItem)
+        frm.btnNew.PerformClick()
+        frm.txtName.Text = "Clerks"
+        frm.btnNext.PerformClick()
+
+        Assert.Equal({clsYesNo.strClsYesNoUserGroup}, Messages(Sub() frm.btnSave.PerformClick(), DialogResult.Yes))
+
+        Assert.Equal({"System Administrator", "Clerks"}, frm.dgvUserGroup.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("GroupName").Value)))
+        Assert.Equal(clsLibrary.SelectInt32FromDB("SELECT COUNT(*) FROM Securities"),
+                     clsLibrary.SelectInt32FromDB("SELECT COUNT(*) FROM SecuritiesTrans INNER JOIN UserGroup ON SecuritiesTrans.GroupID = UserGroup.ID WHERE GroupName = 'Clerks'"))
+    End Sub
+
+    <Fact>
+    Public Sub RestoreABackupAsANewCompanyRegistersItsCopy()
+        ' A backup as frmBackUp names it, of a company made on another machine.
+        Dim strBackup As String = Path.Combine(start.strFolder, "backup", strAbbr & "_20261214_2100.bak")
+        Directory.CreateDirectory(Path.GetDirectoryName(strBackup))
+        File.Copy(CompanyOfAnotherMachine(), strBackup)
+        Dim strTarget As String = Directory.CreateDirectory(Path.Combine(start.strFolder, "restored")).FullName
+        FinEPS.My.MyProject.Forms.frmEPSmain.btnRestore.PerformClick()
+        Dim frm As frmEPSRestore = FinEPS.My.MyProject.Forms.frmEPSRestore
+        Assert.Empty(Chosen(frm.OpenFileDialog, strBackup, Sub() frm.btnBrowse.PerformClick()))
+        Assert.Empty(Chosen(frm.FolderBrowserDialog, strTarget, Sub() frm.btnSelectBrowse.PerformClick()))
+
+        ' The program then restarts, which the test host refuses.
+        Assert.Throws(Of NotSupportedException)(Sub() frm.btnOK.PerformClick())
+
+        Assert.Equal({"Company " & strAbbr & "|" & strAbbr & "|" & strTarget & "\" & strAbbr & ".mdb"}, CompanyList())
+        Assert.True(File.Exists(Path.Combine(strTarget, strAbbr & ".mdb")))
+    End Sub
+
+    <Fact>
+    Public Sub NetworkRegistersACompanyFileOnASharedPath()
+        Dim strShared As String = Path.Combine(start.strFolder, "shared", strAbbr & ".mdb")
+        Directory.CreateDirectory(Path.GetDirectoryName(strShared))
+        File.Copy(CompanyOfAnotherMachine(), strShared)
+        FinEPS.My.MyProject.Forms.frmEPSmain.btnNetwork.PerformClick()
+        Dim frm As frmNetwork = FinEPS.My.MyProject.Forms.frmNetwork
+        Assert.Empty(Chosen(frm.OpenFileDialog, strShared, Sub() frm.btnBrowse.PerformClick()))
+        Assert.Equal(strShared, frm.txtLocation.Text)
+
+        ' The program then restarts, which the test host refuses.
+        Assert.Throws(Of NotSupportedException)(Sub() frm.btnFinish.PerformClick())
+
+        Assert.Equal({"Company " & strAbbr & "|" & strAbbr & "|" & strShared}, CompanyList())
     End Sub
 
 End Class

@@ -64,19 +64,6 @@ Public Class OptionWarrantScreensTests
         Directory.Delete(strFolder, True)
     End Sub
 
-    ''' <summary>
-    ''' 1,000 issued on 1 Jan 2024 as the issue screens save them: one exercise period up to the
-    ''' expiry on 31 Dec 2026, 2 of them for 3 ordinary shares at an exercise price of 1.50.
-    ''' </summary>
-    Private Shared Function Issued(ByVal intSubID As Integer, ByVal intType As Short, ByVal intMainID As Short) As Integer
-        Dim htbl As New Hashtable
-        For Each kv In New Dictionary(Of String, String) From {{"dtpFrom1", "01 Jan 2024"}, {"dtpTo1", "31 Dec 2026"}, {"txtPrice1", "1.50"}, {"txtNoPS1", "2"}, {"txtNoOS1", "3"}}
-            htbl.Add(kv.Key, New TextBox With {.Text = kv.Value})
-        Next
-        Assert.True(New clsIssueOptionWarrant().optionWarrantSaveRecord("01 Jan 2024", intSubID, intType, "1000", "31 Dec 2026", 1, htbl, intMainID))
-        Return CInt(dtblMain("SELECT Max(ID) FROM Options").Rows(0)(0))
-    End Function
-
     ''' <summary>The screen as the menu opens it: mdlMenu.ShowForm by class name, a child of frmMDI.</summary>
     Private Function Opened(Of T As Form)() As T
         Dim frmMain As frmMDI = FinEPS.My.MyProject.Forms.frmMDI

@@ -1,6 +1,7 @@
 Imports System.IO
 Imports System.Runtime.InteropServices
 Imports LanleTor
+Imports FinEPS
 
 ''' <summary>
 ''' A fresh install for the licence tests: the shipped FMerge_Info.lic and LanleTor.lic copied into a temp folder that
@@ -47,21 +48,44 @@ Friend Class StartFolder
         dtblSecurity = Nothing
         myLicenseStructure = New LicenseStructure
         myApplicationProfile = New ApplicationProfile
+        SolleZo.EPSLibrary.strOriginalEPS2ApplicationPath = Application.StartupPath & "\eps2.mdb"
+    End Sub
+
+    ''' <summary>
+    ''' The first start's activation wizard through its No path, which saves a trial record and asks for a restart
+    ''' (refused by the test host), then the next start.
+    ''' </summary>
+    Friend Sub StartTrial()
+        StartProgram()
+        Call New clsSecurity().gf_LoadSecurity()
+        Dim frmWizard As New frmActivation With {.blnFirstTime = True}
+        frmWizard.Show()
+        frmWizard.txtCompany.Text = "Test Co"
+        frmWizard.txtPerson.Text = "Tester"
+        frmWizard.btnNext.PerformClick()
+        frmWizard.rbtnNo.Checked = True
+        frmWizard.btnQuestionNext.PerformClick()
+        Assert.Throws(Of NotSupportedException)(Sub() frmWizard.btnNotFinish.PerformClick())
+        frmWizard.Dispose()
+        StartProgram()
     End Sub
 
 End Class
 
 Friend Module MessageBoxes
 
-    ''' <summary>Runs the action and returns the text of each message box it opened (Mono's MessageBoxForm), closing each one.</summary>
-    Friend Function Messages(ByVal act As Action) As List(Of String)
+    ''' <summary>
+    ''' Runs the action and returns the text of each message box it opened (Mono's MessageBoxForm), closing each one or
+    ''' answering it with the given button.
+    ''' </summary>
+    Friend Function Messages(ByVal act As Action, Optional ByVal answer As DialogResult = DialogResult.None) As List(Of String)
         Dim lstText As New List(Of String)
         Using tmr As New Timer With {.Interval = 50}
             AddHandler tmr.Tick, Sub()
                                      For Each frm As Form In Application.OpenForms.Cast(Of Form).ToList()
                                          If frm.GetType().Name = "MessageBoxForm" Then
                                              lstText.Add(CStr(frm.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(frm)))
-                                             frm.Close()
+                                             If answer = DialogResult.None Then frm.Close() Else frm.DialogResult = answer
                                          End If
                                      Next
                                  End Sub
@@ -69,6 +93,24 @@ Friend Module MessageBoxes
             act()
         End Using
         Return lstText
+    End Function
+
+End Module
+
+''' <summary>A company's securities as the program's own code saves them.</summary>
+Friend Module Securities
+
+    ''' <summary>
+    ''' 1,000 issued on 1 Jan 2024 as the issue screens save them: one exercise period up to the
+    ''' expiry on 31 Dec 2026, 2 of them for 3 ordinary shares at an exercise price of 1.50.
+    ''' </summary>
+    Friend Function Issued(ByVal intSubID As Integer, ByVal intType As Short, ByVal intMainID As Short) As Integer
+        Dim htbl As New Hashtable
+        For Each kv In New Dictionary(Of String, String) From {{"dtpFrom1", "01 Jan 2024"}, {"dtpTo1", "31 Dec 2026"}, {"txtPrice1", "1.50"}, {"txtNoPS1", "2"}, {"txtNoOS1", "3"}}
+            htbl.Add(kv.Key, New TextBox With {.Text = kv.Value})
+        Next
+        Assert.True(New clsIssueOptionWarrant().optionWarrantSaveRecord("01 Jan 2024", intSubID, intType, "1000", "31 Dec 2026", 1, htbl, intMainID))
+        Return CInt(dtblMain("SELECT Max(ID) FROM Options").Rows(0)(0))
     End Function
 
 End Module

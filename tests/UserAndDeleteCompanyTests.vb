@@ -1,5 +1,4 @@
 Imports System.IO
-Imports System.Runtime.InteropServices
 Imports LanleTor
 Imports FinEPS
 Imports SolleZo
@@ -14,48 +13,22 @@ Imports SolleZo
 Public Class UserAndDeleteCompanyTests
     Implements IDisposable
 
-    ' Under dotnet test the process is vstest's host, while the program opens its files beside
-    ' itself (Application.StartupPath, the folder of argv[0] under Mono).
-    <DllImport("__Internal")>
-    Private Shared Function mono_runtime_set_main_args(ByVal argc As Integer, ByVal argv() As String) As Integer
-    End Function
-
     Private Const AdminPassword As String = "adminpw"
-    Private ReadOnly strFolder As String = Path.Combine(Path.GetTempPath(), "UserAndDeleteCompanyTests-" & Guid.NewGuid().ToString("N"))
-    Private ReadOnly strArgs() As String = Environment.GetCommandLineArgs()
+    Private ReadOnly start As New StartFolder
     Private ReadOnly mdi As frmMDI
 
     Public Sub New()
-        Dim strBase As String = AppDomain.CurrentDomain.BaseDirectory
         ' The databases are made by FinEPS's build in its own output folder (tests\bin\<Config>\net48
         ' beside 003_FinEPS\src\bin\<Config>\net48).
-        Dim dirOut As New DirectoryInfo(strBase)
+        Dim dirOut As New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
         Dim strFinEPSOut As String = Path.Combine(dirOut.Parent.Parent.Parent.Parent.FullName, "003_FinEPS", "src", "bin", dirOut.Parent.Name, dirOut.Name)
-        Directory.CreateDirectory(strFolder)
-        For Each strFile As String In {"LanleTor.lic", "FMerge_Info.lic"}
-            File.Copy(Path.Combine(strBase, strFile), Path.Combine(strFolder, strFile))
-        Next
         For Each strFile As String In {"EPSsys.mdb", "eps2.mdb"}
-            File.Copy(Path.Combine(strFinEPSOut, strFile), Path.Combine(strFolder, strFile))
+            File.Copy(Path.Combine(strFinEPSOut, strFile), Path.Combine(start.strFolder, strFile))
         Next
-        mono_runtime_set_main_args(1, {Path.Combine(strFolder, "FinEPS.exe")})
 
-        ' The first start: LanleTor's wizard saves a trial record and asks for a restart, which the
-        ' test host refuses.
-        StartProgram()
-        Call New clsSecurity().gf_LoadSecurity()
-        Dim frmWizard As New frmActivation With {.blnFirstTime = True}
-        frmWizard.Show()
-        frmWizard.txtCompany.Text = "Test Co"
-        frmWizard.txtPerson.Text = "Tester"
-        frmWizard.btnNext.PerformClick()
-        frmWizard.rbtnNo.Checked = True
-        frmWizard.btnQuestionNext.PerformClick()
-        Assert.Throws(Of NotSupportedException)(Sub() frmWizard.btnNotFinish.PerformClick())
-        frmWizard.Dispose()
-
-        ' The next start runs the trial: frmEPSmain checks the licence, then New company.
-        StartProgram()
+        ' The first start's wizard saves a trial record; the next start runs the trial: frmEPSmain checks
+        ' the licence, then New company.
+        start.StartTrial()
         FinEPS.My.MyProject.Forms.frmEPSmain.Show()
         Assert.True(blnTrialVersion)
         FinEPS.My.MyProject.Forms.frmEPSmain.btnNew.PerformClick()
@@ -78,49 +51,9 @@ Public Class UserAndDeleteCompanyTests
             .frmNewCompany = Nothing
             .frmEPSmain = Nothing
         End With
-        fs.Dispose()
-        cInfo.Dispose()
         blnTrialVersion = False
-        mono_runtime_set_main_args(strArgs.Length, strArgs)
-        Directory.Delete(strFolder, True)
+        start.Dispose()
     End Sub
-
-    ''' <summary>What a new start of the program does: the fields that LanleTor and FinEPS set from the start folder.</summary>
-    Private Sub StartProgram()
-        fs.Dispose()
-        cInfo.Dispose()
-        ExportPath = Application.StartupPath & "\LanleTor.lic"
-        sProductInfo = Application.StartupPath & "\FMerge_Info.lic"
-        fs = New FileStream(ExportPath, FileMode.Open)
-        cInfo = New FileStream(sProductInfo, FileMode.Open)
-        strUniqueKey = Nothing
-        strActivationKey = Nothing
-        dtblSecurity = Nothing
-        myLicenseStructure = New LicenseStructure
-        myApplicationProfile = New ApplicationProfile
-        strOriginalEPS2ApplicationPath = Application.StartupPath & "\eps2.mdb"
-    End Sub
-
-    ''' <summary>
-    ''' Runs the action and returns the text of each message box it opened (Mono's MessageBoxForm),
-    ''' answering each one with the given button.
-    ''' </summary>
-    Private Shared Function Messages(ByVal act As Action, Optional ByVal answer As DialogResult = DialogResult.OK) As List(Of String)
-        Dim lstText As New List(Of String)
-        Using tmr As New Timer With {.Interval = 50}
-            AddHandler tmr.Tick, Sub()
-                                     For Each frm As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                         If frm.GetType().Name = "MessageBoxForm" Then
-                                             lstText.Add(CStr(frm.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(frm)))
-                                             frm.DialogResult = answer
-                                         End If
-                                     Next
-                                 End Sub
-            tmr.Start()
-            act()
-        End Using
-        Return lstText
-    End Function
 
     Private Function OpenUserSetup() As frmUser
         mdi.UserSetupToolStripMenuItem1.PerformClick()
