@@ -1,0 +1,54 @@
+Imports FinEPS
+Imports SolleZo
+Imports System.Data.OleDb
+
+''' <summary>
+''' The share-issue screens and the EPS report (issue 11): each event saved through its screen, then
+''' the report run from RptParam as a user runs it, on the company of Company with 1,000,000 ordinary
+''' shares issued at full market price on its first day and a profit of 12,000 for the year.
+''' </summary>
+<Collection("FinEPS company")>
+Public Class ShareIssueReportTests
+    Inherits Company
+
+    Public Sub New()
+        Dim frm As FullMrkPrice = Opened(Of FullMrkPrice)()
+        frm.btnNew.PerformClick()
+        frm.dtpDate.Text = "01 Jan 2024"
+        frm.txtNoIssue.Text = "1000000"
+        frm.txtIssuePrice.Text = "1.00"
+        Messages(Sub() frm.btn_save.PerformClick())
+        Using conn As New OleDbConnection(New constr().ConnectDB())
+            conn.Open()
+            For intMonth As Integer = 1 To 12
+                Dim cmd As New OleDbCommand("INSERT INTO OperationProfitOrLoss(YearId, QuarterId, MonthId, ProfitCon, ProfitDcon, Total) VALUES(?, 0, ?, 1000, 0, 1000)", conn)
+                cmd.Parameters.AddWithValue("?", YearID)
+                cmd.Parameters.AddWithValue("?", intMonth)
+                cmd.ExecuteNonQuery()
+            Next
+        End Using
+    End Sub
+
+    ''' <summary>Display on RptParam for the financial year; the EPS report's rows by their description, the year's figure of each.</summary>
+    Private Function Report(Optional ByVal lstMessages As List(Of String) = Nothing) As Dictionary(Of String, String)
+        Dim frm As RptParam = Opened(Of RptParam)()
+        Dim lstText As List(Of String) = Messages(Sub() frm.btnDisplayReport.PerformClick())
+        If lstMessages IsNot Nothing Then lstMessages.AddRange(lstText)
+        Dim dicEPS As New Dictionary(Of String, String)
+        If frm.rptVwMain.LocalReport.DataSources.Count = 0 Then Return dicEPS
+        For Each drow As DataRow In CType(frm.rptVwMain.LocalReport.DataSources(0).Value, DataTable).Rows
+            dicEPS(drow("colReportDesc").ToString()) = drow("colCYrDil").ToString()
+        Next
+        Return dicEPS
+    End Function
+
+    <Fact>
+    Public Sub FullMarketPriceIssueGivesTheBasicEps()
+        Dim lstText As New List(Of String)
+        Dim dicEPS As Dictionary(Of String, String) = Report(lstText)
+        Assert.Empty(lstText)
+        Assert.Equal("1,000,000", dicEPS("Weighted average number of ordinary shares outstanding"))
+        Assert.Equal("0.0120", dicEPS("Basic earning per share (Total)"))
+    End Sub
+
+End Class
