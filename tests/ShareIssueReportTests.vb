@@ -30,12 +30,10 @@ Public Class ShareIssueReportTests
     End Sub
 
     ''' <summary>Display on RptParam for the financial year; the EPS report's rows by their description, the year's figure of each.</summary>
-    Private Function Report(Optional ByVal lstMessages As List(Of String) = Nothing) As Dictionary(Of String, String)
+    Private Function Report() As Dictionary(Of String, String)
         Dim frm As RptParam = Opened(Of RptParam)()
-        Dim lstText As List(Of String) = Messages(Sub() frm.btnDisplayReport.PerformClick())
-        If lstMessages IsNot Nothing Then lstMessages.AddRange(lstText)
+        Assert.Empty(Messages(Sub() frm.btnDisplayReport.PerformClick()))
         Dim dicEPS As New Dictionary(Of String, String)
-        If frm.rptVwMain.LocalReport.DataSources.Count = 0 Then Return dicEPS
         For Each drow As DataRow In CType(frm.rptVwMain.LocalReport.DataSources(0).Value, DataTable).Rows
             dicEPS(drow("colReportDesc").ToString()) = drow("colCYrDil").ToString()
         Next
@@ -44,11 +42,25 @@ Public Class ShareIssueReportTests
 
     <Fact>
     Public Sub FullMarketPriceIssueGivesTheBasicEps()
-        Dim lstText As New List(Of String)
-        Dim dicEPS As Dictionary(Of String, String) = Report(lstText)
-        Assert.Empty(lstText)
+        Dim dicEPS As Dictionary(Of String, String) = Report()
         Assert.Equal("1,000,000", dicEPS("Weighted average number of ordinary shares outstanding"))
         Assert.Equal("0.0120", dicEPS("Basic earning per share (Total)"))
+    End Sub
+
+    <Fact>
+    Public Sub BonusIssueDoublesTheSharesBeforeIt()
+        Dim frm As frmBonusIssue = Opened(Of frmBonusIssue)()
+        frm.cmdNew.PerformClick()
+        frm.dpIssueDate.Text = "01 Jul 2024"
+        frm.btnNext.PerformClick()
+        frm.txtRatioFrom.Text = "1"
+        frm.txtRatioTo.Text = "1"
+        frm.btnLoad.PerformClick()
+        Assert.Equal({clsYesNo.strClsYesNoShareIssue, "Records save successfully."}, Messages(Sub() frm.btnSave.PerformClick()))
+        Assert.Equal(1, frm.dgBonus.Rows.Count)
+        Dim dicEPS As Dictionary(Of String, String) = Report()
+        Assert.Equal("2,000,000", dicEPS("Weighted average number of ordinary shares outstanding"))
+        Assert.Equal("0.0060", dicEPS("Basic earning per share (Total)"))
     End Sub
 
 End Class

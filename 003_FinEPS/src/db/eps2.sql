@@ -203,9 +203,7 @@ CREATE TABLE OptionRatio (
     ConvFrom DOUBLE,
     ConvStartDate DATETIME,
     ConvTo DOUBLE,
-    IssueDate DATETIME,
-    OptionID INTEGER,
-    TypeOfShareID INTEGER
+    OptionID INTEGER
 );
 
 CREATE TABLE OptionRatioRevised (
