@@ -63,4 +63,29 @@ Public Class ShareIssueReportTests
         Assert.Equal("0.0060", dicEPS("Basic earning per share (Total)"))
     End Sub
 
+    <Fact>
+    Public Sub TwoForOneSplitDoublesTheSharesBeforeIt()
+        Dim frm As frmShareSplit = Opened(Of frmShareSplit)()
+        frm.btnNew.PerformClick()
+        frm.dpIssueDate.Text = "01 Jul 2024"
+        frm.btnNext.PerformClick()
+        frm.txtRatioFrom.Text = "1"
+        frm.txtRatioTo.Text = "2"
+        frm.btnLoad.PerformClick()
+        Assert.Equal({clsYesNo.strClsYesNoShareIssue, "Records save successfully."}, Messages(Sub() frm.btnSave.PerformClick()))
+        Assert.Equal("2,000,000", Report()("Weighted average number of ordinary shares outstanding"))
+    End Sub
+
+    <Fact>
+    Public Sub BuyBackLowersTheSharesFromItsDate()
+        Dim frm As shareBuyBackFrm = Opened(Of shareBuyBackFrm)()
+        frm.btnNew.PerformClick()
+        frm.rdoBuyBack.Checked = True
+        frm.dtpPurchase.Text = "01 Jul 2024"
+        frm.txtNoIssue.Text = "366000"
+        Assert.Equal({clsYesNo.strClsYesNoShareBuyBack}, Messages(Sub() frm.btnSave.PerformClick()))
+        ' 366,000 shares bought back on 1 July weigh 184 of the year's 366 days.
+        Assert.Equal("816,000", Report()("Weighted average number of ordinary shares outstanding"))
+    End Sub
+
 End Class
