@@ -5,7 +5,7 @@ Imports System.Data.OleDb
 
 ''' <summary>
 ''' The company database the screen tests work on: the template eps2.mdb copied into a temp folder,
-''' with one financial year of four quarters and twelve months and a preference share subcategory,
+''' with one financial year of four quarters and twelve months and preference share and option subcategories,
 ''' logged in as the template's admin. A test class inherits it, so each test gets a company of its own.
 ''' </summary>
 Public MustInherit Class Company
@@ -13,6 +13,7 @@ Public MustInherit Class Company
 
     Protected Const YearID As Integer = 1
     Protected Const PrefSubID As Integer = 2
+    Protected Const OptionSubID As Integer = 3
     Private ReadOnly strFolder As String = Path.Combine(Path.GetTempPath(), "Company-" & Guid.NewGuid().ToString("N"))
     Private ReadOnly lstForms As New List(Of Form)
 
@@ -26,7 +27,8 @@ Public MustInherit Class Company
 
         Dim lstSQL As New List(Of String) From {
             "INSERT INTO PeriodYear(FiscalYear, Description, StartDate, EndDate, NoOfDays, ReportDate, TaxRate) VALUES('FY2024', 'FY2024', #01 Jan 2024#, #31 Dec 2024#, 366, #30 Apr 2025#, 24)",
-            "INSERT INTO SubCategory(ID, Name, Description, MainCategoryID, NewCategory) VALUES(2, 'Pref A', 'Pref A', 2, 0)"}
+            "INSERT INTO SubCategory(ID, Name, Description, MainCategoryID, NewCategory) VALUES(2, 'Pref A', 'Pref A', 2, 0)",
+            "INSERT INTO SubCategory(ID, Name, Description, MainCategoryID, NewCategory) VALUES(3, 'Option A', 'Option A', 4, 0)"}
         For intMonth As Integer = 1 To 12
             Dim dtStart As New Date(2024, intMonth, 1)
             If intMonth Mod 3 = 1 Then
