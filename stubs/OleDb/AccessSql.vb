@@ -328,10 +328,10 @@ Namespace Global.System.Data.OleDb
         End Sub
 
         ' Where two result columns share a name (MainCategory.Name, SubCategory.Name), Access names them
-        ' "MainCategory.Name" and "SubCategory.Name"; SQLite would call both Name. In a UNION, a final
-        ' ORDER BY ID finds OrdShare.ID in Access; SQLite needs it named: OrdShare.ID AS ID.
+        ' "MainCategory.Name" and "SubCategory.Name"; SQLite would call both Name. Any other T.C is named C,
+        ' as in Access: a final ORDER BY ID of a UNION then finds OrdShare.ID, and SQLite does not call
+        ' OptionRatio.ID of a parenthesized join "ID:1".
         Private Shared Sub NameColumns(ByVal seq As List(Of Node))
-            Dim blnUnion As Boolean = seq.Any(Function(n) n.IsWord("UNION"))
             Dim selects = Enumerable.Range(0, seq.Count).Where(Function(i) seq(i).IsWord("SELECT")).ToList()
             For s As Integer = selects.Count - 1 To 0 Step -1
                 Dim items As New List(Of List(Of Node)), ends As New List(Of Integer)
@@ -351,7 +351,7 @@ Namespace Global.System.Data.OleDb
                     If item.Count = 3 AndAlso item(0).IsName AndAlso item(1).Text = "." AndAlso item(2).IsName Then
                         If s = 0 AndAlso names.Where(Function(x) x.Equals(item(2).Text, StringComparison.OrdinalIgnoreCase)).Count() > 1 Then
                             seq.Insert(ends(k), New Node(" AS """ & item(0).Text & "." & item(2).Text & """ "))
-                        ElseIf blnUnion Then
+                        Else
                             seq.Insert(ends(k), New Node(" AS " & item(2).Text & " "))
                         End If
                     End If
