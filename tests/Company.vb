@@ -52,6 +52,7 @@ Public MustInherit Class Company
         dtLoginAction.Rows.Clear()
         dtLoginAction.Columns.Clear()
         dtLoginAction.Merge(dtblRights)
+        strDateFormat = "dd MMM yyyy"
         blnDataLock = False
         intDataLockYearID = 0
     End Sub
