@@ -83,8 +83,8 @@ Public Class Days
 
     ''' <summary>
     ''' Standard count. LoadPeriodData must run first, because dtYear is Nothing until then. An
-    ''' omitted EndDate, or the empty date #12/30/1899# the report passes, means up to the last loaded MonthEnd. For 15 Jan–10 Mar with calendar months
-    ''' this gives 17 + 28 + 9 = 54.
+    ''' omitted EndDate, or the empty date #12/30/1899# the report passes, means up to the last loaded
+    ''' MonthEnd. For 15 Jan–10 Mar with calendar months this gives 17 + 28 + 9 = 54.
     ''' </summary>
     Public Sub getDays(ByVal StartDate As Date, Optional ByVal EndDate As Date = #1/1/1900#, Optional ByVal DateDiffAddOne As Boolean = False)
         Dim tempDate As Date = #1/1/1900#
