@@ -89,13 +89,15 @@ Public Class ShareIssueReportTests
     End Sub
 
     <Fact>
-    Public Sub OptionsNeedMarketPricesAndDiluteTheEps()
-        ' 100,000 options for one share each at 0.50, issued on the first day, as the Issue of Option screen saves them.
-        Dim htbl As New Hashtable
-        For Each strPair As String In {"dtpFrom1=01 Jan 2024", "dtpTo1=31 Dec 2026", "txtPrice1=0.50", "txtNoPS1=1", "txtNoOS1=1"}
-            htbl(strPair.Split("="c)(0)) = New TextBox With {.Text = strPair.Split("="c)(1)}
+    Public Sub OptionsNeedMarketPricesAndDiluteTheEpsAsTheAntiDilutionTestDecides()
+        ' Two issues of 100,000 options for one share each, at 0.50 and at 1.50, on the first day, as the Issue of Option screen saves them.
+        For Each strPrice As String In {"0.50", "1.50"}
+            Dim htbl As New Hashtable
+            For Each strPair As String In {"dtpFrom1=01 Jan 2024", "dtpTo1=31 Dec 2026", "txtPrice1=" & strPrice, "txtNoPS1=1", "txtNoOS1=1"}
+                htbl(strPair.Split("="c)(0)) = New TextBox With {.Text = strPair.Split("="c)(1)}
+            Next
+            Assert.True(New clsIssueOptionWarrant().optionWarrantSaveRecord("01 Jan 2024", OptionSubID, 15, "100000", "31 Dec 2026", 1, htbl, 4))
         Next
-        Assert.True(New clsIssueOptionWarrant().optionWarrantSaveRecord("01 Jan 2024", OptionSubID, 15, "100000", "31 Dec 2026", 1, htbl, 4))
         Assert.Equal({clsErrorMsg.strClsErrorMsgRNoDaily("FY2024")}, ReportMessages())
 
         Using conn As New OleDbConnection(New constr().ConnectDB())
@@ -106,7 +108,8 @@ Public Class ShareIssueReportTests
                 cmd.ExecuteNonQuery()
             Next
         End Using
-        ' At an average price of 1.00 the options pass the anti-dilution test and add 100,000 * (1 - 0.50 / 1.00) shares.
+        ' At an average price of 1.00 the options at 0.50 pass the anti-dilution test and add 100,000 * (1 - 0.50 / 1.00)
+        ' shares; those at 1.50 fail it and add none.
         Dim dicEPS As Dictionary(Of String, String) = Report()
         Assert.Equal("1,000,000", dicEPS("Weighted average number of ordinary shares outstanding"))
         Assert.Equal("1,050,000", dicEPS("Weighted average number of ordinary shares for Diluted EPS"))
