@@ -101,6 +101,22 @@ Module clsLibrary
         End Try
         Return dtblMain
     End Function
+    ''' <summary>
+    ''' dtblMain for SQL with "?" placeholders: objValues fill them in order.
+    ''' </summary>
+    Public Function dtblMain(ByVal strSelectCmd As String, ByVal ParamArray objValues() As Object) As DataTable
+        dtblMain = New DataTable
+        Dim db_connection As New OleDbConnection(db_conn.ConnectDB())
+        Dim db_command As New OleDbCommand(strSelectCmd, db_connection)
+        For Each objValue As Object In objValues
+            db_command.Parameters.AddWithValue("?", objValue)
+        Next
+        Try
+            Call New OleDbDataAdapter(db_command).Fill(dtblMain)
+        Finally
+            db_connection.Close()
+        End Try
+    End Function
     Public Function dtblMainWithName(ByVal strSelectCmd As String, ByVal strTblName As String) As DataTable
         'Description   : Build DataTable
         'Parameters    : strSelectCmd as string 
