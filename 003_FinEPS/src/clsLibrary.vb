@@ -111,6 +111,7 @@ Module clsLibrary
         For Each objValue As Object In objValues
             db_command.Parameters.AddWithValue("?", objValue)
         Next
+        db_connection.Open()
         Try
             Call New OleDbDataAdapter(db_command).Fill(dtblMain)
         Finally
