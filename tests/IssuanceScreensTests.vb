@@ -1,0 +1,182 @@
+Imports System.IO
+Imports System.Data.OleDb
+Imports FinEPS
+Imports SolleZo
+
+''' <summary>
+''' The Issuance menu's screens of issue 13: frmOption, frmWarrant and NonPrefFullMarketPriceFrm,
+''' opened as mdlMenu.ShowForm opens them, on a company database copied from the template eps2.mdb
+''' into a temp folder, with the first full-market-price issue the issue screens require and one
+''' new subcategory of each kind, logged in as the template's admin.
+''' </summary>
+Public Class IssuanceScreensTests
+    Implements IDisposable
+
+    Private ReadOnly strFolder As String = Path.Combine(Path.GetTempPath(), "IssuanceScreens-" & Guid.NewGuid().ToString("N"))
+    Private ReadOnly lstForms As New List(Of Form)
+
+    Public Sub New()
+        ' The template beside FinEPS.exe, built with it (tests/bin/<Configuration>/net48 and 003_FinEPS/src/bin/<Configuration>/net48).
+        Dim strBin As String = AppDomain.CurrentDomain.BaseDirectory.TrimEnd(Path.DirectorySeparatorChar)
+        Dim strTemplate As String = Path.Combine(strBin, "..", "..", "..", "..", "003_FinEPS", "src", "bin", Path.GetFileName(Path.GetDirectoryName(strBin)), "net48", "eps2.mdb")
+        Directory.CreateDirectory(strFolder)
+        strApplicationPath = Path.Combine(strFolder, "TST.mdb")
+        File.Copy(strTemplate, strApplicationPath)
+
+        Using conn As New OleDbConnection(New constr().ConnectDB())
+            conn.Open()
+            For Each strSQL As String In New String() {
+                "INSERT INTO OrdShare(SubCategoryID, TypeOfShareID, IssueDate, NoOfShares) VALUES(1, 1, #01 Jan 2019#, 1000000)",
+                "INSERT INTO SubCategory(ID, Name, Description, MainCategoryID, NewCategory) VALUES(2, 'ESOS', 'ESOS', 4, 1)",
+                "INSERT INTO SubCategory(ID, Name, Description, MainCategoryID, NewCategory) VALUES(3, 'Warrant A', 'Warrant A', 5, 1)",
+                "INSERT INTO SubCategory(ID, Name, Description, MainCategoryID, NewCategory) VALUES(4, 'NCPS', 'NCPS', 6, 1)"}
+                Call New OleDbCommand(strSQL, conn).ExecuteNonQuery()
+            Next
+        End Using
+
+        ' What frmSplashLogin leaves behind for the admin: the group's rights and the date format.
+        Dim dtblRights As DataTable = dtblMain("SELECT formCode, SaveAction, UpdateAction, DeleteAction, ViewAction, UserSetup.UserID " &
+                                               "FROM SecuritiesTrans INNER JOIN UserSetup ON SecuritiesTrans.GroupID = UserSetup.GroupID " &
+                                               "WHERE SecuritiesTrans.GroupID = ? AND UserSetup.UserID = ?", 1, "admin")
+        dtLoginAction.Rows.Clear()
+        dtLoginAction.Columns.Clear()
+        dtLoginAction.Merge(dtblRights)
+        strDateFormat = "dd MMM yyyy"
+        blnDataLock = False
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each frm As Form In lstForms
+            frm.Dispose()
+        Next
+        Directory.Delete(strFolder, True)
+    End Sub
+
+    ''' <summary>As mdlMenu.ShowForm builds a screen: by its class name in the FinEPS assembly.</summary>
+    Private Function Opened(ByVal strName As String) As Form
+        Dim frm As Form = CType(AppDomain.CurrentDomain.CreateInstanceAndUnwrap("FinEPS", "FinEPS." & strName), Form)
+        lstForms.Add(frm)
+        frm.Show()
+        Assert.Equal(strName, frm.Name)
+        Return frm
+    End Function
+
+    ''' <summary>Runs the action and returns the text of each message box it opened (Mono's MessageBoxForm), answering Yes where it asks.</summary>
+    Private Shared Function Messages(ByVal act As Action) As List(Of String)
+        Dim lstText As New List(Of String)
+        Using tmr As New Timer With {.Interval = 50}
+            AddHandler tmr.Tick, Sub()
+                                     For Each frm As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                         If frm.GetType().Name = "MessageBoxForm" Then
+                                             lstText.Add(CStr(frm.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(frm)))
+                                             Dim btnYes As Button = frm.Controls.OfType(Of Button).FirstOrDefault(Function(btn) btn.Text.Replace("&", "") = "Yes" OrElse btn.Text = "OK")
+                                             If btnYes IsNot Nothing Then btnYes.PerformClick() Else frm.Close()
+                                         End If
+                                     Next
+                                 End Sub
+            tmr.Start()
+            act()
+        End Using
+        Return lstText
+    End Function
+
+    ''' <summary>Leaving the date picker as the user does, which runs its Validated handler.</summary>
+    Private Shared Sub Leave(ByVal dtp As DateTimePicker)
+        GetType(Control).GetMethod("OnValidated", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(dtp, {EventArgs.Empty})
+    End Sub
+
+    Private Shared Function Ctl(Of T As Control)(ByVal frm As Form, ByVal strName As String) As T
+        Return CType(frm.Controls.Find(strName, True)(0), T)
+    End Function
+
+    ''' <summary>
+    ''' An issue of 1,000 dated 1 Jan 2020 expiring 31 Dec 2022 in two periods: 1 : 1 at 1.50 to
+    ''' 31 Dec 2020, then 1 : 2 at 2.00 from 1 Jan 2021; the second row added with Next.
+    ''' </summary>
+    Private Sub EnterTwoPeriods(ByVal frm As frmOption, ByVal intSubID As Integer)
+        frm.btnAddNew.PerformClick()
+        frm.cboSub.SelectedValue = intSubID
+        frm.dtpDate.Value = #1/1/2020#
+        frm.txtNoIssue.Text = "1,000"
+        frm.dtpExpiry.Value = #12/31/2022#
+        Leave(frm.dtpExpiry)
+        Assert.Equal(#12/31/2022#, frm.dtpTo1.Value)
+        frm.dtpTo1.Value = #12/31/2020#
+        frm.txtPrice1.Text = "1.50"
+        frm.txtNoPS1.Text = "1"
+        frm.txtNoOS1.Text = "1"
+        Assert.Equal({clsYesNo.strClsYesNoNewRow}, Messages(Sub() frm.btnNext.PerformClick()))
+        Assert.Equal(#1/1/2021#, Ctl(Of DateTimePicker)(frm, "dtpFrom2").Value)
+        Assert.Equal(#12/31/2022#, Ctl(Of DateTimePicker)(frm, "dtpTo2").Value)
+        Ctl(Of TextBox)(frm, "txtPrice2").Text = "2.00"
+        Ctl(Of TextBox)(frm, "txtNoPS2").Text = "1"
+        Ctl(Of TextBox)(frm, "txtNoOS2").Text = "2"
+    End Sub
+
+    <Theory>
+    <InlineData("frmOption", 2, "ESOS_01 Jan 2020", 11)>
+    <InlineData("frmWarrant", 3, "Warrant A", 12)>
+    Public Sub IssueWithTwoPeriodsIsSavedListedAndReadByTheListingReport(ByVal strScreen As String, ByVal intSubID As Integer, ByVal strReportName As String, ByVal intReport As Integer)
+        Dim frm As frmOption = CType(Opened(strScreen), frmOption)
+        EnterTwoPeriods(frm, intSubID)
+        Assert.Equal({clsYesNo.strClsYesNoShareIssue}, Messages(Sub() frm.btnSave.PerformClick()))
+
+        Assert.Equal(0, frm.tcbOption.SelectedIndex)
+        Dim dtbl As DataTable = CType(frm.dgvOption.DataSource, DataTable)
+        Assert.Equal(1, dtbl.Rows.Count)
+        Assert.Equal(1000.0, CDbl(dtbl.Rows(0)("NoOfOption")))
+        Assert.Equal(1000.0, CDbl(dtbl.Rows(0)("OptionBalance")))
+        Assert.Equal(#12/31/2022#, CDate(dtbl.Rows(0)("ExpiryDate")))
+
+        ' Header, then one line a period, the issue named on the first.
+        Dim dtblReport As DataTable = clsOtherLisRptIssuance.IssuanceReport(intReport)
+        Assert.Equal(3, dtblReport.Rows.Count)
+        Dim Line As Func(Of Integer, Object()) = Function(i) {dtblReport.Rows(i)("colReportDesc"), dtblReport.Rows(i)("colPYrDil"), dtblReport.Rows(i)("colExtra1"), dtblReport.Rows(i)("colExtra2"), dtblReport.Rows(i)("colExtra3")}
+        Assert.Equal({strReportName, "01 Jan 2020", "31 Dec 2020", "1 : 1.000000", "1.5000"}, Line(1))
+        Assert.Equal({"", "01 Jan 2021", "31 Dec 2022", "1 : 2.000000", "2.0000"}, Line(2))
+    End Sub
+
+    <Fact>
+    Public Sub NonConvertiblePreferenceShareIsSavedWithItsBalanceAndListed()
+        Dim frm As NonPrefFullMarketPriceFrm = CType(Opened("NonPrefFullMarketPriceFrm"), NonPrefFullMarketPriceFrm)
+        frm.btnAddNew.PerformClick()
+        frm.cboSub.SelectedValue = 4
+        frm.dtpDate.Value = #3/1/2020#
+        frm.txtNoIssue.Text = "500,000"
+        frm.txtPrice.Text = "1.20"
+        frm.cboRed.SelectedItem = "Yes"
+        frm.dtpExpiry.Value = #2/28/2025#
+        frm.txtDividend.Text = "5.00"
+        Assert.Equal({clsYesNo.strClsYesNoShareIssue}, Messages(Sub() frm.btnSave.PerformClick()))
+
+        Dim dtbl As DataTable = CType(frm.dgvPreference.DataSource, DataTable)
+        Assert.Equal(1, dtbl.Rows.Count)
+        Assert.Equal({"NCPS", "500,000", "500,000", "28 Feb 2025"},
+                     {dtbl.Rows(0)("Name"), dtbl.Rows(0)("NoOfShares"), dtbl.Rows(0)("PrefShareBalance"), dtbl.Rows(0)("ExpiryDate")})
+        ' The subcategory now holds its issue and is offered no more.
+        Assert.Equal(0, CType(frm.cboSub.DataSource, DataTable).Rows.Count)
+
+        Dim dtblReport As DataTable = clsOtherLisRptIssuance.IssuanceReport(9)
+        Assert.Equal(2, dtblReport.Rows.Count)
+        Assert.Equal("NCPS", dtblReport.Rows(1)("colReportDesc"))
+    End Sub
+
+    <Fact>
+    Public Sub ExpiryBeforeTheIssueDateIsRefused()
+        Dim frm As frmOption = CType(Opened("frmOption"), frmOption)
+        frm.btnAddNew.PerformClick()
+        frm.cboSub.SelectedValue = 2
+        frm.dtpDate.Value = #1/1/2020#
+        frm.txtNoIssue.Text = "1,000"
+        frm.txtPrice1.Text = "1.50"
+        frm.txtNoPS1.Text = "1"
+        frm.txtNoOS1.Text = "1"
+        frm.dtpExpiry.Value = #6/30/2019#
+        Assert.Equal({clsErrorMsg.strClsErrorMsgOrdExpiryMoreThanIssue}, Messages(Sub() Leave(frm.dtpExpiry)))
+
+        Assert.Equal({clsYesNo.strClsYesNoShareIssue, clsErrorMsg.strClsErrorMsgOrdExpiryMoreThanIssue}, Messages(Sub() frm.btnSave.PerformClick()))
+        Assert.Equal(0, CType(frm.dgvOption.DataSource, DataTable).Rows.Count)
+        Assert.Equal(1, frm.tcbOption.SelectedIndex)
+    End Sub
+
+End Class
