@@ -7,8 +7,9 @@ Imports SolleZo
 ''' The Issuance menu's screens of issue 13: frmOption, frmWarrant and NonPrefFullMarketPriceFrm,
 ''' opened as mdlMenu.ShowForm opens them, on a company database copied from the template eps2.mdb
 ''' into a temp folder, with the first full-market-price issue the issue screens require and one
-''' new subcategory of each kind, logged in as the template's admin.
+''' new subcategory of each kind, logged in as the template's admin on a trial copy.
 ''' </summary>
+<Collection("FinEPS company")>
 Public Class IssuanceScreensTests
     Implements IDisposable
 
@@ -43,22 +44,25 @@ Public Class IssuanceScreensTests
         dtLoginAction.Merge(dtblRights)
         strDateFormat = "dd MMM yyyy"
         blnDataLock = False
+        blnTrialVersion = True
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
         For Each frm As Form In lstForms
             frm.Dispose()
         Next
+        blnTrialVersion = False
         Directory.Delete(strFolder, True)
     End Sub
 
-    ''' <summary>As mdlMenu.ShowForm builds a screen: by its class name in the FinEPS assembly.</summary>
+    ''' <summary>The screen as the menu opens it: mdlMenu.ShowForm by class name, a child of frmMDI.</summary>
     Private Function Opened(ByVal strName As String) As Form
-        Dim frm As Form = CType(AppDomain.CurrentDomain.CreateInstanceAndUnwrap("FinEPS", "FinEPS." & strName), Form)
-        lstForms.Add(frm)
-        frm.Show()
-        Assert.Equal(strName, frm.Name)
-        Return frm
+        Dim frmMain As frmMDI = FinEPS.My.MyProject.Forms.frmMDI
+        ' As after the login: the main window is shown, its menus set from the rights.
+        If Not frmMain.Visible Then frmMain.Show()
+        Assert.Equal(strName, ShowForm(strName, frmMain)(0))
+        lstForms.Add(frmMain.MdiChildren.Single(Function(frm) frm.Name = strName))
+        Return lstForms.Last()
     End Function
 
     ''' <summary>Runs the action and returns the text of each message box it opened (Mono's MessageBoxForm), answering Yes where it asks.</summary>
@@ -84,6 +88,16 @@ Public Class IssuanceScreensTests
     Private Shared Sub Leave(ByVal dtp As DateTimePicker)
         GetType(Control).GetMethod("OnValidated", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(dtp, {EventArgs.Empty})
     End Sub
+
+    ''' <summary>Double-clicking the first row of the grid, as the user opens an issue to edit.</summary>
+    Private Shared Sub DoubleClickFirstRow(ByVal dgv As DataGridView)
+        dgv.CurrentCell = dgv.Rows(0).Cells("Name")
+        GetType(DataGridView).GetMethod("OnCellDoubleClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(dgv, {New DataGridViewCellEventArgs(dgv.CurrentCell.ColumnIndex, 0)})
+    End Sub
+
+    Private Shared Function ReportLine(ByVal dtblReport As DataTable, ByVal i As Integer) As Object()
+        Return {dtblReport.Rows(i)("colReportDesc"), dtblReport.Rows(i)("colPYrDil"), dtblReport.Rows(i)("colExtra1"), dtblReport.Rows(i)("colExtra2"), dtblReport.Rows(i)("colExtra3")}
+    End Function
 
     Private Shared Function Ctl(Of T As Control)(ByVal frm As Form, ByVal strName As String) As T
         Return CType(frm.Controls.Find(strName, True)(0), T)
@@ -131,13 +145,57 @@ Public Class IssuanceScreensTests
         ' Header, then one line a period, the issue named on the first.
         Dim dtblReport As DataTable = clsOtherLisRptIssuance.IssuanceReport(intReport)
         Assert.Equal(3, dtblReport.Rows.Count)
-        Dim Line As Func(Of Integer, Object()) = Function(i) {dtblReport.Rows(i)("colReportDesc"), dtblReport.Rows(i)("colPYrDil"), dtblReport.Rows(i)("colExtra1"), dtblReport.Rows(i)("colExtra2"), dtblReport.Rows(i)("colExtra3")}
-        Assert.Equal({strReportName, "01 Jan 2020", "31 Dec 2020", "1 : 1.000000", "1.5000"}, Line(1))
-        Assert.Equal({"", "01 Jan 2021", "31 Dec 2022", "1 : 2.000000", "2.0000"}, Line(2))
+        Assert.Equal({strReportName, "01 Jan 2020", "31 Dec 2020", "1 : 1.000000", "1.5000"}, ReportLine(dtblReport, 1))
+        Assert.Equal({"", "01 Jan 2021", "31 Dec 2022", "1 : 2.000000", "2.0000"}, ReportLine(dtblReport, 2))
     End Sub
 
     <Fact>
-    Public Sub NonConvertiblePreferenceShareIsSavedWithItsBalanceAndListed()
+    Public Sub EditedOptionKeepsOnlyThePeriodsLeftOnTheScreen()
+        Dim frm As frmOption = CType(Opened("frmOption"), frmOption)
+        EnterTwoPeriods(frm, 2)
+        Messages(Sub() frm.btnSave.PerformClick())
+
+        DoubleClickFirstRow(frm.dgvOption)
+        Assert.Equal(1, frm.tcbOption.SelectedIndex)
+        Assert.Equal({"1.5000", "2.0000"}, {frm.txtPrice1.Text, Ctl(Of TextBox)(frm, "txtPrice2").Text})
+        Assert.Equal({clsYesNo.strClsYesNoRemoveRow}, Messages(Sub() Ctl(Of Button)(frm, "btnRemove2").PerformClick()))
+        Assert.Equal(#12/31/2022#, frm.dtpTo1.Value)
+        Assert.Equal({clsYesNo.strClsYesNoChanges}, Messages(Sub() frm.btnSave.PerformClick()))
+
+        Dim dtblReport As DataTable = clsOtherLisRptIssuance.IssuanceReport(11)
+        Assert.Equal(2, dtblReport.Rows.Count)
+        Assert.Equal({"ESOS_01 Jan 2020", "01 Jan 2020", "31 Dec 2022", "1 : 1.000000", "1.5000"}, ReportLine(dtblReport, 1))
+    End Sub
+
+    <Fact>
+    Public Sub DeletedWarrantFreesItsSubcategory()
+        Dim frm As frmOption = CType(Opened("frmWarrant"), frmOption)
+        EnterTwoPeriods(frm, 3)
+        Messages(Sub() frm.btnSave.PerformClick())
+        Assert.Equal(0, CType(frm.cboSub.DataSource, DataTable).Rows.Count)
+
+        Assert.Equal({clsYesNo.strClsYesNoDelete}, Messages(Sub() frm.btnDelete.PerformClick()))
+        Assert.Equal(0, CType(frm.dgvOption.DataSource, DataTable).Rows.Count)
+        Assert.Equal(1, clsOtherLisRptIssuance.IssuanceReport(12).Rows.Count)
+        Assert.Equal("Warrant A", CType(frm.cboSub.DataSource, DataTable).Rows(0)("Name"))
+    End Sub
+
+    <Fact>
+    Public Sub OptionPartlyExercisedIsNotDeleted()
+        Dim frm As frmOption = CType(Opened("frmOption"), frmOption)
+        EnterTwoPeriods(frm, 2)
+        Messages(Sub() frm.btnSave.PerformClick())
+        Using conn As New OleDbConnection(New constr().ConnectDB())
+            conn.Open()
+            Call New OleDbCommand("UPDATE Options SET AmtConverted = 100, OptionBalance = 900", conn).ExecuteNonQuery()
+        End Using
+
+        Assert.Equal({clsYesNo.strClsYesNoDelete, clsErrorMsg.strClsErrorMsgDelSecurities("convert")}, Messages(Sub() frm.btnDelete.PerformClick()))
+        Assert.Equal(3, clsOtherLisRptIssuance.IssuanceReport(11).Rows.Count)
+    End Sub
+
+    ''' <summary>500,000 redeemable shares at 1.20 issued 1 Mar 2020, expiring 28 Feb 2025, 5% dividend.</summary>
+    Private Function NonConvertibleIssued() As NonPrefFullMarketPriceFrm
         Dim frm As NonPrefFullMarketPriceFrm = CType(Opened("NonPrefFullMarketPriceFrm"), NonPrefFullMarketPriceFrm)
         frm.btnAddNew.PerformClick()
         frm.cboSub.SelectedValue = 4
@@ -148,6 +206,12 @@ Public Class IssuanceScreensTests
         frm.dtpExpiry.Value = #2/28/2025#
         frm.txtDividend.Text = "5.00"
         Assert.Equal({clsYesNo.strClsYesNoShareIssue}, Messages(Sub() frm.btnSave.PerformClick()))
+        Return frm
+    End Function
+
+    <Fact>
+    Public Sub NonConvertiblePreferenceShareIsSavedWithItsBalanceAndListed()
+        Dim frm As NonPrefFullMarketPriceFrm = NonConvertibleIssued()
 
         Dim dtbl As DataTable = CType(frm.dgvPreference.DataSource, DataTable)
         Assert.Equal(1, dtbl.Rows.Count)
@@ -159,6 +223,27 @@ Public Class IssuanceScreensTests
         Dim dtblReport As DataTable = clsOtherLisRptIssuance.IssuanceReport(9)
         Assert.Equal(2, dtblReport.Rows.Count)
         Assert.Equal("NCPS", dtblReport.Rows(1)("colReportDesc"))
+    End Sub
+
+    <Fact>
+    Public Sub EditedNonConvertibleShareTakesItsBalanceAlong()
+        Dim frm As NonPrefFullMarketPriceFrm = NonConvertibleIssued()
+        DoubleClickFirstRow(frm.dgvPreference)
+        Assert.Equal({"500,000", "1.20", "Yes", "28 Feb 2025"}, {frm.txtNoIssue.Text, frm.txtPrice.Text, frm.cboRed.SelectedItem, frm.dtpExpiry.Text})
+        frm.txtNoIssue.Text = "600,000"
+        Assert.Equal({clsYesNo.strClsYesNoChanges}, Messages(Sub() frm.btnSave.PerformClick()))
+
+        Dim dtbl As DataTable = CType(frm.dgvPreference.DataSource, DataTable)
+        Assert.Equal({"600,000", "600,000"}, {dtbl.Rows(0)("NoOfShares"), dtbl.Rows(0)("PrefShareBalance")})
+    End Sub
+
+    <Fact>
+    Public Sub DeletedNonConvertibleShareFreesItsSubcategory()
+        Dim frm As NonPrefFullMarketPriceFrm = NonConvertibleIssued()
+        Assert.Equal({clsYesNo.strClsYesNoDelete}, Messages(Sub() frm.btnDelete.PerformClick()))
+        Assert.Equal(0, CType(frm.dgvPreference.DataSource, DataTable).Rows.Count)
+        Assert.Equal(1, clsOtherLisRptIssuance.IssuanceReport(9).Rows.Count)
+        Assert.Equal("NCPS", CType(frm.cboSub.DataSource, DataTable).Rows(0)("Name"))
     End Sub
 
     <Fact>
