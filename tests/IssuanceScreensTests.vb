@@ -17,12 +17,10 @@ Public Class IssuanceScreensTests
     Private ReadOnly lstForms As New List(Of Form)
 
     Public Sub New()
-        ' The template beside FinEPS.exe, built with it (tests/bin/<Configuration>/net48 and 003_FinEPS/src/bin/<Configuration>/net48).
-        Dim strBin As String = AppDomain.CurrentDomain.BaseDirectory.TrimEnd(Path.DirectorySeparatorChar)
-        Dim strTemplate As String = Path.Combine(strBin, "..", "..", "..", "..", "003_FinEPS", "src", "bin", Path.GetFileName(Path.GetDirectoryName(strBin)), "net48", "eps2.mdb")
+        ' The template as the FinEPS build makes it, copied beside the tests.
         Directory.CreateDirectory(strFolder)
         strApplicationPath = Path.Combine(strFolder, "TST.mdb")
-        File.Copy(strTemplate, strApplicationPath)
+        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "eps2.mdb"), strApplicationPath)
 
         Using conn As New OleDbConnection(New constr().ConnectDB())
             conn.Open()
