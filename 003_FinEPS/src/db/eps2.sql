@@ -10,6 +10,7 @@
 --   DATETIME dates, stored as text 'yyyy-MM-dd HH:mm:ss', read as DateTime
 --   YESNO    Access Yes/No, stored 0/1, read as Boolean
 --   TEXT     Access Text/Memo, read as String
+-- The amounts converted and redeemed start at 0, as an Access number field does.
 -- The rows at the end are those the code reads as given and no screen writes.
 
 CREATE TABLE AdjOnEarning (
@@ -97,8 +98,8 @@ CREATE TABLE ImpactOfRevise (
 
 CREATE TABLE LoanStock (
     ID INTEGER PRIMARY KEY AUTOINCREMENT,
-    AmtConverted DOUBLE,
-    AmtRedemption DOUBLE,
+    AmtConverted DOUBLE DEFAULT 0,
+    AmtRedemption DOUBLE DEFAULT 0,
     ExpiryDate DATETIME,
     FaceValue DOUBLE,
     Interest DOUBLE,
@@ -227,8 +228,8 @@ CREATE TABLE OptionRedemption (
 
 CREATE TABLE Options (
     ID INTEGER PRIMARY KEY AUTOINCREMENT,
-    AmtConverted DOUBLE,
-    AmtRedemption DOUBLE,
+    AmtConverted DOUBLE DEFAULT 0,
+    AmtRedemption DOUBLE DEFAULT 0,
     ExpiryDate DATETIME,
     IssueDate DATETIME,
     NoOfOption DOUBLE,
@@ -328,8 +329,8 @@ CREATE TABLE PrefRevisedRatio (
 
 CREATE TABLE PrefShare (
     ID INTEGER PRIMARY KEY AUTOINCREMENT,
-    AmtConverted DOUBLE,
-    AmtRedemption DOUBLE,
+    AmtConverted DOUBLE DEFAULT 0,
+    AmtRedemption DOUBLE DEFAULT 0,
     Dividend DOUBLE,
     ExpiryDate DATETIME,
     IssueDate DATETIME,
