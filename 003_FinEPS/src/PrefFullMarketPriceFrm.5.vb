@@ -284,7 +284,7 @@ Partial Public Class PrefFullMarketPriceFrm
                         OleDbCommand.ExecuteNonQuery()
 
                     Loop
-                    strFROM = "UPDATE ImpactOfRevise SET IssueDate = #" & dtpDate.Text & "# WHERE ID = " & intSelectedID
+                    strFROM = "UPDATE ImpactOfRevise SET IssueDate = #" & dtpDate.Text & "# WHERE ShareID = " & intSelectedID & " AND MainID = 2"
                     OleDbCommand.CommandText = strFROM
                     OleDbCommand.ExecuteNonQuery()
 
