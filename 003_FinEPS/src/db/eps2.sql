@@ -10,7 +10,7 @@
 --   DATETIME dates, stored as text 'yyyy-MM-dd HH:mm:ss', read as DateTime
 --   YESNO    Access Yes/No, stored 0/1, read as Boolean
 --   TEXT     Access Text/Memo, read as String
--- DEFAULT 0: the amounts converted and redeemed, which the issue screens leave to the table's default.
+-- The amounts converted and redeemed start at 0, as an Access number field does.
 -- The rows at the end are those the code reads as given and no screen writes.
 
 CREATE TABLE AdjOnEarning (
@@ -167,6 +167,7 @@ CREATE TABLE MarketPriceDaily (
 
 CREATE TABLE MarketPriceWeekly (
     ID INTEGER PRIMARY KEY AUTOINCREMENT,
+    MarketPrice DOUBLE,
     WeekStart DATETIME
 );
 
