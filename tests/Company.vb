@@ -72,25 +72,6 @@ Public MustInherit Class Company
         Return frm
     End Function
 
-    ''' <summary>Runs the action and returns the text of each message box it opened (Mono's MessageBoxForm), answering Yes where it asks.</summary>
-    Protected Shared Function Messages(ByVal act As Action) As List(Of String)
-        Dim lstText As New List(Of String)
-        Using tmr As New Timer With {.Interval = 50}
-            AddHandler tmr.Tick, Sub()
-                                     For Each frm As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                         If frm.GetType().Name = "MessageBoxForm" Then
-                                             lstText.Add(CStr(frm.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(frm)))
-                                             Dim btnYes As Button = frm.Controls.OfType(Of Button).FirstOrDefault(Function(btn) btn.Text.Replace("&", "") = "Yes")
-                                             If btnYes IsNot Nothing Then btnYes.PerformClick() Else frm.Close()
-                                         End If
-                                     Next
-                                 End Sub
-            tmr.Start()
-            act()
-        End Using
-        Return lstText
-    End Function
-
     ''' <summary>The EPS report's own check: Display on RptParam for the financial year.</summary>
     Protected Function ReportMessages() As List(Of String)
         Dim frm As RptParam = Opened(Of RptParam)()

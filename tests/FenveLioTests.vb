@@ -4,7 +4,7 @@ Imports FenveLio
 
 ''' <summary>
 ''' The patch program through frmPatch: a folder is chosen, Patch is clicked, and the message the
-''' form shows is read from the message box and closed.
+''' form shows is read from the message box and answered.
 ''' </summary>
 Public Class FenveLioTests
     Implements IDisposable
@@ -44,23 +44,7 @@ Public Class FenveLioTests
 
     ''' <summary>Clicks Patch and returns the text of the message box it shows.</summary>
     Private Function ClickPatch() As String
-        Dim strMessage As String = Nothing
-        Dim tmr As New Timer With {.Interval = 100}
-        AddHandler tmr.Tick,
-            Sub()
-                For Each f As Form In Application.OpenForms
-                    If f.GetType().Name = "MessageBoxForm" Then
-                        strMessage = CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f))
-                        tmr.Stop()
-                        f.Close()
-                        Exit For
-                    End If
-                Next
-            End Sub
-        tmr.Start()
-        CType(frm.Controls.Find("btnPatch", True)(0), Button).PerformClick()
-        tmr.Stop()
-        Return strMessage
+        Return Messages(Sub() CType(frm.Controls.Find("btnPatch", True)(0), Button).PerformClick()).Single()
     End Function
 
     Private Function ResourceString(ByVal strKey As String) As String

@@ -52,29 +52,6 @@ Public Class MarketPriceTests
         Return lstForms.Last()
     End Function
 
-    ''' <summary>
-    ''' Runs the action and returns the text of each message box it opened (Mono's MessageBoxForm),
-    ''' answering No to the question strNo and Yes to any other.
-    ''' </summary>
-    Private Shared Function Messages(ByVal act As Action, Optional ByVal strNo As String = Nothing) As List(Of String)
-        Dim lstText As New List(Of String)
-        Using tmr As New Timer With {.Interval = 50}
-            AddHandler tmr.Tick, Sub()
-                                     For Each frm As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                         If frm.GetType().Name = "MessageBoxForm" Then
-                                             Dim strText As String = CStr(frm.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(frm))
-                                             lstText.Add(strText)
-                                             Dim btnAnswer As Button = frm.Controls.OfType(Of Button).FirstOrDefault(Function(btn) btn.Text.Replace("&", "") = If(strText = strNo, "No", "Yes"))
-                                             If btnAnswer IsNot Nothing Then btnAnswer.PerformClick() Else frm.Close()
-                                         End If
-                                     Next
-                                 End Sub
-            tmr.Start()
-            act()
-        End Using
-        Return lstText
-    End Function
-
     ''' <summary>frmDailyRange: the days from dteStart to dteEnd listed, each trading day priced dblPrice, then Save.</summary>
     Private Function SaveRange(ByVal dteStart As Date, ByVal dteEnd As Date, ByVal dblPrice As Double, Optional ByVal strNo As String = Nothing) As List(Of String)
         Dim frm As frmDailyRange = Opened(Of frmDailyRange)()

@@ -124,24 +124,6 @@ Public Class OptionReportTests
         GetType(ComboBox).GetMethod("OnSelectionChangeCommitted", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(cbo, {EventArgs.Empty})
     End Sub
 
-    ''' <summary>Runs the action and returns the text of each message box it opened (Mono's MessageBoxForm), closing each one.</summary>
-    Private Shared Function Messages(ByVal act As Action) As List(Of String)
-        Dim lstText As New List(Of String)
-        Using tmr As New Timer With {.Interval = 50}
-            AddHandler tmr.Tick, Sub()
-                                     For Each frm As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                         If frm.GetType().Name = "MessageBoxForm" Then
-                                             lstText.Add(CStr(frm.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(frm)))
-                                             frm.Close()
-                                         End If
-                                     Next
-                                 End Sub
-            tmr.Start()
-            act()
-        End Using
-        Return lstText
-    End Function
-
     ''' <summary>Display Report on FY2024, and the data source the viewer got, with its report definition beside the program.</summary>
     Private Function Displayed(ByVal frm As Form, ByVal rptVw As Microsoft.Reporting.WinForms.ReportViewer, ByVal btnDisplay As Button, ByVal cboYear As ComboBox, ByVal strSource As String) As DataTable
         PickYear(cboYear, "FY2024")

@@ -87,25 +87,6 @@ Public Class OptionWarrantScreensTests
         Return lstForms.Last()
     End Function
 
-    ''' <summary>Runs the action and returns the text of each message box it opened (Mono's MessageBoxForm), answering Yes where it asks.</summary>
-    Private Shared Function Messages(ByVal act As Action) As List(Of String)
-        Dim lstText As New List(Of String)
-        Using tmr As New Timer With {.Interval = 50}
-            AddHandler tmr.Tick, Sub()
-                                     For Each frm As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                         If frm.GetType().Name = "MessageBoxForm" Then
-                                             lstText.Add(CStr(frm.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(frm)))
-                                             Dim btnYes As Button = frm.Controls.OfType(Of Button).FirstOrDefault(Function(btn) btn.Text.Replace("&", "") = "Yes")
-                                             If btnYes IsNot Nothing Then btnYes.PerformClick() Else frm.Close()
-                                         End If
-                                     Next
-                                 End Sub
-            tmr.Start()
-            act()
-        End Using
-        Return lstText
-    End Function
-
     Private Function Balance(ByVal intID As Integer) As Double()
         Dim drow As DataRow = dtblMain("SELECT OptionBalance, AmtConverted, AmtRedemption FROM Options WHERE ID = ?", intID).Rows(0)
         Return {CDbl(drow(0)), If(IsDBNull(drow(1)), 0, CDbl(drow(1))), If(IsDBNull(drow(2)), 0, CDbl(drow(2)))}

@@ -77,24 +77,6 @@ Public Class ReportTests
         Return CType(lstForms.Last(), T)
     End Function
 
-    ''' <summary>Runs the action and returns the text of each message box it opened (Mono's MessageBoxForm), closing each one.</summary>
-    Private Shared Function Messages(ByVal act As Action) As List(Of String)
-        Dim lstText As New List(Of String)
-        Using tmr As New Timer With {.Interval = 50}
-            AddHandler tmr.Tick, Sub()
-                                     For Each frm As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                         If frm.GetType().Name = "MessageBoxForm" Then
-                                             lstText.Add(CStr(frm.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(frm)))
-                                             frm.Close()
-                                         End If
-                                     Next
-                                 End Sub
-            tmr.Start()
-            act()
-        End Using
-        Return lstText
-    End Function
-
     ''' <summary>The one data source the viewer shows, after checking that its report definition beside the program declares it.</summary>
     Private Shared Function Shown(ByVal rptVw As ReportViewer, ByVal strReportName As String) As ReportDataSource
         Assert.True(rptVw.Enabled)

@@ -53,15 +53,20 @@ End Class
 
 Friend Module MessageBoxes
 
-    ''' <summary>Runs the action and returns the text of each message box it opened (Mono's MessageBoxForm), closing each one.</summary>
-    Friend Function Messages(ByVal act As Action) As List(Of String)
+    ''' <summary>
+    ''' Runs the action and returns the text of each message box it opened (Mono's MessageBoxForm), answering No to the
+    ''' question strNo, and Yes, or else OK, to each other.
+    ''' </summary>
+    Friend Function Messages(ByVal act As Action, Optional ByVal strNo As String = Nothing) As List(Of String)
         Dim lstText As New List(Of String)
         Using tmr As New Timer With {.Interval = 50}
             AddHandler tmr.Tick, Sub()
                                      For Each frm As Form In Application.OpenForms.Cast(Of Form).ToList()
                                          If frm.GetType().Name = "MessageBoxForm" Then
-                                             lstText.Add(CStr(frm.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(frm)))
-                                             frm.Close()
+                                             Dim strText As String = CStr(frm.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(frm))
+                                             lstText.Add(strText)
+                                             Dim btnAnswer As Button = frm.Controls.OfType(Of Button).FirstOrDefault(Function(btn) {If(strText = strNo, "No", "Yes"), "OK"}.Contains(btn.Text.Replace("&", "")))
+                                             If btnAnswer IsNot Nothing Then btnAnswer.PerformClick() Else frm.Close()
                                          End If
                                      Next
                                  End Sub

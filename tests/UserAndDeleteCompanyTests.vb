@@ -101,27 +101,6 @@ Public Class UserAndDeleteCompanyTests
         strOriginalEPS2ApplicationPath = Application.StartupPath & "\eps2.mdb"
     End Sub
 
-    ''' <summary>
-    ''' Runs the action and returns the text of each message box it opened (Mono's MessageBoxForm),
-    ''' answering each one with the given button.
-    ''' </summary>
-    Private Shared Function Messages(ByVal act As Action, Optional ByVal answer As DialogResult = DialogResult.OK) As List(Of String)
-        Dim lstText As New List(Of String)
-        Using tmr As New Timer With {.Interval = 50}
-            AddHandler tmr.Tick, Sub()
-                                     For Each frm As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                         If frm.GetType().Name = "MessageBoxForm" Then
-                                             lstText.Add(CStr(frm.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(frm)))
-                                             frm.DialogResult = answer
-                                         End If
-                                     Next
-                                 End Sub
-            tmr.Start()
-            act()
-        End Using
-        Return lstText
-    End Function
-
     Private Function OpenUserSetup() As frmUser
         mdi.UserSetupToolStripMenuItem1.PerformClick()
         Return mdi.MdiChildren.OfType(Of frmUser).Single()
@@ -134,7 +113,7 @@ Public Class UserAndDeleteCompanyTests
         frm.txtName.Text = "User " & strID
         frm.txtPassword.Text = strPassword
         frm.txtConfirm.Text = strPassword
-        Return Messages(Sub() frm.btnSave.PerformClick(), DialogResult.Yes)
+        Return Messages(Sub() frm.btnSave.PerformClick())
     End Function
 
     Private Function UserRow(ByVal frm As frmUser, ByVal strID As String) As DataGridViewRow
@@ -187,7 +166,7 @@ Public Class UserAndDeleteCompanyTests
         frm.txtPassword.Text = "newpw"
         frm.txtConfirm.Text = "newpw"
 
-        Assert.Equal({strClsYesNoChanges}, Messages(Sub() frm.btnSave.PerformClick(), DialogResult.Yes))
+        Assert.Equal({strClsYesNoChanges}, Messages(Sub() frm.btnSave.PerformClick()))
 
         Assert.Equal({strClsErrorMsgSVerifyIDandPW}, LogIn("clerk", "oldpw"))
         Assert.Empty(LogIn("clerk", "newpw"))
@@ -200,7 +179,7 @@ Public Class UserAndDeleteCompanyTests
         AddUser(frm, "clerk", "clerkpw")
         frm.dgvUser.CurrentCell = UserRow(frm, "clerk").Cells("UserID")
 
-        Assert.Equal({strClsYesNoDeleteUser}, Messages(Sub() frm.btnDelete.PerformClick(), DialogResult.Yes))
+        Assert.Equal({strClsYesNoDeleteUser}, Messages(Sub() frm.btnDelete.PerformClick()))
 
         Assert.Null(UserRow(frm, "clerk"))
         Assert.Equal({strClsErrorMsgSVerifyIDandPW}, LogIn("clerk", "clerkpw"))
@@ -210,7 +189,7 @@ Public Class UserAndDeleteCompanyTests
     Public Sub UserSetupKeepsTheAdminUserAndRefusesATakenUserIDAndAnUnverifiedPassword()
         Dim frm As frmUser = OpenUserSetup()
         frm.dgvUser.CurrentCell = UserRow(frm, "admin").Cells("UserID")
-        Assert.Equal({strClsErrorMsgSDeleteAdminUser}, Messages(Sub() frm.btnDelete.PerformClick(), DialogResult.Yes))
+        Assert.Equal({strClsErrorMsgSDeleteAdminUser}, Messages(Sub() frm.btnDelete.PerformClick()))
 
         Assert.Equal({strClsErrorMsgSSameUserID}, AddUser(frm, "admin", "otherpw"))
 
@@ -219,7 +198,7 @@ Public Class UserAndDeleteCompanyTests
         frm.txtName.Text = "Clerk"
         frm.txtPassword.Text = "clerkpw"
         frm.txtConfirm.Text = "clerkpx"
-        Assert.Equal({strClsErrorMsgSNerifyPW}, Messages(Sub() frm.btnSave.PerformClick(), DialogResult.Yes))
+        Assert.Equal({strClsErrorMsgSNerifyPW}, Messages(Sub() frm.btnSave.PerformClick()))
 
         Assert.Equal({"admin"}, frm.dgvUser.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("UserID").Value)))
         Assert.Empty(LogIn("admin", AdminPassword))
@@ -232,7 +211,7 @@ Public Class UserAndDeleteCompanyTests
         mdi.DeleteCompanyToolStripMenuItem.PerformClick()
         Dim frm As frmDelete = mdi.MdiChildren.OfType(Of frmDelete).Single()
 
-        Assert.Equal({strClsYesNoDeleteComp}, Messages(Sub() frm.btnYes.PerformClick(), DialogResult.Yes))
+        Assert.Equal({strClsYesNoDeleteComp}, Messages(Sub() frm.btnYes.PerformClick()))
         frm.txtPassword.Text = AdminPassword
         ' The session ends with a restart, which the test host refuses.
         Assert.Equal({strClsErrorMsgSDeleteSuccess},
@@ -246,7 +225,7 @@ Public Class UserAndDeleteCompanyTests
     Public Sub DeleteCompanyRefusesAWrongPasswordAndKeepsTheCompany()
         mdi.DeleteCompanyToolStripMenuItem.PerformClick()
         Dim frm As frmDelete = mdi.MdiChildren.OfType(Of frmDelete).Single()
-        Messages(Sub() frm.btnYes.PerformClick(), DialogResult.Yes)
+        Messages(Sub() frm.btnYes.PerformClick())
         frm.txtPassword.Text = "wrong"
 
         Assert.Equal({strClsErrorMsgSPW}, Messages(Sub() frm.btnFinish.PerformClick()))
