@@ -5,8 +5,9 @@ Imports System.Data.OleDb
 
 ''' <summary>
 ''' The company database the screen tests work on: the template eps2.mdb copied into a temp folder,
-''' with one financial year of four quarters and twelve months and preference share and option subcategories,
-''' logged in as the template's admin. A test class inherits it, so each test gets a company of its own.
+''' with financial years of four quarters and twelve months (FY2024 unless the class names other Years) and
+''' the subcategories of SubCategories, logged in as the template's admin on a trial copy. A test class
+''' inherits it, so each test gets a company of its own.
 ''' </summary>
 Public MustInherit Class Company
     Implements IDisposable
@@ -25,27 +26,30 @@ Public MustInherit Class Company
         strApplicationPath = Path.Combine(strFolder, "TST.mdb")
         File.Copy(strTemplate, strApplicationPath)
 
-        Dim lstSQL As New List(Of String) From {
-            "INSERT INTO PeriodYear(FiscalYear, Description, StartDate, EndDate, NoOfDays, ReportDate, TaxRate) VALUES('FY2024', 'FY2024', #01 Jan 2024#, #31 Dec 2024#, 366, #30 Apr 2025#, 24)",
-            "INSERT INTO SubCategory(ID, Name, Description, MainCategoryID, NewCategory) VALUES(2, 'Pref A', 'Pref A', 2, 0)",
-            "INSERT INTO SubCategory(ID, Name, Description, MainCategoryID, NewCategory) VALUES(3, 'Option A', 'Option A', 4, 0)"}
-        For intMonth As Integer = 1 To 12
-            Dim dtStart As New Date(2024, intMonth, 1)
-            If intMonth Mod 3 = 1 Then
-                lstSQL.Add(String.Format("INSERT INTO PeriodQuarter(Description, YearID, StartDate, EndDate, NoOfDays, ReportDate) VALUES('Quarter {0}', 1, #{1:dd MMM yyyy}#, #{2:dd MMM yyyy}#, {3}, #{4:dd MMM yyyy}#)",
-                                         (intMonth + 2) \ 3, dtStart, dtStart.AddMonths(3).AddDays(-1), (dtStart.AddMonths(3) - dtStart).Days, dtStart.AddMonths(5).AddDays(-1)))
-            End If
-            lstSQL.Add(String.Format("INSERT INTO PeriodMonth(Description, YearID, QuarterId, StartDate, EndDate, NoOfDays) VALUES('{0}', 1, {1}, #{2:dd MMM yyyy}#, #{3:dd MMM yyyy}#, {4})",
-                                     MonthName(intMonth), (intMonth + 2) \ 3, dtStart, dtStart.AddMonths(1).AddDays(-1), Date.DaysInMonth(2024, intMonth)))
+        Dim lstSQL As New List(Of String)
+        For Each strValues As String In SubCategories()
+            lstSQL.Add("INSERT INTO SubCategory(ID, Name, Description, MainCategoryID, NewCategory) VALUES(" & strValues & ")")
         Next
-        Using conn As New OleDbConnection(New constr().ConnectDB())
-            conn.Open()
-            For Each strSQL As String In lstSQL
-                Call New OleDbCommand(strSQL, conn).ExecuteNonQuery()
+        Dim intYears() As Integer = Years()
+        For intYearID As Integer = 1 To intYears.Length
+            Dim intYear As Integer = intYears(intYearID - 1)
+            lstSQL.Add(String.Format("INSERT INTO PeriodYear(FiscalYear, Description, StartDate, EndDate, NoOfDays, ReportDate, TaxRate) VALUES('FY{0}', 'FY{0}', #01 Jan {0}#, #31 Dec {0}#, {1}, #30 Apr {2}#, 24)",
+                                     intYear, New Date(intYear, 12, 31).DayOfYear, intYear + 1))
+            For intMonth As Integer = 1 To 12
+                Dim dtStart As New Date(intYear, intMonth, 1)
+                Dim intQuarterID As Integer = (intYearID - 1) * 4 + (intMonth + 2) \ 3
+                If intMonth Mod 3 = 1 Then
+                    lstSQL.Add(String.Format("INSERT INTO PeriodQuarter(Description, YearID, StartDate, EndDate, NoOfDays, ReportDate) VALUES('Quarter {0}', {1}, #{2:dd MMM yyyy}#, #{3:dd MMM yyyy}#, {4}, #{5:dd MMM yyyy}#)",
+                                             (intMonth + 2) \ 3, intYearID, dtStart, dtStart.AddMonths(3).AddDays(-1), (dtStart.AddMonths(3) - dtStart).Days, dtStart.AddMonths(5).AddDays(-1)))
+                End If
+                lstSQL.Add(String.Format("INSERT INTO PeriodMonth(Description, YearID, QuarterId, StartDate, EndDate, NoOfDays) VALUES('{0}', {1}, {2}, #{3:dd MMM yyyy}#, #{4:dd MMM yyyy}#, {5})",
+                                         MonthName(intMonth), intYearID, intQuarterID, dtStart, dtStart.AddMonths(1).AddDays(-1), Date.DaysInMonth(intYear, intMonth)))
             Next
-        End Using
+        Next
+        Execute(lstSQL.ToArray())
 
-        ' What frmSplashLogin leaves behind for the admin: the company file and the group's rights.
+        ' What frmSplashLogin leaves behind for the admin: the company file, the group's rights and no data
+        ' lock; the licence check leaves a trial copy.
         Dim dtblRights As DataTable = dtblMain("SELECT formCode, SaveAction, UpdateAction, DeleteAction, ViewAction, UserSetup.UserID " &
                                                "FROM SecuritiesTrans INNER JOIN UserSetup ON SecuritiesTrans.GroupID = UserSetup.GroupID " &
                                                "WHERE SecuritiesTrans.GroupID = ? AND UserSetup.UserID = ?", 1, "admin")
@@ -55,21 +59,49 @@ Public MustInherit Class Company
         strDateFormat = "dd MMM yyyy"
         blnDataLock = False
         intDataLockYearID = 0
+        strDataLockYear = "01 Jan 1888"
+        blnTrialVersion = True
     End Sub
+
+    ''' <summary>The calendar years the company has a financial year for, its ID counted from 1 in this order.</summary>
+    Protected Overridable Function Years() As Integer()
+        Return {2024}
+    End Function
+
+    ''' <summary>The subcategories the company starts with beside the template's ordinary share, each the VALUES of ID, Name, Description, MainCategoryID, NewCategory.</summary>
+    Protected Overridable Function SubCategories() As String()
+        Return {PrefSubID & ", 'Pref A', 'Pref A', 2, 0", OptionSubID & ", 'Option A', 'Option A', 4, 0"}
+    End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
         For Each frm As Form In lstForms
             frm.Dispose()
         Next
+        blnTrialVersion = False
         Directory.Delete(strFolder, True)
     End Sub
 
-    ''' <summary>As mdlMenu.ShowForm builds a screen: by its class name in the FinEPS assembly.</summary>
+    Protected Shared Sub Execute(ByVal ParamArray strSQL() As String)
+        Using conn As New OleDbConnection(New constr().ConnectDB())
+            conn.Open()
+            For Each strOne As String In strSQL
+                Call New OleDbCommand(strOne, conn).ExecuteNonQuery()
+            Next
+        End Using
+    End Sub
+
+    ''' <summary>The screen as the menu opens it: mdlMenu.ShowForm by class name, a child of frmMDI.</summary>
+    Protected Function Opened(ByVal strName As String) As Form
+        Dim frmMain As frmMDI = FinEPS.My.MyProject.Forms.frmMDI
+        ' As after the login: the main window is shown, its menus set from the rights.
+        If Not frmMain.Visible Then frmMain.Show()
+        Assert.Equal(strName, ShowForm(strName, frmMain)(0))
+        lstForms.Add(frmMain.MdiChildren.Single(Function(frm) frm.Name = strName AndAlso Not lstForms.Contains(frm)))
+        Return lstForms.Last()
+    End Function
+
     Protected Function Opened(Of T As Form)() As T
-        Dim frm As T = CType(AppDomain.CurrentDomain.CreateInstanceAndUnwrap("FinEPS", "FinEPS." & GetType(T).Name), T)
-        lstForms.Add(frm)
-        frm.Show()
-        Return frm
+        Return CType(Opened(GetType(T).Name), T)
     End Function
 
     ''' <summary>The EPS report's own check: Display on RptParam for the financial year.</summary>
