@@ -1,81 +1,26 @@
 Imports System.IO
-Imports System.Data.OleDb
 Imports FinEPS
 Imports SolleZo
 Imports Microsoft.Reporting.WinForms
 
 ''' <summary>
 ''' The report screens (issue 8): RptParam and frmOtherListingRpt opened from the menu, their Display
-''' and what the viewer is given, on a company database copied from the template eps2.mdb into a temp
-''' folder with the financial year 2024, 1,000,000 ordinary shares at full market price and a profit
-''' of 1,000 a month, logged in as the template's admin on a trial copy.
+''' and what the viewer is given, on the company of Company with 1,000,000 ordinary shares at full
+''' market price and a profit of 1,000 a month.
 ''' </summary>
 <Collection("FinEPS company")>
 Public Class ReportTests
-    Implements IDisposable
-
-    Private ReadOnly strFolder As String = Path.Combine(Path.GetTempPath(), "Report-" & Guid.NewGuid().ToString("N"))
-    Private ReadOnly lstForms As New List(Of Form)
+    Inherits Company
 
     Public Sub New()
-        Dim strBin As String = AppDomain.CurrentDomain.BaseDirectory.TrimEnd(Path.DirectorySeparatorChar)
-        Dim strTemplate As String = Path.Combine(strBin, "..", "..", "..", "..", "003_FinEPS", "src", "bin", Path.GetFileName(Path.GetDirectoryName(strBin)), "net48", "eps2.mdb")
-        Directory.CreateDirectory(strFolder)
-        strApplicationPath = Path.Combine(strFolder, "TST.mdb")
-        File.Copy(strTemplate, strApplicationPath)
-
         Dim lstSQL As New List(Of String) From {
-            "INSERT INTO PeriodYear(FiscalYear, Description, StartDate, EndDate, NoOfDays, ReportDate, TaxRate) VALUES('FY2024', 'FY2024', #01 Jan 2024#, #31 Dec 2024#, 366, #30 Apr 2025#, 24)",
             "INSERT INTO OrdShare(IssueDate, NoOfShares, IssuePrice, SubCategoryID, TypeOfShareID, PaymentMethod) VALUES(#01 Jan 2024#, 1000000, 1, 1, 1, 1)",
             "INSERT INTO PaymentMethod(ShareID, PaymentDate, PaymentAmount) VALUES(1, #01 Jan 2024#, 1000000)"}
         For intMonth As Integer = 1 To 12
-            Dim dtStart As New Date(2024, intMonth, 1)
-            If intMonth Mod 3 = 1 Then
-                lstSQL.Add(String.Format("INSERT INTO PeriodQuarter(Description, YearID, StartDate, EndDate, NoOfDays, ReportDate) VALUES('Quarter {0}', 1, #{1:dd MMM yyyy}#, #{2:dd MMM yyyy}#, {3}, #{4:dd MMM yyyy}#)",
-                                         (intMonth + 2) \ 3, dtStart, dtStart.AddMonths(3).AddDays(-1), (dtStart.AddMonths(3) - dtStart).Days, dtStart.AddMonths(5).AddDays(-1)))
-            End If
-            lstSQL.Add(String.Format("INSERT INTO PeriodMonth(Description, YearID, QuarterId, StartDate, EndDate, NoOfDays) VALUES('{0}', 1, {1}, #{2:dd MMM yyyy}#, #{3:dd MMM yyyy}#, {4})",
-                                     MonthName(intMonth), (intMonth + 2) \ 3, dtStart, dtStart.AddMonths(1).AddDays(-1), Date.DaysInMonth(2024, intMonth)))
             lstSQL.Add("INSERT INTO OperationProfitOrLoss(YearId, QuarterId, MonthId, ProfitCon, ProfitDcon, Total) VALUES(1, 0, " & intMonth & ", 1000, 0, 1000)")
         Next
         Execute(lstSQL.ToArray())
-
-        ' What frmSplashLogin leaves behind for the admin: the group's rights; the licence check leaves a trial copy.
-        Dim dtblRights As DataTable = dtblMain("SELECT formCode, SaveAction, UpdateAction, DeleteAction, ViewAction, UserSetup.UserID " &
-                                               "FROM SecuritiesTrans INNER JOIN UserSetup ON SecuritiesTrans.GroupID = UserSetup.GroupID " &
-                                               "WHERE SecuritiesTrans.GroupID = ? AND UserSetup.UserID = ?", 1, "admin")
-        dtLoginAction.Rows.Clear()
-        dtLoginAction.Columns.Clear()
-        dtLoginAction.Merge(dtblRights)
-        blnDataLock = False
-        blnTrialVersion = True
     End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        For Each frm As Form In lstForms
-            frm.Dispose()
-        Next
-        blnTrialVersion = False
-        Directory.Delete(strFolder, True)
-    End Sub
-
-    Private Shared Sub Execute(ByVal ParamArray strSQL() As String)
-        Using conn As New OleDbConnection(New constr().ConnectDB())
-            conn.Open()
-            For Each strOne As String In strSQL
-                Call New OleDbCommand(strOne, conn).ExecuteNonQuery()
-            Next
-        End Using
-    End Sub
-
-    ''' <summary>The screen as the menu opens it: mdlMenu.ShowForm by class name, a child of frmMDI.</summary>
-    Private Function Opened(Of T As Form)() As T
-        Dim frmMain As frmMDI = FinEPS.My.MyProject.Forms.frmMDI
-        If Not frmMain.Visible Then frmMain.Show()
-        Assert.Equal(GetType(T).Name, ShowForm(GetType(T).Name, frmMain)(0))
-        lstForms.Add(frmMain.MdiChildren.OfType(Of T).Single())
-        Return CType(lstForms.Last(), T)
-    End Function
 
     ''' <summary>The one data source the viewer shows, after checking that its report definition beside the program declares it.</summary>
     Private Shared Function Shown(ByVal rptVw As ReportViewer, ByVal strReportName As String) As ReportDataSource
