@@ -1,66 +1,21 @@
-Imports System.IO
-Imports System.Data.OleDb
 Imports FinEPS
 Imports SolleZo
 
 ''' <summary>
 ''' The Issuance menu's screens of issue 13: frmOption, frmWarrant and NonPrefFullMarketPriceFrm,
-''' opened as mdlMenu.ShowForm opens them, on a company database copied from the template eps2.mdb
-''' into a temp folder, with the first full-market-price issue the issue screens require and one
-''' new subcategory of each kind, logged in as the template's admin on a trial copy.
+''' opened as mdlMenu.ShowForm opens them, on the company of Company with the first full-market-price
+''' issue the issue screens require and one new subcategory of each kind.
 ''' </summary>
 <Collection("FinEPS company")>
 Public Class IssuanceScreensTests
-    Implements IDisposable
-
-    Private ReadOnly strFolder As String = Path.Combine(Path.GetTempPath(), "IssuanceScreens-" & Guid.NewGuid().ToString("N"))
-    Private ReadOnly lstForms As New List(Of Form)
+    Inherits Company
 
     Public Sub New()
-        ' The template as the FinEPS build makes it, copied beside the tests.
-        Directory.CreateDirectory(strFolder)
-        strApplicationPath = Path.Combine(strFolder, "TST.mdb")
-        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "eps2.mdb"), strApplicationPath)
-
-        Using conn As New OleDbConnection(New constr().ConnectDB())
-            conn.Open()
-            For Each strSQL As String In New String() {
-                "INSERT INTO OrdShare(SubCategoryID, TypeOfShareID, IssueDate, NoOfShares) VALUES(1, 1, #01 Jan 2019#, 1000000)",
-                "INSERT INTO SubCategory(ID, Name, Description, MainCategoryID, NewCategory) VALUES(2, 'ESOS', 'ESOS', 4, 1)",
-                "INSERT INTO SubCategory(ID, Name, Description, MainCategoryID, NewCategory) VALUES(3, 'Warrant A', 'Warrant A', 5, 1)",
-                "INSERT INTO SubCategory(ID, Name, Description, MainCategoryID, NewCategory) VALUES(4, 'NCPS', 'NCPS', 6, 1)"}
-                Call New OleDbCommand(strSQL, conn).ExecuteNonQuery()
-            Next
-        End Using
-
-        ' What frmSplashLogin leaves behind for the admin: the group's rights and the date format.
-        Dim dtblRights As DataTable = dtblMain("SELECT formCode, SaveAction, UpdateAction, DeleteAction, ViewAction, UserSetup.UserID " &
-                                               "FROM SecuritiesTrans INNER JOIN UserSetup ON SecuritiesTrans.GroupID = UserSetup.GroupID " &
-                                               "WHERE SecuritiesTrans.GroupID = ? AND UserSetup.UserID = ?", 1, "admin")
-        dtLoginAction.Rows.Clear()
-        dtLoginAction.Columns.Clear()
-        dtLoginAction.Merge(dtblRights)
-        strDateFormat = "dd MMM yyyy"
-        blnDataLock = False
-        blnTrialVersion = True
+        Execute("INSERT INTO OrdShare(SubCategoryID, TypeOfShareID, IssueDate, NoOfShares) VALUES(1, 1, #01 Jan 2019#, 1000000)")
     End Sub
 
-    Public Sub Dispose() Implements IDisposable.Dispose
-        For Each frm As Form In lstForms
-            frm.Dispose()
-        Next
-        blnTrialVersion = False
-        Directory.Delete(strFolder, True)
-    End Sub
-
-    ''' <summary>The screen as the menu opens it: mdlMenu.ShowForm by class name, a child of frmMDI.</summary>
-    Private Function Opened(ByVal strName As String) As Form
-        Dim frmMain As frmMDI = FinEPS.My.MyProject.Forms.frmMDI
-        ' As after the login: the main window is shown, its menus set from the rights.
-        If Not frmMain.Visible Then frmMain.Show()
-        Assert.Equal(strName, ShowForm(strName, frmMain)(0))
-        lstForms.Add(frmMain.MdiChildren.Single(Function(frm) frm.Name = strName))
-        Return lstForms.Last()
+    Protected Overrides Function SubCategories() As String()
+        Return {"2, 'ESOS', 'ESOS', 4, 1", "3, 'Warrant A', 'Warrant A', 5, 1", "4, 'NCPS', 'NCPS', 6, 1"}
     End Function
 
     ''' <summary>Leaving the date picker as the user does, which runs its Validated handler.</summary>
@@ -164,10 +119,7 @@ Public Class IssuanceScreensTests
         Dim frm As frmOption = CType(Opened("frmOption"), frmOption)
         EnterTwoPeriods(frm, 2)
         Messages(Sub() frm.btnSave.PerformClick())
-        Using conn As New OleDbConnection(New constr().ConnectDB())
-            conn.Open()
-            Call New OleDbCommand("UPDATE Options SET AmtConverted = 100, OptionBalance = 900", conn).ExecuteNonQuery()
-        End Using
+        Execute("UPDATE Options SET AmtConverted = 100, OptionBalance = 900")
 
         Assert.Equal({clsYesNo.strClsYesNoDelete, clsErrorMsg.strClsErrorMsgDelSecurities("convert")}, Messages(Sub() frm.btnDelete.PerformClick()))
         Assert.Equal(3, clsOtherLisRptIssuance.IssuanceReport(11).Rows.Count)
