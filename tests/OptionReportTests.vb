@@ -5,45 +5,20 @@ Imports SolleZo
 
 ''' <summary>
 ''' The option/warrant reports (issue 18): frmRptExercise and frmRptMovement, opened as mdlMenu.ShowForm
-''' opens them, on a company database copied from the template eps2.mdb into a temp folder, with the
-''' financial years 2023 and 2024, a daily market price for each of their days, and an option of 10,000
-''' issued on 1 Mar 2023 (through clsIssueOptionWarrant) and exercised 3,000 in May 2023 and 2,000 in
-''' May 2024; logged in as the template's admin on a trial copy.
+''' opens them, on the company of Company with the financial years 2023 and 2024, a daily market price
+''' for each of their days, and an option of 10,000 issued on 1 Mar 2023 (through clsIssueOptionWarrant)
+''' and exercised 3,000 in May 2023 and 2,000 in May 2024.
 ''' </summary>
 <Collection("FinEPS company")>
 Public Class OptionReportTests
-    Implements IDisposable
+    Inherits Company
 
-    Private ReadOnly strFolder As String = Path.Combine(Path.GetTempPath(), "OptionReport-" & Guid.NewGuid().ToString("N"))
-    Private ReadOnly lstForms As New List(Of Form)
     Private ReadOnly intSubID As Integer
 
     Public Sub New()
-        ' The template beside FinEPS.exe, built with it (003_FinEPS/src/bin/<Configuration>/net48).
-        Dim strBin As String = AppDomain.CurrentDomain.BaseDirectory.TrimEnd(Path.DirectorySeparatorChar)
-        Dim strTemplate As String = Path.Combine(strBin, "..", "..", "..", "..", "003_FinEPS", "src", "bin", Path.GetFileName(Path.GetDirectoryName(strBin)), "net48", "eps2.mdb")
-        Directory.CreateDirectory(strFolder)
-        strApplicationPath = Path.Combine(strFolder, "TST.mdb")
-        File.Copy(strTemplate, strApplicationPath)
-
         Using conn As New OleDbConnection(New constr().ConnectDB())
             conn.Open()
             Dim trans As OleDbTransaction = conn.BeginTransaction()
-            ' The years, quarters and months as frmFiscalYear writes them.
-            For intYear As Integer = 2023 To 2024
-                Dim intYearID As Integer = Execute(conn, trans, "INSERT INTO PeriodYear(FiscalYear, TaxRate, ReportDate, Description, StartDate, EndDate, NoOfDays) VALUES(?, ?, ?, ?, ?, ?, ?)",
-                                                   "FY" & intYear, 24, New Date(intYear + 1, 4, 30), "FY" & intYear, New Date(intYear, 1, 1), New Date(intYear, 12, 31), 365)
-                For intQuarter As Integer = 0 To 3
-                    Dim dtQuarter As New Date(intYear, intQuarter * 3 + 1, 1)
-                    Dim intQuarterID As Integer = Execute(conn, trans, "INSERT INTO PeriodQuarter(Description, YearID, StartDate, EndDate, NoOfDays, ReportDate) VALUES(?, ?, ?, ?, ?, ?)",
-                                                          "Quarter " & intQuarter + 1, intYearID, dtQuarter, dtQuarter.AddMonths(3).AddDays(-1), (dtQuarter.AddMonths(3) - dtQuarter).Days, dtQuarter.AddMonths(5).AddDays(-1))
-                    For intMonth As Integer = 0 To 2
-                        Dim dtMonth As Date = dtQuarter.AddMonths(intMonth)
-                        Execute(conn, trans, "INSERT INTO PeriodMonth(Description, YearID, QuarterId, StartDate, EndDate, NoOfDays) VALUES(?, ?, ?, ?, ?, ?)",
-                                MonthName(dtMonth.Month), intYearID, intQuarterID, dtMonth, dtMonth.AddMonths(1).AddDays(-1), Date.DaysInMonth(intYear, dtMonth.Month))
-                    Next
-                Next
-            Next
             Dim dtDay As Date = #1/1/2023#
             While dtDay <= #12/31/2024#
                 Dim blnTrading As Boolean = dtDay.DayOfWeek <> DayOfWeek.Saturday AndAlso dtDay.DayOfWeek <> DayOfWeek.Sunday
@@ -54,21 +29,6 @@ Public Class OptionReportTests
             trans.Commit()
         End Using
 
-        ' What frmSplashLogin leaves behind for the admin: the group's rights and no data lock; the
-        ' licence check leaves a trial copy.
-        Using conn As New OleDbConnection(New constr().ConnectDB())
-            Dim cmd As New OleDbCommand("SELECT formCode, SaveAction, UpdateAction, DeleteAction, ViewAction, UserSetup.UserID " &
-                                        "FROM SecuritiesTrans INNER JOIN UserSetup ON SecuritiesTrans.GroupID = UserSetup.GroupID " &
-                                        "WHERE SecuritiesTrans.GroupID= 1 and UserSetup.UserID = ?", conn)
-            cmd.Parameters.AddWithValue("@UserID", "admin")
-            conn.Open()
-            dtLoginAction.Rows.Clear()
-            dtLoginAction.Columns.Clear()
-            Call New OleDbDataAdapter(cmd).Fill(dtLoginAction)
-        End Using
-        blnDataLock = False
-        blnTrialVersion = True
-
         ' The option as its issue screen saves it: one exercise-price and ratio period over its life.
         Dim htbl As New Hashtable From {{"dtpFrom1", New TextBox With {.Text = "01 Mar 2023"}}, {"dtpTo1", New TextBox With {.Text = "31 Dec 2026"}},
                                         {"txtPrice1", New TextBox With {.Text = "1.5"}}, {"txtNoPS1", New TextBox With {.Text = "1"}}, {"txtNoOS1", New TextBox With {.Text = "1"}}}
@@ -77,16 +37,12 @@ Public Class OptionReportTests
         Exercise(#5/15/2024#, 2000)
     End Sub
 
-    Public Sub Dispose() Implements IDisposable.Dispose
-        For Each frm As Form In lstForms
-            frm.Dispose()
-        Next
-        blnTrialVersion = False
-        Directory.Delete(strFolder, True)
-    End Sub
+    Protected Overrides Function Years() As Integer()
+        Return {2023, 2024}
+    End Function
 
     ''' <summary>Runs an insert with its values and gives back the new row's ID.</summary>
-    Private Shared Function Execute(ByVal conn As OleDbConnection, ByVal trans As OleDbTransaction, ByVal strSQL As String, ByVal ParamArray values() As Object) As Integer
+    Private Overloads Shared Function Execute(ByVal conn As OleDbConnection, ByVal trans As OleDbTransaction, ByVal strSQL As String, ByVal ParamArray values() As Object) As Integer
         Dim cmd As New OleDbCommand(strSQL, conn) With {.Transaction = trans}
         For Each value As Object In values
             cmd.Parameters.AddWithValue("?", value)
@@ -108,15 +64,6 @@ Public Class OptionReportTests
             trans.Commit()
         End Using
     End Sub
-
-    ''' <summary>The screen as the menu opens it: mdlMenu.ShowForm by class name, a child of frmMDI.</summary>
-    Private Function Opened(Of T As Form)() As T
-        Dim frmMain As frmMDI = FinEPS.My.MyProject.Forms.frmMDI
-        If Not frmMain.Visible Then frmMain.Show()
-        Assert.Equal(GetType(T).Name, ShowForm(GetType(T).Name, frmMain)(0))
-        lstForms.Add(frmMain.MdiChildren.OfType(Of T).Single())
-        Return CType(lstForms.Last(), T)
-    End Function
 
     ''' <summary>Picks a financial year as the user does: the item chosen, then SelectionChangeCommitted.</summary>
     Private Shared Sub PickYear(ByVal cbo As ComboBox, ByVal strYear As String)
