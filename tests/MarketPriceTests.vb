@@ -4,53 +4,11 @@ Imports SolleZo
 
 ''' <summary>
 ''' The market price screens (issue 17): frmDaily, frmDailyRange and frmListingDaily, opened by
-''' mdlMenu.ShowForm on a company database copied from the template eps2.mdb into a temp folder,
-''' with the admin's rights as frmSplashLogin leaves them.
+''' mdlMenu.ShowForm on the company of Company.
 ''' </summary>
 <Collection("FinEPS company")>
 Public Class MarketPriceTests
-    Implements IDisposable
-
-    Private ReadOnly strFolder As String = Path.Combine(Path.GetTempPath(), "MarketPrice-" & Guid.NewGuid().ToString("N"))
-    Private ReadOnly lstForms As New List(Of Form)
-
-    Public Sub New()
-        ' The template beside FinEPS.exe, built with it (003_FinEPS/src/bin/<Configuration>/net48).
-        Dim strBin As String = AppDomain.CurrentDomain.BaseDirectory.TrimEnd(Path.DirectorySeparatorChar)
-        Dim strTemplate As String = Path.Combine(strBin, "..", "..", "..", "..", "003_FinEPS", "src", "bin", Path.GetFileName(Path.GetDirectoryName(strBin)), "net48", "eps2.mdb")
-        Directory.CreateDirectory(strFolder)
-        strApplicationPath = Path.Combine(strFolder, "TST.mdb")
-        File.Copy(strTemplate, strApplicationPath)
-
-        ' What frmSplashLogin leaves behind for the admin: the group's rights and no data lock; the
-        ' licence check leaves a trial copy.
-        dtLoginAction.Rows.Clear()
-        dtLoginAction.Columns.Clear()
-        dtLoginAction.Merge(dtblMain("SELECT formCode, SaveAction, UpdateAction, DeleteAction, ViewAction, UserSetup.UserID " &
-                                     "FROM SecuritiesTrans INNER JOIN UserSetup ON SecuritiesTrans.GroupID = UserSetup.GroupID " &
-                                     "WHERE SecuritiesTrans.GroupID = ? AND UserSetup.UserID = ?", 1, "admin"))
-        blnDataLock = False
-        strDataLockYear = "01 Jan 1888"
-        blnTrialVersion = True
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        For Each frm As Form In lstForms
-            frm.Dispose()
-        Next
-        blnTrialVersion = False
-        Directory.Delete(strFolder, True)
-    End Sub
-
-    ''' <summary>The screen as the menu opens it: mdlMenu.ShowForm by class name, a child of frmMDI.</summary>
-    Private Function Opened(Of T As Form)() As T
-        Dim frmMain As frmMDI = FinEPS.My.MyProject.Forms.frmMDI
-        ' As after the login: the main window is shown, its menus set from the rights.
-        If Not frmMain.Visible Then frmMain.Show()
-        Assert.Equal(GetType(T).Name, ShowForm(GetType(T).Name, frmMain)(0))
-        lstForms.Add(frmMain.MdiChildren.OfType(Of T).Single())
-        Return lstForms.Last()
-    End Function
+    Inherits Company
 
     ''' <summary>frmDailyRange: the days from dteStart to dteEnd listed, each trading day priced dblPrice, then Save.</summary>
     Private Function SaveRange(ByVal dteStart As Date, ByVal dteEnd As Date, ByVal dblPrice As Double, Optional ByVal strNo As String = Nothing) As List(Of String)
@@ -153,10 +111,7 @@ Public Class MarketPriceTests
 
     <Fact>
     Public Sub WeeklySettingPricesTheWeekFromItsStart()
-        Using conn As New OleDb.OleDbConnection(New constr().ConnectDB())
-            conn.Open()
-            Call New OleDb.OleDbCommand("UPDATE Systems SET MarketPriceType = 1", conn).ExecuteNonQuery()
-        End Using
+        Execute("UPDATE Systems SET MarketPriceType = 1")
         Dim frm As frmDaily = Opened(Of frmDaily)()
         Assert.False(frm.chkTradingDay.Visible)
         frm.btnNew.PerformClick()
