@@ -1,68 +1,25 @@
-Imports System.IO
 Imports FinEPS
 Imports SolleZo
-Imports System.Data.OleDb
 
 ''' <summary>
 ''' The Conversion menu's option and warrant screens (issue 15): frmOptionConv, frmWarrantConv,
-''' frmOptionRedemption and frmWarrantLapse, opened as mdlMenu.ShowForm opens them, on a company
-''' database copied from the template eps2.mdb into a temp folder, with the financial year 2024 and
-''' an option and a warrant issued through clsIssueOptionWarrant, logged in as the template's admin.
+''' frmOptionRedemption and frmWarrantLapse, opened as mdlMenu.ShowForm opens them, on the company of
+''' Company with an option and a warrant issued through clsIssueOptionWarrant.
 ''' </summary>
 <Collection("FinEPS company")>
 Public Class OptionWarrantScreensTests
-    Implements IDisposable
+    Inherits Company
 
-    Private ReadOnly strFolder As String = Path.Combine(Path.GetTempPath(), "OptionWarrantScreens-" & Guid.NewGuid().ToString("N"))
-    Private ReadOnly lstForms As New List(Of Form)
     Private ReadOnly intOptionID, intWarrantID As Integer
 
     Public Sub New()
-        ' The template beside FinEPS.exe, built with it (tests/bin/<Configuration>/net48 and 003_FinEPS/src/bin/<Configuration>/net48).
-        Dim strBin As String = AppDomain.CurrentDomain.BaseDirectory.TrimEnd(Path.DirectorySeparatorChar)
-        Dim strTemplate As String = Path.Combine(strBin, "..", "..", "..", "..", "003_FinEPS", "src", "bin", Path.GetFileName(Path.GetDirectoryName(strBin)), "net48", "eps2.mdb")
-        Directory.CreateDirectory(strFolder)
-        strApplicationPath = Path.Combine(strFolder, "TST.mdb")
-        File.Copy(strTemplate, strApplicationPath)
-
-        Dim lstSQL As New List(Of String) From {
-            "INSERT INTO PeriodYear(FiscalYear, Description, StartDate, EndDate, NoOfDays, ReportDate, TaxRate) VALUES('FY2024', 'FY2024', #01 Jan 2024#, #31 Dec 2024#, 366, #30 Apr 2025#, 24)",
-            "INSERT INTO SubCategory(ID, Name, Description, MainCategoryID, NewCategory) VALUES(2, 'ESOS 2024', 'ESOS 2024', 4, 0)",
-            "INSERT INTO SubCategory(ID, Name, Description, MainCategoryID, NewCategory) VALUES(3, 'Warrant A', 'Warrant A', 5, 1)"}
-        For intMonth As Integer = 1 To 12
-            Dim dtStart As New Date(2024, intMonth, 1)
-            lstSQL.Add(String.Format("INSERT INTO PeriodMonth(Description, YearID, QuarterId, StartDate, EndDate, NoOfDays) VALUES('{0}', 1, {1}, #{2:dd MMM yyyy}#, #{3:dd MMM yyyy}#, {4})",
-                                     MonthName(intMonth), (intMonth + 2) \ 3, dtStart, dtStart.AddMonths(1).AddDays(-1), Date.DaysInMonth(2024, intMonth)))
-        Next
-        Using conn As New OleDbConnection(New constr().ConnectDB())
-            conn.Open()
-            For Each strSQL As String In lstSQL
-                Call New OleDbCommand(strSQL, conn).ExecuteNonQuery()
-            Next
-        End Using
-
-        ' What frmSplashLogin leaves behind for the admin: the company file, the group's rights and no
-        ' data lock; the licence check leaves a trial copy.
-        Dim dtblRights As DataTable = dtblMain("SELECT formCode, SaveAction, UpdateAction, DeleteAction, ViewAction, UserSetup.UserID " &
-                                               "FROM SecuritiesTrans INNER JOIN UserSetup ON SecuritiesTrans.GroupID = UserSetup.GroupID " &
-                                               "WHERE SecuritiesTrans.GroupID = ? AND UserSetup.UserID = ?", 1, "admin")
-        dtLoginAction.Rows.Clear()
-        dtLoginAction.Columns.Clear()
-        dtLoginAction.Merge(dtblRights)
-        blnDataLock = False
-        blnTrialVersion = True
-
         intOptionID = Issued(2, 15, 4)
         intWarrantID = Issued(3, 16, 5)
     End Sub
 
-    Public Sub Dispose() Implements IDisposable.Dispose
-        For Each frm As Form In lstForms
-            frm.Dispose()
-        Next
-        blnTrialVersion = False
-        Directory.Delete(strFolder, True)
-    End Sub
+    Protected Overrides Function SubCategories() As String()
+        Return {"2, 'ESOS 2024', 'ESOS 2024', 4, 0", "3, 'Warrant A', 'Warrant A', 5, 1"}
+    End Function
 
     ''' <summary>
     ''' 1,000 issued on 1 Jan 2024 as the issue screens save them: one exercise period up to the
@@ -75,16 +32,6 @@ Public Class OptionWarrantScreensTests
         Next
         Assert.True(New clsIssueOptionWarrant().optionWarrantSaveRecord("01 Jan 2024", intSubID, intType, "1000", "31 Dec 2026", 1, htbl, intMainID))
         Return CInt(dtblMain("SELECT Max(ID) FROM Options").Rows(0)(0))
-    End Function
-
-    ''' <summary>The screen as the menu opens it: mdlMenu.ShowForm by class name, a child of frmMDI.</summary>
-    Private Function Opened(Of T As Form)() As T
-        Dim frmMain As frmMDI = FinEPS.My.MyProject.Forms.frmMDI
-        ' As after the login: the main window is shown, its menus set from the rights.
-        If Not frmMain.Visible Then frmMain.Show()
-        Assert.Equal(GetType(T).Name, ShowForm(GetType(T).Name, frmMain)(0))
-        lstForms.Add(frmMain.MdiChildren.OfType(Of T).Single())
-        Return lstForms.Last()
     End Function
 
     Private Function Balance(ByVal intID As Integer) As Double()
