@@ -1,78 +1,26 @@
-Imports System.IO
 Imports FinEPS
 Imports SolleZo
-Imports System.Data.OleDb
 
 ''' <summary>
 ''' The Conversion menu's preference share and loan stock screens (issue 14): frmPrefShareConversion,
 ''' PrefShareRedemption, frmLoanStockConversion and LoanStockRedemption, opened as mdlMenu.ShowForm
-''' opens them, on a company database copied from the template eps2.mdb into a temp folder, with one
-''' financial year of twelve months, an ordinary share issue, a redeemable convertible preference
-''' share (1,000 shares, 2 into 1) and a redeemable loan stock (100,000, 100 into 1), with a dividend of
-''' 500 scheduled for March, logged in as the template's admin.
+''' opens them, on the company of Company with an ordinary share issue, a redeemable convertible
+''' preference share (1,000 shares, 2 into 1) and a redeemable loan stock (100,000, 100 into 1), with a
+''' dividend of 500 scheduled for March.
 ''' </summary>
 <Collection("FinEPS company")>
 Public Class ConversionScreensTests
-    Implements IDisposable
-
-    Private Const YearID As Integer = 1
-    Private ReadOnly strFolder As String = Path.Combine(Path.GetTempPath(), "ConversionScreens-" & Guid.NewGuid().ToString("N"))
-    Private ReadOnly lstForms As New List(Of Form)
+    Inherits Company
 
     Public Sub New()
-        ' The template beside FinEPS.exe, built with it (tests/bin/<Configuration>/net48 and 003_FinEPS/src/bin/<Configuration>/net48).
-        Dim strBin As String = AppDomain.CurrentDomain.BaseDirectory.TrimEnd(Path.DirectorySeparatorChar)
-        Dim strTemplate As String = Path.Combine(strBin, "..", "..", "..", "..", "003_FinEPS", "src", "bin", Path.GetFileName(Path.GetDirectoryName(strBin)), "net48", "eps2.mdb")
-        Directory.CreateDirectory(strFolder)
-        strApplicationPath = Path.Combine(strFolder, "TST.mdb")
-        File.Copy(strTemplate, strApplicationPath)
-
-        Dim lstSQL As New List(Of String) From {
-            "INSERT INTO PeriodYear(FiscalYear, Description, StartDate, EndDate, NoOfDays, ReportDate, TaxRate) VALUES('FY2024', 'FY2024', #01 Jan 2024#, #31 Dec 2024#, 366, #30 Apr 2025#, 24)",
-            "INSERT INTO OrdShare(SubCategoryID, IssueDate, NoOfShares, IssuePrice, TypeOfShareID) VALUES(1, #01 Jan 2023#, 100000, 1, 1)",
-            "INSERT INTO SubCategory(ID, Name, Description, MainCategoryID, NewCategory) VALUES(2, 'Pref A', 'Pref A', 2, 0)",
-            "INSERT INTO PrefShare(SubCategoryID, IssueDate, ExpiryDate, IssuePrice, NoOfShares, PrefShareBalance, AmtConverted, AmtRedemption, Redeemable, TypeOfShareID) VALUES(2, #01 Jan 2024#, #31 Dec 2030#, 1, 1000, 1000, 0, 0, True, 9)",
-            "INSERT INTO PrefShareRatio(PrefShareID, ConvStartDate, ConvEndDate, ConvRateFrom, ConvRateTo) VALUES(1, #01 Jan 2024#, #31 Dec 2030#, 2, 1)",
-            "INSERT INTO DivPaymentPSMonthly(PrefShareId, YearId, QuarterId, MonthId, DividentAmt) VALUES(1, 1, 1, 3, 500)",
-            "INSERT INTO SubCategory(ID, Name, Description, MainCategoryID, NewCategory) VALUES(3, 'LS A', 'LS A', 3, 0)",
-            "INSERT INTO LoanStock(SubCategoryID, IssueDate, ExpiryDate, FaceValue, LoanStockBalance, AmtConverted, AmtRedemption, Redeemable, Interest, TypeOfShareID) VALUES(3, #01 Jan 2024#, #31 Dec 2030#, 100000, 100000, 0, 0, True, 5, 11)",
-            "INSERT INTO LoanStockRatio(LoanStockID, ConvStartDate, ConvEndDate, ConvFrom, ConvTo) VALUES(1, #01 Jan 2024#, #31 Dec 2030#, 100, 1)"}
-        For intMonth As Integer = 1 To 12
-            Dim dtStart As New Date(2024, intMonth, 1)
-            lstSQL.Add(String.Format("INSERT INTO PeriodMonth(Description, YearID, QuarterId, StartDate, EndDate, NoOfDays) VALUES('{0}', 1, {1}, #{2:dd MMM yyyy}#, #{3:dd MMM yyyy}#, {4})",
-                                     MonthName(intMonth), (intMonth + 2) \ 3, dtStart, dtStart.AddMonths(1).AddDays(-1), Date.DaysInMonth(2024, intMonth)))
-        Next
-        Using conn As New OleDbConnection(New constr().ConnectDB())
-            conn.Open()
-            For Each strSQL As String In lstSQL
-                Call New OleDbCommand(strSQL, conn).ExecuteNonQuery()
-            Next
-        End Using
-
-        ' What frmSplashLogin leaves behind for the admin: the company file and the group's rights.
-        Dim dtblRights As DataTable = dtblMain("SELECT formCode, SaveAction, UpdateAction, DeleteAction, ViewAction, UserSetup.UserID " &
-                                               "FROM SecuritiesTrans INNER JOIN UserSetup ON SecuritiesTrans.GroupID = UserSetup.GroupID " &
-                                               "WHERE SecuritiesTrans.GroupID = ? AND UserSetup.UserID = ?", 1, "admin")
-        dtLoginAction.Rows.Clear()
-        dtLoginAction.Columns.Clear()
-        dtLoginAction.Merge(dtblRights)
-        blnDataLock = False
+        Execute("INSERT INTO OrdShare(SubCategoryID, IssueDate, NoOfShares, IssuePrice, TypeOfShareID) VALUES(1, #01 Jan 2023#, 100000, 1, 1)",
+                "INSERT INTO PrefShare(SubCategoryID, IssueDate, ExpiryDate, IssuePrice, NoOfShares, PrefShareBalance, AmtConverted, AmtRedemption, Redeemable, TypeOfShareID) VALUES(2, #01 Jan 2024#, #31 Dec 2030#, 1, 1000, 1000, 0, 0, True, 9)",
+                "INSERT INTO PrefShareRatio(PrefShareID, ConvStartDate, ConvEndDate, ConvRateFrom, ConvRateTo) VALUES(1, #01 Jan 2024#, #31 Dec 2030#, 2, 1)",
+                "INSERT INTO DivPaymentPSMonthly(PrefShareId, YearId, QuarterId, MonthId, DividentAmt) VALUES(1, 1, 1, 3, 500)",
+                "INSERT INTO SubCategory(ID, Name, Description, MainCategoryID, NewCategory) VALUES(4, 'LS A', 'LS A', 3, 0)",
+                "INSERT INTO LoanStock(SubCategoryID, IssueDate, ExpiryDate, FaceValue, LoanStockBalance, AmtConverted, AmtRedemption, Redeemable, Interest, TypeOfShareID) VALUES(4, #01 Jan 2024#, #31 Dec 2030#, 100000, 100000, 0, 0, True, 5, 11)",
+                "INSERT INTO LoanStockRatio(LoanStockID, ConvStartDate, ConvEndDate, ConvFrom, ConvTo) VALUES(1, #01 Jan 2024#, #31 Dec 2030#, 100, 1)")
     End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        For Each frm As Form In lstForms
-            frm.Dispose()
-        Next
-        Directory.Delete(strFolder, True)
-    End Sub
-
-    ''' <summary>As mdlMenu.ShowForm builds a screen: by its class name in the FinEPS assembly.</summary>
-    Private Function Opened(ByVal strName As String) As frmPrefShareConversion
-        Dim frm As frmPrefShareConversion = CType(AppDomain.CurrentDomain.CreateInstanceAndUnwrap("FinEPS", "FinEPS." & strName), frmPrefShareConversion)
-        lstForms.Add(frm)
-        frm.Show()
-        Return frm
-    End Function
 
     ''' <summary>New on the screen's only security: the date, the number and March's payment.</summary>
     Private Shared Sub Enter(ByVal frm As frmPrefShareConversion, ByVal strNo As String)
