@@ -1,5 +1,4 @@
 Imports System.IO
-Imports System.Runtime.InteropServices
 Imports LanleTor
 Imports FinEPS
 Imports SolleZo
@@ -14,35 +13,23 @@ Imports SolleZo
 Public Class UserAndDeleteCompanyTests
     Implements IDisposable
 
-    ' Under dotnet test the process is vstest's host, while the program opens its files beside
-    ' itself (Application.StartupPath, the folder of argv[0] under Mono).
-    <DllImport("__Internal")>
-    Private Shared Function mono_runtime_set_main_args(ByVal argc As Integer, ByVal argv() As String) As Integer
-    End Function
-
     Private Const AdminPassword As String = "adminpw"
-    Private ReadOnly strFolder As String = Path.Combine(Path.GetTempPath(), "UserAndDeleteCompanyTests-" & Guid.NewGuid().ToString("N"))
-    Private ReadOnly strArgs() As String = Environment.GetCommandLineArgs()
+    Private ReadOnly start As New StartFolder
     Private ReadOnly mdi As frmMDI
 
     Public Sub New()
-        Dim strBase As String = AppDomain.CurrentDomain.BaseDirectory
         ' The databases are made by FinEPS's build in its own output folder (tests\bin\<Config>\net48
         ' beside 003_FinEPS\src\bin\<Config>\net48).
-        Dim dirOut As New DirectoryInfo(strBase)
+        Dim dirOut As New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
         Dim strFinEPSOut As String = Path.Combine(dirOut.Parent.Parent.Parent.Parent.FullName, "003_FinEPS", "src", "bin", dirOut.Parent.Name, dirOut.Name)
-        Directory.CreateDirectory(strFolder)
-        For Each strFile As String In {"LanleTor.lic", "FMerge_Info.lic"}
-            File.Copy(Path.Combine(strBase, strFile), Path.Combine(strFolder, strFile))
-        Next
         For Each strFile As String In {"EPSsys.mdb", "eps2.mdb"}
-            File.Copy(Path.Combine(strFinEPSOut, strFile), Path.Combine(strFolder, strFile))
+            File.Copy(Path.Combine(strFinEPSOut, strFile), Path.Combine(start.strFolder, strFile))
         Next
-        mono_runtime_set_main_args(1, {Path.Combine(strFolder, "FinEPS.exe")})
+        ' What a start of FinEPS sets beside LanleTor's fields.
+        strOriginalEPS2ApplicationPath = Application.StartupPath & "\eps2.mdb"
 
         ' The first start: LanleTor's wizard saves a trial record and asks for a restart, which the
         ' test host refuses.
-        StartProgram()
         Call New clsSecurity().gf_LoadSecurity()
         Dim frmWizard As New frmActivation With {.blnFirstTime = True}
         frmWizard.Show()
@@ -55,7 +42,7 @@ Public Class UserAndDeleteCompanyTests
         frmWizard.Dispose()
 
         ' The next start runs the trial: frmEPSmain checks the licence, then New company.
-        StartProgram()
+        start.StartProgram()
         FinEPS.My.MyProject.Forms.frmEPSmain.Show()
         Assert.True(blnTrialVersion)
         FinEPS.My.MyProject.Forms.frmEPSmain.btnNew.PerformClick()
@@ -78,27 +65,8 @@ Public Class UserAndDeleteCompanyTests
             .frmNewCompany = Nothing
             .frmEPSmain = Nothing
         End With
-        fs.Dispose()
-        cInfo.Dispose()
         blnTrialVersion = False
-        mono_runtime_set_main_args(strArgs.Length, strArgs)
-        Directory.Delete(strFolder, True)
-    End Sub
-
-    ''' <summary>What a new start of the program does: the fields that LanleTor and FinEPS set from the start folder.</summary>
-    Private Sub StartProgram()
-        fs.Dispose()
-        cInfo.Dispose()
-        ExportPath = Application.StartupPath & "\LanleTor.lic"
-        sProductInfo = Application.StartupPath & "\FMerge_Info.lic"
-        fs = New FileStream(ExportPath, FileMode.Open)
-        cInfo = New FileStream(sProductInfo, FileMode.Open)
-        strUniqueKey = Nothing
-        strActivationKey = Nothing
-        dtblSecurity = Nothing
-        myLicenseStructure = New LicenseStructure
-        myApplicationProfile = New ApplicationProfile
-        strOriginalEPS2ApplicationPath = Application.StartupPath & "\eps2.mdb"
+        start.Dispose()
     End Sub
 
     Private Function OpenUserSetup() As frmUser
