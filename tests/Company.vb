@@ -104,6 +104,14 @@ Public MustInherit Class Company
         Return CType(Opened(GetType(T).Name), T)
     End Function
 
+    ''' <summary>
+    ''' The viewer's report definition: its path starts at the test host's folder, and the definitions that ship
+    ''' beside FinEPS.exe are copied beside the tests.
+    ''' </summary>
+    Protected Shared Function ReportFile(ByVal rptVw As Microsoft.Reporting.WinForms.ReportViewer) As String
+        Return AppDomain.CurrentDomain.BaseDirectory.TrimEnd(Path.DirectorySeparatorChar) & rptVw.LocalReport.ReportPath.Substring(Application.StartupPath.Length).Replace("\", Path.DirectorySeparatorChar)
+    End Function
+
     ''' <summary>The EPS report's own check: Display on RptParam for the financial year.</summary>
     Protected Function ReportMessages() As List(Of String)
         Dim frm As RptParam = Opened(Of RptParam)()

@@ -49,10 +49,8 @@ Public Class MarketPriceTests
         Assert.Empty(Messages(Sub() frm.btnDisplayReport.PerformClick()))
         Assert.True(frm.rptVw.Enabled)
         Assert.False(frm.rptVw.ShowPrintButton Or frm.rptVw.ShowExportButton)
-        ' The report path starts at the test host's folder; the definitions that ship beside
-        ' FinEPS.exe are copied beside the tests.
-        Dim strReport As String = frm.rptVw.LocalReport.ReportPath.Substring(Application.StartupPath.Length)
-        Assert.True(File.Exists(AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c, "\"c) & strReport), strReport)
+        Dim strReport As String = ReportFile(frm.rptVw)
+        Assert.True(File.Exists(strReport), strReport)
         Dim rds As Microsoft.Reporting.WinForms.ReportDataSource = frm.rptVw.LocalReport.DataSources.Single()
         Assert.Equal("ds_dtMarketPrice", rds.Name)
         Dim dtblListing As DataTable = rds.Value

@@ -81,10 +81,7 @@ Public Class OptionReportTests
         Assert.False(rptVw.ShowPrintButton)
         Dim rds As Microsoft.Reporting.WinForms.ReportDataSource = rptVw.LocalReport.DataSources.Single()
         Assert.Equal(strSource, rds.Name)
-        ' The path starts at the test host's folder; the definitions that ship beside FinEPS.exe are
-        ' copied beside the tests.
-        Dim strReport As String = rptVw.LocalReport.ReportPath.Substring(Application.StartupPath.Length).Replace("\", Path.DirectorySeparatorChar)
-        Assert.Contains("Name=""" & strSource & """", File.ReadAllText(AppDomain.CurrentDomain.BaseDirectory.TrimEnd(Path.DirectorySeparatorChar) & strReport))
+        Assert.Contains("Name=""" & strSource & """", File.ReadAllText(ReportFile(rptVw)))
         Return CType(rds.Value, DataTable)
     End Function
 

@@ -27,14 +27,8 @@ Public Class ReportTests
         Assert.True(rptVw.Enabled)
         Assert.Equal(strReportName, rptVw.LocalReport.Parameters("ReportName"))
         Dim rds As ReportDataSource = rptVw.LocalReport.DataSources.Single()
-        ' The path starts at the test host's folder; the definitions beside FinEPS.exe are copied beside the tests.
-        Dim strReport As String = BinFolder() & rptVw.LocalReport.ReportPath.Substring(Application.StartupPath.Length).Replace("\", Path.DirectorySeparatorChar)
-        Assert.Contains("<DataSet Name=""" & rds.Name & """>", File.ReadAllText(strReport))
+        Assert.Contains("<DataSet Name=""" & rds.Name & """>", File.ReadAllText(ReportFile(rptVw)))
         Return rds
-    End Function
-
-    Private Shared Function BinFolder() As String
-        Return AppDomain.CurrentDomain.BaseDirectory.TrimEnd(Path.DirectorySeparatorChar)
     End Function
 
     <Fact>
@@ -61,7 +55,7 @@ Public Class ReportTests
 
     <Fact>
     Public Sub OtherListingDefinitionsDeclareTheDataSourceTheScreenPasses()
-        For Each strReport As String In Directory.GetFiles(Path.Combine(BinFolder(), "rdlc", "FinEPS Other Listing Report"))
+        For Each strReport As String In Directory.GetFiles(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "rdlc", "FinEPS Other Listing Report"))
             Assert.Contains("<DataSet Name=""ds_dtblOtherListingReport"">", File.ReadAllText(strReport))
         Next
     End Sub
