@@ -1,6 +1,5 @@
 Imports FinEPS
 Imports SolleZo
-Imports System.Data.OleDb
 
 ''' <summary>
 ''' The Transaction menu's entry screens (issue 16): frmDividend, ProfitSetupFrm and AdjustmentsFrm,
@@ -13,10 +12,7 @@ Public Class TransactionScreensTests
     Private Const PrefShareID As Integer = 1
 
     Public Sub New()
-        Using conn As New OleDbConnection(New constr().ConnectDB())
-            conn.Open()
-            Call New OleDbCommand("INSERT INTO PrefShare(SubCategoryID, IssueDate, ExpiryDate, NoOfShares, PrefShareBalance, TypeOfShareID) VALUES(2, #01 Jan 2024#, #31 Dec 2030#, 1000, 1000, 9)", conn).ExecuteNonQuery()
-        End Using
+        Execute("INSERT INTO PrefShare(SubCategoryID, IssueDate, ExpiryDate, NoOfShares, PrefShareBalance, TypeOfShareID) VALUES(2, #01 Jan 2024#, #31 Dec 2030#, 1000, 1000, 9)")
     End Sub
 
     <Fact>
