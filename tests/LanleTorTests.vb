@@ -25,32 +25,13 @@ Public Class LanleTorTests
         Return frm
     End Function
 
-    ''' <summary>The wizard as frmEPSmain opens it on a first start, moved on to its question page.</summary>
-    Private Function WizardAtQuestion() As frmActivation
-        Dim frm As frmActivation = Shown(New frmActivation With {.blnFirstTime = True})
-        frm.txtCompany.Text = "Test Co"
-        frm.txtPerson.Text = "Tester"
-        frm.btnNext.PerformClick()
-        Return frm
-    End Function
-
-    ''' <summary>After a first start, the wizard's No path to its end: Finish saves the trial record and asks for a restart.</summary>
-    Private Sub StartTrial()
-        Dim frm As frmActivation = WizardAtQuestion()
-        frm.rbtnNo.Checked = True
-        frm.btnQuestionNext.PerformClick()
-        Assert.True(frm.gboNot.Visible)
-        ' The test host is no program that Restart can start again: that refusal is the restart.
-        Assert.Throws(Of NotSupportedException)(Sub() frm.btnNotFinish.PerformClick())
-    End Sub
-
     <Fact>
     Public Sub FirstStartIsFirstUseAndTheWizardsNoPathStartsATrial()
         Dim strResult() As String = Nothing
         Assert.Empty(Messages(Sub() strResult = New clsSecurity().gf_LoadSecurity()))
         Assert.Equal({"False", "", "First", "Standard"}, strResult)
 
-        StartTrial()
+        start.StartTrial()
         start.StartProgram()
 
         strResult = New clsSecurity().gf_LoadSecurity()
@@ -63,7 +44,7 @@ Public Class LanleTorTests
     <Fact>
     Public Sub TrialOlderThan30DaysHasExpired()
         Call New clsSecurity().gf_LoadSecurity()
-        StartTrial()
+        start.StartTrial()
         Dim ds As New DataSet
         ds.ReadXml(ExportPath)
         Dim dteStart As Date = Today.AddDays(-31)
@@ -82,7 +63,7 @@ Public Class LanleTorTests
             ' Already listening there (started by the README's command).
         End Try
         Call New clsSecurity().gf_LoadSecurity()
-        Dim frm As frmActivation = WizardAtQuestion()
+        Dim frm As frmActivation = start.WizardAtQuestion()
         frm.txtSeries.Text = "FEPS12345"
         frm.rbtnWeb.Checked = True
 
@@ -96,7 +77,7 @@ Public Class LanleTorTests
     <Fact>
     Public Sub TelephonePathRefusesAWrongKey()
         Call New clsSecurity().gf_LoadSecurity()
-        Dim frm As frmActivation = WizardAtQuestion()
+        Dim frm As frmActivation = start.WizardAtQuestion()
         frm.txtSeries.Text = "FEPS12345"
         frm.rbtnYes.Checked = True
         frm.btnQuestionNext.PerformClick()
@@ -114,7 +95,7 @@ Public Class LanleTorTests
     <Fact>
     Public Sub AboutShowsATrialAsEvaluationCopyAndOpensLicenceAndCopyright()
         Call New clsSecurity().gf_LoadSecurity()
-        StartTrial()
+        start.StartTrial()
         start.StartProgram()
         Call New clsSecurity().gf_LoadSecurity()
         Dim mdi As Form = Shown(New Form With {.IsMdiContainer = True})

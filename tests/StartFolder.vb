@@ -17,6 +17,7 @@ Friend Class StartFolder
 
     Friend ReadOnly strFolder As String = Path.Combine(Path.GetTempPath(), "StartFolder-" & Guid.NewGuid().ToString("N"))
     Private ReadOnly strArgs() As String = Environment.GetCommandLineArgs()
+    Private ReadOnly lstWizards As New List(Of Form)
 
     Friend Sub New()
         Directory.CreateDirectory(strFolder)
@@ -28,6 +29,9 @@ Friend Class StartFolder
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        For Each frm As Form In lstWizards
+            frm.Dispose()
+        Next
         fs.Dispose()
         cInfo.Dispose()
         mono_runtime_set_main_args(strArgs.Length, strArgs)
@@ -47,6 +51,27 @@ Friend Class StartFolder
         dtblSecurity = Nothing
         myLicenseStructure = New LicenseStructure
         myApplicationProfile = New ApplicationProfile
+    End Sub
+
+    ''' <summary>The wizard as frmEPSmain opens it on a first start, moved on to its question page.</summary>
+    Friend Function WizardAtQuestion() As frmActivation
+        Dim frm As New frmActivation With {.blnFirstTime = True}
+        lstWizards.Add(frm)
+        frm.Show()
+        frm.txtCompany.Text = "Test Co"
+        frm.txtPerson.Text = "Tester"
+        frm.btnNext.PerformClick()
+        Return frm
+    End Function
+
+    ''' <summary>After a first start, the wizard's No path to its end: Finish saves the trial record and asks for a restart.</summary>
+    Friend Sub StartTrial()
+        Dim frm As frmActivation = WizardAtQuestion()
+        frm.rbtnNo.Checked = True
+        frm.btnQuestionNext.PerformClick()
+        Assert.True(frm.gboNot.Visible)
+        ' The test host is no program that Restart can start again: that refusal is the restart.
+        Assert.Throws(Of NotSupportedException)(Sub() frm.btnNotFinish.PerformClick())
     End Sub
 
 End Class

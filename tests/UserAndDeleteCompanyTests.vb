@@ -31,15 +31,7 @@ Public Class UserAndDeleteCompanyTests
         ' The first start: LanleTor's wizard saves a trial record and asks for a restart, which the
         ' test host refuses.
         Call New clsSecurity().gf_LoadSecurity()
-        Dim frmWizard As New frmActivation With {.blnFirstTime = True}
-        frmWizard.Show()
-        frmWizard.txtCompany.Text = "Test Co"
-        frmWizard.txtPerson.Text = "Tester"
-        frmWizard.btnNext.PerformClick()
-        frmWizard.rbtnNo.Checked = True
-        frmWizard.btnQuestionNext.PerformClick()
-        Assert.Throws(Of NotSupportedException)(Sub() frmWizard.btnNotFinish.PerformClick())
-        frmWizard.Dispose()
+        start.StartTrial()
 
         ' The next start runs the trial: frmEPSmain checks the licence, then New company.
         start.StartProgram()
