@@ -112,6 +112,12 @@ Public MustInherit Class Company
         Return AppDomain.CurrentDomain.BaseDirectory.TrimEnd(Path.DirectorySeparatorChar) & rptVw.LocalReport.ReportPath.Substring(Application.StartupPath.Length).Replace("\", Path.DirectorySeparatorChar)
     End Function
 
+    ''' <summary>A double click on the cell, as the user opens a row to edit.</summary>
+    Protected Shared Sub DoubleClick(ByVal cell As DataGridViewCell)
+        cell.DataGridView.CurrentCell = cell
+        GetType(DataGridView).GetMethod("OnCellDoubleClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(cell.DataGridView, {New DataGridViewCellEventArgs(cell.ColumnIndex, cell.RowIndex)})
+    End Sub
+
     ''' <summary>The EPS report's own check: Display on RptParam for the financial year.</summary>
     Protected Function ReportMessages() As List(Of String)
         Dim frm As RptParam = Opened(Of RptParam)()

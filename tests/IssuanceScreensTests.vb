@@ -23,12 +23,6 @@ Public Class IssuanceScreensTests
         GetType(Control).GetMethod("OnValidated", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(dtp, {EventArgs.Empty})
     End Sub
 
-    ''' <summary>Double-clicking the first row of the grid, as the user opens an issue to edit.</summary>
-    Private Shared Sub DoubleClickFirstRow(ByVal dgv As DataGridView)
-        dgv.CurrentCell = dgv.Rows(0).Cells("Name")
-        GetType(DataGridView).GetMethod("OnCellDoubleClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(dgv, {New DataGridViewCellEventArgs(dgv.CurrentCell.ColumnIndex, 0)})
-    End Sub
-
     Private Shared Function ReportLine(ByVal dtblReport As DataTable, ByVal i As Integer) As Object()
         Return {dtblReport.Rows(i)("colReportDesc"), dtblReport.Rows(i)("colPYrDil"), dtblReport.Rows(i)("colExtra1"), dtblReport.Rows(i)("colExtra2"), dtblReport.Rows(i)("colExtra3")}
     End Function
@@ -89,7 +83,7 @@ Public Class IssuanceScreensTests
         EnterTwoPeriods(frm, 2)
         Messages(Sub() frm.btnSave.PerformClick())
 
-        DoubleClickFirstRow(frm.dgvOption)
+        DoubleClick(frm.dgvOption.Rows(0).Cells("Name"))
         Assert.Equal(1, frm.tcbOption.SelectedIndex)
         Assert.Equal({"1.5000", "2.0000"}, {frm.txtPrice1.Text, Ctl(Of TextBox)(frm, "txtPrice2").Text})
         Assert.Equal({clsYesNo.strClsYesNoRemoveRow}, Messages(Sub() Ctl(Of Button)(frm, "btnRemove2").PerformClick()))
@@ -159,7 +153,7 @@ Public Class IssuanceScreensTests
     <Fact>
     Public Sub EditedNonConvertibleShareTakesItsBalanceAlong()
         Dim frm As NonPrefFullMarketPriceFrm = NonConvertibleIssued()
-        DoubleClickFirstRow(frm.dgvPreference)
+        DoubleClick(frm.dgvPreference.Rows(0).Cells("Name"))
         Assert.Equal({"500,000", "1.20", "Yes", "28 Feb 2025"}, {frm.txtNoIssue.Text, frm.txtPrice.Text, frm.cboRed.SelectedItem, frm.dtpExpiry.Text})
         frm.txtNoIssue.Text = "600,000"
         Assert.Equal({clsYesNo.strClsYesNoChanges}, Messages(Sub() frm.btnSave.PerformClick()))

@@ -92,8 +92,7 @@ Public Class MarketPriceTests
         frm.txtMarketPrice.Text = "1.5"
         Messages(Sub() frm.btn_save.PerformClick())
 
-        frm.dgvDaily.CurrentCell = frm.dgvDaily.Rows(0).Cells("PriceDate")
-        frm.GetType().GetMethod("dgvDaily_CellDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm, {frm.dgvDaily, New DataGridViewCellEventArgs(1, 0)})
+        DoubleClick(frm.dgvDaily.Rows(0).Cells("PriceDate"))
         Assert.False(frm.dtpDate.Enabled)
         Assert.Equal("1.5000", frm.txtMarketPrice.Text)
         frm.chkTradingDay.Checked = False

@@ -104,7 +104,7 @@ Public Class OptionWarrantScreensTests
         Messages(Sub() frm.btnSave.PerformClick())
 
         ' A double click on the exercise opens it for editing.
-        GetType(DataGridView).GetMethod("OnCellDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm.dgvConv, {New DataGridViewCellEventArgs(3, 0)})
+        DoubleClick(frm.dgvConv.Rows(0).Cells(3))
         Assert.Equal({"400", "600"}, {frm.txtNoOption.Text, frm.txtBalance.Text})
         frm.txtNoOption.Text = "1000"
         Assert.Equal({clsYesNo.strClsYesNoChanges}, Messages(Sub() frm.btnSave.PerformClick()))
