@@ -3,14 +3,21 @@ Imports Microsoft.Reporting.WinForms
 ''' <summary>
 ''' Details of Option/Warrants Exercised: the period and the securities are picked as on RptParam,
 ''' frmExerciseLoading runs clsExercisePerpareReport, and dtblExercise is shown in the viewer.
+''' frmRptMovement is this screen for its own report: it sets the fields below and LoadReport.
 ''' </summary>
 Public Class frmRptExercise
 
     Dim intMrkPriceRecordType As Short
-    Dim intPnLReportType As Int16
-    Dim dtYear As DataTable
-    Dim arSelectedYrID As ArrayList
+    Protected intPnLReportType As Int16
+    Protected dtYear As DataTable
+    Protected arSelectedYrID As ArrayList
     Dim objPreReport As clsExercisePerpareReport
+    ' The report's right code for clsReportLibrary, its rdlc, titles and data source.
+    Protected strRightCode As String = "ExerciseReport"
+    Protected strReportFile As String = "rptExercise.rdlc"
+    Protected strOptionTitle As String = "FinEPS Details of Option Exercised Report"
+    Protected strWarrantTitle As String = "FinEPS Details of Warrant Exercised Report"
+    Protected strDataSource As String = "ds_dtblExerciseReport"
 
     Private Sub frmRptExercise_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Call GetSystemSettings()
@@ -25,22 +32,22 @@ Public Class frmRptExercise
     ' Each period choice fills the combos, the six date boxes and arSelectedYrID through clsReportLibrary.
     Private Sub rdbYearly_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rdbYearly.CheckedChanged
         If rdbYearly.Checked Then rptRbtnYearClick(cuStartDate, cuEndDate, cuReportDate, coStartDate, coEndDate, coReportDate, dtYear, CbYear, cbMonth, cbQuarter, _
-                                                   rdbYearToDate, rdbYearly, rdbQuarter, rdbMonth, btnDisplayReport, lblQuarter, lblMonth, arSelectedYrID, "ExerciseReport")
+                                                   rdbYearToDate, rdbYearly, rdbQuarter, rdbMonth, btnDisplayReport, lblQuarter, lblMonth, arSelectedYrID, strRightCode)
     End Sub
 
     Private Sub rdbYearToDate_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rdbYearToDate.CheckedChanged
         If rdbYearToDate.Checked Then rptRbtnYearToDateClick(cuStartDate, cuEndDate, cuReportDate, coStartDate, coEndDate, coReportDate, dtYear, CbYear, cbMonth, cbQuarter, _
-                                                             rdbYearToDate, rdbYearly, rdbQuarter, rdbMonth, btnDisplayReport, lblQuarter, lblMonth, arSelectedYrID, intPnLReportType, "ExerciseReport")
+                                                             rdbYearToDate, rdbYearly, rdbQuarter, rdbMonth, btnDisplayReport, lblQuarter, lblMonth, arSelectedYrID, intPnLReportType, strRightCode)
     End Sub
 
     Private Sub rdbQuarter_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rdbQuarter.CheckedChanged
         If rdbQuarter.Checked Then rptRbtnQuarterClick(cuStartDate, cuEndDate, cuReportDate, coStartDate, coEndDate, coReportDate, dtYear, CbYear, cbMonth, cbQuarter, _
-                                                       rdbYearToDate, rdbYearly, rdbQuarter, rdbMonth, btnDisplayReport, lblQuarter, lblMonth, arSelectedYrID, "ExerciseReport")
+                                                       rdbYearToDate, rdbYearly, rdbQuarter, rdbMonth, btnDisplayReport, lblQuarter, lblMonth, arSelectedYrID, strRightCode)
     End Sub
 
     Private Sub rdbMonth_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rdbMonth.CheckedChanged
         If rdbMonth.Checked Then rptRbtnMonthClick(cuStartDate, cuEndDate, cuReportDate, coStartDate, coEndDate, coReportDate, dtYear, CbYear, cbMonth, cbQuarter, _
-                                                   rdbYearToDate, rdbYearly, rdbQuarter, rdbMonth, btnDisplayReport, lblQuarter, lblMonth, arSelectedYrID, "ExerciseReport")
+                                                   rdbYearToDate, rdbYearly, rdbQuarter, rdbMonth, btnDisplayReport, lblQuarter, lblMonth, arSelectedYrID, strRightCode)
     End Sub
 
     Private Sub CbYear_SelectionChangeCommitted(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CbYear.SelectionChangeCommitted
@@ -61,7 +68,7 @@ Public Class frmRptExercise
         Me.Enabled = False
         frmMDI.Enabled = False
 
-        ' The market prices of the period's exercises must be there, as for the EPS report.
+        ' The market prices of the period's options or warrants must be there, as for the EPS report.
         If MarketPriceValidation(cuStartDate.Text, cuEndDate.Text, intMrkPriceRecordType, rdbYearToDate, rdbYearly, rdbQuarter, rdbMonth, _
                                  CbYear, cbQuarter, cbMonth, coStartDate.Text, coEndDate.Text, dtYear) Then
             prepareReport()
@@ -71,13 +78,19 @@ Public Class frmRptExercise
         frmMDI.Enabled = True
     End Sub
 
-    Private Sub prepareReport()
-        Dim rptParam(1) As ReportParameter
+    ' Runs the report's loader and returns the table it filled.
+    Protected Overridable Function LoadReport() As DataTable
         objPreReport = New clsExercisePerpareReport
         ' ShowDialog returns once the loader's thread has run main, so dtblExercise is ready.
         Dim objLoading As New frmExerciseLoading(rdbYearToDate, rdbYearly, rdbQuarter, rdbMonth, rdbOption, rdbWarrant, objPreReport, _
                                                  cuStartDate, cuEndDate, cuReportDate, coStartDate, coEndDate, coReportDate, arSelectedYrID, intPnLReportType)
         objLoading.ShowDialog()
+        Return objPreReport.dtblExercise
+    End Function
+
+    Private Sub prepareReport()
+        Dim rptParam(1) As ReportParameter
+        Dim dtblReport As DataTable = LoadReport()
 
         With rptVw
             .Reset()
@@ -90,16 +103,16 @@ Public Class frmRptExercise
                 .ShowPrintButton = True
                 .ShowExportButton = True
             End If
-            .LocalReport.ReportPath = Application.StartupPath & "\rdlc\Option Warrant Report\rptExercise.rdlc"
+            .LocalReport.ReportPath = Application.StartupPath & "\rdlc\Option Warrant Report\" & strReportFile
 
             If rdbOption.Checked Then
-                rptParam(0) = New ReportParameter("ReportName", "FinEPS Details of Option Exercised Report")
+                rptParam(0) = New ReportParameter("ReportName", strOptionTitle)
             Else
-                rptParam(0) = New ReportParameter("ReportName", "FinEPS Details of Warrant Exercised Report")
+                rptParam(0) = New ReportParameter("ReportName", strWarrantTitle)
             End If
             rptParam(1) = New ReportParameter("CompanyName", strCompanyName)
             .LocalReport.SetParameters(rptParam)
-            .LocalReport.DataSources.Add(New ReportDataSource("ds_dtblExerciseReport", objPreReport.dtblExercise))
+            .LocalReport.DataSources.Add(New ReportDataSource(strDataSource, dtblReport))
             .RefreshReport()
             .Enabled = True
         End With
