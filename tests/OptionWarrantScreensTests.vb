@@ -151,7 +151,7 @@ Public Class OptionWarrantScreensTests
         Assert.Equal({750.0, 0.0, 250.0}, Balance(intWarrantID))
         Assert.Equal({1000.0, 0.0, 0.0}, Balance(intOptionID))
         Assert.Equal(21, CInt(dtblMain("SELECT TypeOfShareID FROM OptionRedemption WHERE OptionID = ?", intWarrantID).Rows(0)(0)))
-        Assert.Single(frm.dgvLapse.Rows.Cast(Of DataGridViewRow))
+        Assert.Single(frm.dgvConv.Rows.Cast(Of DataGridViewRow))
     End Sub
 
     <Fact>

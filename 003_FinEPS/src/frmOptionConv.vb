@@ -5,35 +5,58 @@ Imports System.Data.OleDb
 ''' shares at the exercise ratio and price in force on the date of exercise. Each exercise is an
 ''' OptionTrans row (TypeOfShareID 13) with its price in OptionTransHistoryExcercisePrice, and
 ''' Options.AmtConverted and OptionBalance follow it. frmWarrantConv is this screen with the
-''' warrant's types.
+''' warrant's types; frmOptionRedemption and frmWarrantLapse are it for lapses (blnConvert off):
+''' each lapse is an OptionRedemption row, with no ratio, price or ordinary shares, and
+''' Options.AmtRedemption and OptionBalance follow it.
 ''' </summary>
 Public Class frmOptionConv
+    ' Exercise or lapse.
+    Dim blnConvert As Boolean
     Dim intMode As Integer = 0
     Dim ITransaction As IDbTransaction
     Dim db_conn As New constr
     Dim strSecurities() As Object
     ' Options.TypeOfShareID of the issues (15 / 16), OptionTrans.TypeOfShareID of their exercises
-    ' (13 / 14) and the word the helpers take ("Option" / "Warrant").
+    ' (13 / 14) or OptionRedemption.TypeOfShareID of their lapses (20 / 21), the word the helpers
+    ' take ("Option" / "Warrant"), the grid's column of the number and the Options column it adds to.
     Dim intIssueType, intConvType As Short
-    Dim strType As String
-    ' The issue selected on the Summary tab and the exercise being edited (0 for a new one).
+    Dim strType, strNoCol, strAmtCol As String
+    ' The issue selected on the Summary tab and the exercise or lapse being edited (0 for a new one).
     Dim intOptionID, intTransID As Integer
     ' The OptionRatio row, ratio and price in force on the date of exercise.
     Dim intRatioID As Integer
     Dim dblRatioFrom, dblRatioTo, dblPrice As Double
-    ' The issue's balance, and the options of the exercise being edited, which return to it.
+    ' The issue's balance, and the options of the exercise or lapse being edited, which return to it.
     Dim dblBalance, dblOwn As Double
 
     Public Sub New()
-        Me.New(15, 13, "Option", "OpConvert")
+        Me.New(True, 15, 13, "Option", "OpConvert")
     End Sub
 
-    Protected Sub New(ByVal intIssue As Short, ByVal intConv As Short, ByVal strWord As String, ByVal strRight As String)
+    Protected Sub New(ByVal blnExercise As Boolean, ByVal intIssue As Short, ByVal intConv As Short, ByVal strWord As String, ByVal strRight As String)
+        blnConvert = blnExercise
         intIssueType = intIssue
         intConvType = intConv
         strType = strWord
+        strNoCol = IIf(blnConvert, "NoOfCovOption", "NoOfOption")
+        strAmtCol = IIf(blnConvert, "AmtConverted", "AmtRedemption")
         strSecurities = EPSLibrary.LoginAction(strRight)
         InitializeComponent()
+        lblDGVMain.Text = strType & " Issued"
+        lblNoOption.Text = "No. of " & strType
+        If blnConvert Then
+            tcbDetail.Text = "Exercise of " & strType & " Data Entry"
+        Else
+            tcbDetail.Text = strType & " Lapse Data Entry"
+            lblConv.Text = "Lapse"
+            lblDate.Text = "Date of Lapse"
+        End If
+        lblRatio.Visible = blnConvert
+        txtRatio.Visible = blnConvert
+        lblPrice.Visible = blnConvert
+        txtPrice.Visible = blnConvert
+        lblNoOS.Visible = blnConvert
+        txtNoOS.Visible = blnConvert
     End Sub
 
     Private Sub frmOptionConv_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -41,7 +64,7 @@ Public Class frmOptionConv
     End Sub
 
     Private Sub RefreshDataGrid()
-        Dim dgvTable As DataTable = EPSLibrary.optionWarrantRefreshDG("Conversion", intIssueType)
+        Dim dgvTable As DataTable = EPSLibrary.optionWarrantRefreshDG(IIf(blnConvert, "Conversion", "Lapse"), intIssueType)
         dgvOption.DataSource = dgvTable
         ' The first issue is selected until another row is clicked.
         If dgvTable.Rows.Count > 0 Then intOptionID = dgvTable.Rows(0).Item("ID") Else intOptionID = 0
@@ -49,8 +72,19 @@ Public Class frmOptionConv
         refreshDataGridConv()
     End Sub
 
+    ''' <summary>
+    ''' With the data lock on, only the exercises or lapses on or after strDataLockYear are listed.
+    ''' </summary>
     Private Sub refreshDataGridConv()
-        Dim dgvTable As DataTable = clsLibrary.optionWarrantConversionDataTable(intOptionID, intIssueType)
+        Dim strSQL As String = "SELECT ID, TransDate, NoOfOption FROM OptionRedemption WHERE OptionID = ? AND TypeOfShareID = ?"
+        Dim dgvTable As DataTable
+        If blnConvert Then
+            dgvTable = clsLibrary.optionWarrantConversionDataTable(intOptionID, intIssueType)
+        ElseIf EPSLibrary.blnDataLock Then
+            dgvTable = clsLibrary.dtblMain(strSQL & " AND TransDate >= ? ORDER BY TransDate", intOptionID, intConvType, CDate(EPSLibrary.strDataLockYear))
+        Else
+            dgvTable = clsLibrary.dtblMain(strSQL & " ORDER BY TransDate", intOptionID, intConvType)
+        End If
         dgvConv.DataSource = dgvTable
         btnDelete.Enabled = (strSecurities(2) = True AndAlso dgvTable.Rows.Count > 0)
     End Sub
@@ -60,7 +94,20 @@ Public Class frmOptionConv
     End Sub
 
     Private Sub dgvConv_DataBindingComplete(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewBindingCompleteEventArgs) Handles dgvConv.DataBindingComplete
-        clsLibrary.OptionWarrantConvertDataGridBindingComplete(dgvConv, strType)
+        If blnConvert Then
+            clsLibrary.OptionWarrantConvertDataGridBindingComplete(dgvConv, strType)
+            Exit Sub
+        End If
+        With dgvConv
+            .Columns("ID").Visible = False
+            .Columns("TransDate").HeaderText = "Date of Lapse"
+            .Columns("TransDate").Width = 130
+            .Columns("TransDate").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
+            .Columns("NoOfOption").HeaderText = "No. of " & strType
+            .Columns("NoOfOption").Width = 120
+            .Columns("NoOfOption").DefaultCellStyle.Format = "N0"
+            .Columns("NoOfOption").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+        End With
     End Sub
 
     Private Sub dgvOption_CellClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvOption.CellClick
@@ -83,9 +130,9 @@ Public Class frmOptionConv
         intMode = 1
         With dgvConv.Rows(e.RowIndex)
             intTransID = .Cells("ID").Value
-            LoadDetail(.Cells("NoOfCovOption").Value)
+            LoadDetail(.Cells(strNoCol).Value)
             dtpDate.Value = .Cells("TransDate").Value
-            txtNoOption.Text = CDbl(.Cells("NoOfCovOption").Value).ToString("N0")
+            txtNoOption.Text = CDbl(.Cells(strNoCol).Value).ToString("N0")
         End With
         btnSave.Enabled = (strSecurities(1) = True)
         tcbConv.SelectTab("tcbDetail")
@@ -93,21 +140,27 @@ Public Class frmOptionConv
 
     ''' <summary>
     ''' Shows the selected issue. The date of exercise can only be picked within its exercise
-    ''' periods, which run on from one another up to the expiry date.
+    ''' periods, which run on from one another up to the expiry date; the date of lapse from its
+    ''' issue date to its expiry date.
     ''' </summary>
     Private Sub LoadDetail(ByVal dblEdited As Double)
-        Dim dtblRatio As DataTable = EPSLibrary.getConvRatioForConversion(LCase(strType) & "ratio", intOptionID, clsLibrary.formatDate(dtpDate.Value))
         txtSub.Text = CType(dgvOption.DataSource, DataTable).Select("ID = " & intOptionID)(0).Item("Name")
+        dtpDate.MinDate = DateTimePicker.MinimumDateTime
+        dtpDate.MaxDate = DateTimePicker.MaximumDateTime
         With EPSLibrary.optionWarrantSelectDetail(intOptionID).Rows(0)
             txtIssueDate.Text = clsLibrary.formatDate(.Item("IssueDate"))
             dblBalance = .Item("OptionBalance")
+            If blnConvert Then
+                Dim dtblRatio As DataTable = EPSLibrary.getConvRatioForConversion(LCase(strType) & "ratio", intOptionID, clsLibrary.formatDate(dtpDate.Value))
+                dtpDate.MinDate = dtblRatio.Compute("Min(ConvStartDate)", "")
+                dtpDate.MaxDate = dtblRatio.Compute("Max(ConvEndDate)", "")
+            Else
+                dtpDate.MinDate = .Item("IssueDate")
+                dtpDate.MaxDate = .Item("ExpiryDate")
+            End If
         End With
         dblOwn = dblEdited
         txtBalance.Text = dblBalance.ToString("N0")
-        dtpDate.MinDate = DateTimePicker.MinimumDateTime
-        dtpDate.MaxDate = DateTimePicker.MaximumDateTime
-        dtpDate.MinDate = dtblRatio.Compute("Min(ConvStartDate)", "")
-        dtpDate.MaxDate = dtblRatio.Compute("Max(ConvEndDate)", "")
         dtpDate_ValueChanged(Nothing, Nothing)
     End Sub
 
@@ -116,7 +169,7 @@ Public Class frmOptionConv
     ''' splits and rights issues up to it.
     ''' </summary>
     Private Sub dtpDate_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles dtpDate.ValueChanged
-        If intOptionID = 0 Then Exit Sub
+        If intOptionID = 0 OrElse Not blnConvert Then Exit Sub
         For Each drow As DataRow In EPSLibrary.getConvRatioForConversion(LCase(strType) & "ratio", intOptionID, clsLibrary.formatDate(dtpDate.Value)).Rows
             If dtpDate.Value.Date >= drow("ConvStartDate") AndAlso dtpDate.Value.Date <= drow("ConvEndDate") Then
                 intRatioID = drow("ID")
@@ -144,7 +197,7 @@ Public Class frmOptionConv
     Private Function btnSaveValidation() As Boolean
         Dim strMsg As String = ""
         If EPSLibrary.blnDataLock AndAlso dtpDate.Value.Date < CDate(EPSLibrary.strDataLockYear) Then
-            strMsg = clsErrorMsg.strClsErrorMsgDataLockTransaction(IIf(intMode = 0, "save", "edit"), "exercise date")
+            strMsg = clsErrorMsg.strClsErrorMsgDataLockTransaction(IIf(intMode = 0, "save", "edit"), IIf(blnConvert, "exercise date", "lapse date"))
         ElseIf Not IsNumeric(txtNoOption.Text) Then
             strMsg = clsErrorMsg.strClsErrMsgComNoSecurities(LCase(strType) & "s")
         ElseIf CDbl(txtNoOption.Text) = 0 Then
@@ -166,10 +219,21 @@ Public Class frmOptionConv
     End Sub
 
     Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
-        If MsgBox(IIf(intMode = 0, clsYesNo.strClsYesNoConversion, clsYesNo.strClsYesNoChanges), MsgBoxStyle.YesNo + MsgBoxStyle.Question, EPSLibrary.strErrorMsgTitle) <> MsgBoxResult.Yes Then Exit Sub
+        Dim strAsk As String
+        If intMode = 1 Then
+            strAsk = clsYesNo.strClsYesNoChanges
+        ElseIf blnConvert Then
+            strAsk = clsYesNo.strClsYesNoConversion
+        ElseIf intIssueType = 15 Then
+            strAsk = clsYesNo.strCLsYesNoOpLapse
+        Else
+            strAsk = clsYesNo.strClsYesNoWrLapse
+        End If
+        If MsgBox(strAsk, MsgBoxStyle.YesNo + MsgBoxStyle.Question, EPSLibrary.strErrorMsgTitle) <> MsgBoxResult.Yes Then Exit Sub
         If btnSaveValidation() = False Then Exit Sub
         Dim dblNo As Double = CDbl(txtNoOption.Text)
-        Dim dblNoOS As Double = CDbl(txtNoOS.Text)
+        Dim dblNoOS As Double
+        If blnConvert Then dblNoOS = CDbl(txtNoOS.Text)
 
         Dim dbCon As New OleDbConnection(db_conn.ConnectDB())
         Dim dbCmd As New OleDbCommand("", dbCon)
@@ -177,7 +241,13 @@ Public Class frmOptionConv
         ITransaction = dbCon.BeginTransaction
         dbCmd.Transaction = ITransaction
         Try
-            If intMode = 0 Then
+            If Not blnConvert Then
+                If intMode = 0 Then
+                    SetParameters(dbCmd, "INSERT INTO OptionRedemption(OptionID, TransDate, NoOfOption, TypeOfShareID) VALUES(?, ?, ?, ?)", intOptionID, dtpDate.Value.Date, dblNo, intConvType)
+                Else
+                    SetParameters(dbCmd, "UPDATE OptionRedemption SET TransDate = ?, NoOfOption = ? WHERE ID = ?", dtpDate.Value.Date, dblNo, intTransID)
+                End If
+            ElseIf intMode = 0 Then
                 SetParameters(dbCmd, "INSERT INTO OptionTrans(OptionID, TransDate, NoOfCovOption, NoOfOrdShares, ActualConvRatioFrom, ActualConvRatioTo, OptionsRatioId, AntiDilution, MethodOfComputation, TypeOfShareID) VALUES(?, ?, ?, ?, ?, ?, ?, 0, 0, ?)", _
                               intOptionID, dtpDate.Value.Date, dblNo, dblNoOS, dblRatioFrom, dblRatioTo, intRatioID, intConvType)
                 dbCmd.ExecuteNonQuery()
@@ -191,7 +261,7 @@ Public Class frmOptionConv
                 SetParameters(dbCmd, "UPDATE OptionTransHistoryExcercisePrice SET Price = ? WHERE OptionTransID = ?", dblPrice, intTransID)
             End If
             dbCmd.ExecuteNonQuery()
-            SetParameters(dbCmd, "UPDATE Options SET AmtConverted = IIf(IsNull(AmtConverted), 0, AmtConverted) + ?, OptionBalance = OptionBalance - ? WHERE ID = ?", dblNo - dblOwn, dblNo - dblOwn, intOptionID)
+            SetParameters(dbCmd, "UPDATE Options SET " & strAmtCol & " = IIf(IsNull(" & strAmtCol & "), 0, " & strAmtCol & ") + ?, OptionBalance = OptionBalance - ? WHERE ID = ?", dblNo - dblOwn, dblNo - dblOwn, intOptionID)
             dbCmd.ExecuteNonQuery()
             ITransaction.Commit()
         Catch eb As OleDbException
@@ -208,9 +278,17 @@ Public Class frmOptionConv
 
     Private Sub btnDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDelete.Click
         If dgvConv.CurrentRow Is Nothing Then Exit Sub
-        If MsgBox(clsYesNo.strClsYesNoConvDelete, MsgBoxStyle.Exclamation + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, EPSLibrary.strErrorMsgTitle) <> MsgBoxResult.Yes Then Exit Sub
+        Dim strAsk As String
+        If blnConvert Then
+            strAsk = clsYesNo.strClsYesNoConvDelete
+        ElseIf intIssueType = 15 Then
+            strAsk = clsYesNo.strClsYesNoDeleteOptionLapse
+        Else
+            strAsk = clsYesNo.strClsYesNoDeleteWarrantLapse
+        End If
+        If MsgBox(strAsk, MsgBoxStyle.Exclamation + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, EPSLibrary.strErrorMsgTitle) <> MsgBoxResult.Yes Then Exit Sub
         Dim intID As Integer = dgvConv.CurrentRow.Cells("ID").Value
-        Dim dblNo As Double = dgvConv.CurrentRow.Cells("NoOfCovOption").Value
+        Dim dblNo As Double = dgvConv.CurrentRow.Cells(strNoCol).Value
 
         Dim dbCon As New OleDbConnection(db_conn.ConnectDB())
         Dim dbCmd As New OleDbCommand("", dbCon)
@@ -218,11 +296,15 @@ Public Class frmOptionConv
         ITransaction = dbCon.BeginTransaction
         dbCmd.Transaction = ITransaction
         Try
-            SetParameters(dbCmd, "DELETE FROM OptionTransHistoryExcercisePrice WHERE OptionTransID = ?", intID)
+            If blnConvert Then
+                SetParameters(dbCmd, "DELETE FROM OptionTransHistoryExcercisePrice WHERE OptionTransID = ?", intID)
+                dbCmd.ExecuteNonQuery()
+                SetParameters(dbCmd, "DELETE FROM OptionTrans WHERE ID = ?", intID)
+            Else
+                SetParameters(dbCmd, "DELETE FROM OptionRedemption WHERE ID = ?", intID)
+            End If
             dbCmd.ExecuteNonQuery()
-            SetParameters(dbCmd, "DELETE FROM OptionTrans WHERE ID = ?", intID)
-            dbCmd.ExecuteNonQuery()
-            SetParameters(dbCmd, "UPDATE Options SET AmtConverted = AmtConverted - ?, OptionBalance = OptionBalance + ? WHERE ID = ?", dblNo, dblNo, intOptionID)
+            SetParameters(dbCmd, "UPDATE Options SET " & strAmtCol & " = " & strAmtCol & " - ?, OptionBalance = OptionBalance + ? WHERE ID = ?", dblNo, dblNo, intOptionID)
             dbCmd.ExecuteNonQuery()
             ITransaction.Commit()
         Catch eb As OleDbException

@@ -6,12 +6,9 @@ Public Class frmWarrantConv
     Inherits frmOptionConv
 
     Public Sub New()
-        MyBase.New(16, 14, "Warrant", "WrConvert")
+        MyBase.New(True, 16, 14, "Warrant", "WrConvert")
         Me.Name = "frmWarrantConv"
         Me.Text = "Warrant Conversion"
-        lblDGVMain.Text = "Warrant Issued"
-        tcbDetail.Text = "Exercise of Warrant Data Entry"
-        lblNoOption.Text = "No. of Warrant"
     End Sub
 
 End Class
