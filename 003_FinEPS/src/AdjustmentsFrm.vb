@@ -97,17 +97,6 @@ Public Class AdjustmentsFrm
         Call clsLibrary.closeForm(Me)
     End Sub
 
-    ''' <summary>
-    ''' A locked year may be neither saved nor deleted.
-    ''' </summary>
-    Private Function checkDataLock(ByVal intYearID As Integer, ByVal strAction As String) As Boolean
-        If blnDataLock And intYearID <= intDataLockYearID Then
-            MsgBox(clsErrorMsg.strClsErrorMsgDataLockTransaction(strAction, "financial year"), MsgBoxStyle.Exclamation, strErrorMsgTitle)
-            Return False
-        End If
-        Return True
-    End Function
-
     Private Function btnValidation() As Boolean
         If cboYear.SelectedIndex < 0 Or cboPeriod.SelectedIndex < 0 Then
             MsgBox(clsErrorMsg.strClsErrorMsgRFiscalYear, MsgBoxStyle.Exclamation, strErrorMsgTitle)

@@ -118,6 +118,16 @@ Module clsLibrary
             db_connection.Close()
         End Try
     End Function
+    ''' <summary>
+    ''' A year at or before the data-lock year may be neither saved nor deleted (the transaction screens' check).
+    ''' </summary>
+    Public Function checkDataLock(ByVal intYearID As Integer, ByVal strAction As String) As Boolean
+        If blnDataLock And intYearID <= intDataLockYearID Then
+            MsgBox(clsErrorMsg.strClsErrorMsgDataLockTransaction(strAction, "financial year"), MsgBoxStyle.Exclamation, strErrorMsgTitle)
+            Return False
+        End If
+        Return True
+    End Function
     Public Function dtblMainWithName(ByVal strSelectCmd As String, ByVal strTblName As String) As DataTable
         'Description   : Build DataTable
         'Parameters    : strSelectCmd as string 
