@@ -18,7 +18,12 @@ Public Class DatabaseTests
         For Each strFile As String In {"EPSsys.mdb", "eps2.mdb"}
             File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, strFile), Path.Combine(start.strFolder, strFile))
         Next
+        ' What a start of FinEPS sets beside LanleTor's fields.
+        EPSLibrary.strOriginalEPS2ApplicationPath = Application.StartupPath & "\eps2.mdb"
+        ' The first start's wizard saves a trial record; the next start runs the trial.
+        Call New LanleTor.clsSecurity().gf_LoadSecurity()
         start.StartTrial()
+        start.StartProgram()
         FinEPS.My.MyProject.Forms.frmEPSmain.Show()
         Assert.True(blnTrialVersion)
     End Sub
@@ -80,9 +85,9 @@ Public Class DatabaseTests
                                      frmQuarter.cmdSave.PerformClick()
                                  End Sub
             tmr.Start()
-            Assert.Equal({clsYesNo.strClsYesNoNewQuarter}, Messages(Sub() frm.btnNext.PerformClick(), DialogResult.Yes))
+            Assert.Equal({clsYesNo.strClsYesNoNewQuarter}, Messages(Sub() frm.btnNext.PerformClick()))
         End Using
-        Assert.Equal({clsYesNo.strClsYesNoFinancialYear}, Messages(Sub() frm.btnSave.PerformClick(), DialogResult.Yes))
+        Assert.Equal({clsYesNo.strClsYesNoFinancialYear}, Messages(Sub() frm.btnSave.PerformClick()))
         Return frm
     End Function
 
@@ -91,7 +96,7 @@ Public Class DatabaseTests
         frm.btnNew.PerformClick()
         frm.cboMain.SelectedValue = 4
         frm.txtSub.Text = strName
-        Return Messages(Sub() frm.btnSave.PerformClick(), DialogResult.Yes)
+        Return Messages(Sub() frm.btnSave.PerformClick())
     End Function
 
     ''' <summary>
@@ -231,7 +236,7 @@ Public Class DatabaseTests
         frm.rbtnConvSecuritiesNo.Checked = True
         frm.rbtnNoSplit.Checked = True
 
-        Assert.Equal({clsYesNo.strClsYesNoChanges}, Messages(Sub() frm.btnSave.PerformClick(), DialogResult.Yes))
+        Assert.Equal({clsYesNo.strClsYesNoChanges}, Messages(Sub() frm.btnSave.PerformClick()))
 
         frm = Opened(Of SystemSettingsFrm)(mdi.SystemSettingToolStripMenuItem)
         Assert.Equal({True, True, True, True}, {frm.rboQtr.Checked, frm.rbtnSpecify.Checked, frm.rbtnConvSecuritiesNo.Checked, frm.rbtnNoSplit.Checked})
@@ -242,13 +247,13 @@ Public Class DatabaseTests
         NewCompany("secret")
         FiscalYear()
         AddSubcategory(Opened(Of subCategoryFrm)(mdi.SubCategoryOfSecuritiesSetupToolStripMenuItem), "ESOS")
-        Issued(clsLibrary.SelectInt32FromDB("SELECT ID FROM SubCategory WHERE Name = 'ESOS'"), 15, 4)
+        Company.Issued(clsLibrary.SelectInt32FromDB("SELECT ID FROM SubCategory WHERE Name = 'ESOS'"), 15, 4)
         Dim frm As frmSetting = Opened(Of frmSetting)(mdi.SystemSettingForImpactOfBonusElementToolStripMenuItem1)
         Dim row As DataGridViewRow = Assert.Single(frm.dgvSetting.Rows.Cast(Of DataGridViewRow))
         Assert.Equal({"Option", "ESOS", "01 Jan 2024", False}, {row.Cells("Name").Value, row.Cells("Subcategory").Value, row.Cells("IssueDate").Value, row.Cells("ShareImpact").Value})
         row.Cells("ShareImpact").Value = True
 
-        Assert.Equal({clsYesNo.strClsYesNoChanges}, Messages(Sub() frm.btnSave.PerformClick(), DialogResult.Yes))
+        Assert.Equal({clsYesNo.strClsYesNoChanges}, Messages(Sub() frm.btnSave.PerformClick()))
 
         Assert.Equal(1, clsLibrary.SelectInt32FromDB("SELECT ShareImpact FROM ImpactOfRevise"))
     End Sub
@@ -262,7 +267,7 @@ Public Class DatabaseTests
         frm.dgvLock.Rows(0).Cells("DataLock").Value = True
         frm.BindingContext(frm.dgvLock.DataSource).EndCurrentEdit()
 
-        Assert.Equal({clsYesNo.strClsYesNoChanges}, Messages(Sub() frm.btnOk.PerformClick(), DialogResult.Yes))
+        Assert.Equal({clsYesNo.strClsYesNoChanges}, Messages(Sub() frm.btnOk.PerformClick()))
 
         Assert.True(blnDataLock)
         Assert.Equal({True, 1}, clsLibrary.dtblMain("SELECT DataLock, LatestLockYearID FROM Systems").Rows(0).ItemArray)
@@ -287,7 +292,7 @@ Public Class DatabaseTests
         frm.txtName.Text = "Clerks"
         frm.btnNext.PerformClick()
 
-        Assert.Equal({clsYesNo.strClsYesNoUserGroup}, Messages(Sub() frm.btnSave.PerformClick(), DialogResult.Yes))
+        Assert.Equal({clsYesNo.strClsYesNoUserGroup}, Messages(Sub() frm.btnSave.PerformClick()))
 
         Assert.Equal({"System Administrator", "Clerks"}, frm.dgvUserGroup.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("GroupName").Value)))
         Assert.Equal(clsLibrary.SelectInt32FromDB("SELECT COUNT(*) FROM Securities"),

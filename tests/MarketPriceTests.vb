@@ -4,76 +4,11 @@ Imports SolleZo
 
 ''' <summary>
 ''' The market price screens (issue 17): frmDaily, frmDailyRange and frmListingDaily, opened by
-''' mdlMenu.ShowForm on a company database copied from the template eps2.mdb into a temp folder,
-''' with the admin's rights as frmSplashLogin leaves them.
+''' mdlMenu.ShowForm on the company of Company.
 ''' </summary>
 <Collection("FinEPS company")>
 Public Class MarketPriceTests
-    Implements IDisposable
-
-    Private ReadOnly strFolder As String = Path.Combine(Path.GetTempPath(), "MarketPrice-" & Guid.NewGuid().ToString("N"))
-    Private ReadOnly lstForms As New List(Of Form)
-
-    Public Sub New()
-        ' The template beside FinEPS.exe, built with it (003_FinEPS/src/bin/<Configuration>/net48).
-        Dim strBin As String = AppDomain.CurrentDomain.BaseDirectory.TrimEnd(Path.DirectorySeparatorChar)
-        Dim strTemplate As String = Path.Combine(strBin, "..", "..", "..", "..", "003_FinEPS", "src", "bin", Path.GetFileName(Path.GetDirectoryName(strBin)), "net48", "eps2.mdb")
-        Directory.CreateDirectory(strFolder)
-        strApplicationPath = Path.Combine(strFolder, "TST.mdb")
-        File.Copy(strTemplate, strApplicationPath)
-
-        ' What frmSplashLogin leaves behind for the admin: the group's rights and no data lock; the
-        ' licence check leaves a trial copy.
-        dtLoginAction.Rows.Clear()
-        dtLoginAction.Columns.Clear()
-        dtLoginAction.Merge(dtblMain("SELECT formCode, SaveAction, UpdateAction, DeleteAction, ViewAction, UserSetup.UserID " &
-                                     "FROM SecuritiesTrans INNER JOIN UserSetup ON SecuritiesTrans.GroupID = UserSetup.GroupID " &
-                                     "WHERE SecuritiesTrans.GroupID = ? AND UserSetup.UserID = ?", 1, "admin"))
-        blnDataLock = False
-        strDataLockYear = "01 Jan 1888"
-        blnTrialVersion = True
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        For Each frm As Form In lstForms
-            frm.Dispose()
-        Next
-        blnTrialVersion = False
-        Directory.Delete(strFolder, True)
-    End Sub
-
-    ''' <summary>The screen as the menu opens it: mdlMenu.ShowForm by class name, a child of frmMDI.</summary>
-    Private Function Opened(Of T As Form)() As T
-        Dim frmMain As frmMDI = FinEPS.My.MyProject.Forms.frmMDI
-        ' As after the login: the main window is shown, its menus set from the rights.
-        If Not frmMain.Visible Then frmMain.Show()
-        Assert.Equal(GetType(T).Name, ShowForm(GetType(T).Name, frmMain)(0))
-        lstForms.Add(frmMain.MdiChildren.OfType(Of T).Single())
-        Return lstForms.Last()
-    End Function
-
-    ''' <summary>
-    ''' Runs the action and returns the text of each message box it opened (Mono's MessageBoxForm),
-    ''' answering No to the question strNo and Yes to any other.
-    ''' </summary>
-    Private Shared Function Messages(ByVal act As Action, Optional ByVal strNo As String = Nothing) As List(Of String)
-        Dim lstText As New List(Of String)
-        Using tmr As New Timer With {.Interval = 50}
-            AddHandler tmr.Tick, Sub()
-                                     For Each frm As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                         If frm.GetType().Name = "MessageBoxForm" Then
-                                             Dim strText As String = CStr(frm.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(frm))
-                                             lstText.Add(strText)
-                                             Dim btnAnswer As Button = frm.Controls.OfType(Of Button).FirstOrDefault(Function(btn) btn.Text.Replace("&", "") = If(strText = strNo, "No", "Yes"))
-                                             If btnAnswer IsNot Nothing Then btnAnswer.PerformClick() Else frm.Close()
-                                         End If
-                                     Next
-                                 End Sub
-            tmr.Start()
-            act()
-        End Using
-        Return lstText
-    End Function
+    Inherits Company
 
     ''' <summary>frmDailyRange: the days from dteStart to dteEnd listed, each trading day priced dblPrice, then Save.</summary>
     Private Function SaveRange(ByVal dteStart As Date, ByVal dteEnd As Date, ByVal dblPrice As Double, Optional ByVal strNo As String = Nothing) As List(Of String)
@@ -114,10 +49,8 @@ Public Class MarketPriceTests
         Assert.Empty(Messages(Sub() frm.btnDisplayReport.PerformClick()))
         Assert.True(frm.rptVw.Enabled)
         Assert.False(frm.rptVw.ShowPrintButton Or frm.rptVw.ShowExportButton)
-        ' The report path starts at the test host's folder; the definitions that ship beside
-        ' FinEPS.exe are copied beside the tests.
-        Dim strReport As String = frm.rptVw.LocalReport.ReportPath.Substring(Application.StartupPath.Length)
-        Assert.True(File.Exists(AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c, "\"c) & strReport), strReport)
+        Dim strReport As String = ReportFile(frm.rptVw)
+        Assert.True(File.Exists(strReport), strReport)
         Dim rds As Microsoft.Reporting.WinForms.ReportDataSource = frm.rptVw.LocalReport.DataSources.Single()
         Assert.Equal("ds_dtMarketPrice", rds.Name)
         Dim dtblListing As DataTable = rds.Value
@@ -159,8 +92,7 @@ Public Class MarketPriceTests
         frm.txtMarketPrice.Text = "1.5"
         Messages(Sub() frm.btn_save.PerformClick())
 
-        frm.dgvDaily.CurrentCell = frm.dgvDaily.Rows(0).Cells("PriceDate")
-        frm.GetType().GetMethod("dgvDaily_CellDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm, {frm.dgvDaily, New DataGridViewCellEventArgs(1, 0)})
+        DoubleClick(frm.dgvDaily.Rows(0).Cells("PriceDate"))
         Assert.False(frm.dtpDate.Enabled)
         Assert.Equal("1.5000", frm.txtMarketPrice.Text)
         frm.chkTradingDay.Checked = False
@@ -176,10 +108,7 @@ Public Class MarketPriceTests
 
     <Fact>
     Public Sub WeeklySettingPricesTheWeekFromItsStart()
-        Using conn As New OleDb.OleDbConnection(New constr().ConnectDB())
-            conn.Open()
-            Call New OleDb.OleDbCommand("UPDATE Systems SET MarketPriceType = 1", conn).ExecuteNonQuery()
-        End Using
+        Execute("UPDATE Systems SET MarketPriceType = 1")
         Dim frm As frmDaily = Opened(Of frmDaily)()
         Assert.False(frm.chkTradingDay.Visible)
         frm.btnNew.PerformClick()

@@ -1,96 +1,24 @@
-Imports System.IO
 Imports FinEPS
 Imports SolleZo
-Imports System.Data.OleDb
 
 ''' <summary>
 ''' The Conversion menu's option and warrant screens (issue 15): frmOptionConv, frmWarrantConv,
-''' frmOptionRedemption and frmWarrantLapse, opened as mdlMenu.ShowForm opens them, on a company
-''' database copied from the template eps2.mdb into a temp folder, with the financial year 2024 and
-''' an option and a warrant issued through clsIssueOptionWarrant, logged in as the template's admin.
+''' frmOptionRedemption and frmWarrantLapse, opened as mdlMenu.ShowForm opens them, on the company of
+''' Company with an option and a warrant issued through clsIssueOptionWarrant.
 ''' </summary>
 <Collection("FinEPS company")>
 Public Class OptionWarrantScreensTests
-    Implements IDisposable
+    Inherits Company
 
-    Private ReadOnly strFolder As String = Path.Combine(Path.GetTempPath(), "OptionWarrantScreens-" & Guid.NewGuid().ToString("N"))
-    Private ReadOnly lstForms As New List(Of Form)
     Private ReadOnly intOptionID, intWarrantID As Integer
 
     Public Sub New()
-        ' The template beside FinEPS.exe, built with it (tests/bin/<Configuration>/net48 and 003_FinEPS/src/bin/<Configuration>/net48).
-        Dim strBin As String = AppDomain.CurrentDomain.BaseDirectory.TrimEnd(Path.DirectorySeparatorChar)
-        Dim strTemplate As String = Path.Combine(strBin, "..", "..", "..", "..", "003_FinEPS", "src", "bin", Path.GetFileName(Path.GetDirectoryName(strBin)), "net48", "eps2.mdb")
-        Directory.CreateDirectory(strFolder)
-        strApplicationPath = Path.Combine(strFolder, "TST.mdb")
-        File.Copy(strTemplate, strApplicationPath)
-
-        Dim lstSQL As New List(Of String) From {
-            "INSERT INTO PeriodYear(FiscalYear, Description, StartDate, EndDate, NoOfDays, ReportDate, TaxRate) VALUES('FY2024', 'FY2024', #01 Jan 2024#, #31 Dec 2024#, 366, #30 Apr 2025#, 24)",
-            "INSERT INTO SubCategory(ID, Name, Description, MainCategoryID, NewCategory) VALUES(2, 'ESOS 2024', 'ESOS 2024', 4, 0)",
-            "INSERT INTO SubCategory(ID, Name, Description, MainCategoryID, NewCategory) VALUES(3, 'Warrant A', 'Warrant A', 5, 1)"}
-        For intMonth As Integer = 1 To 12
-            Dim dtStart As New Date(2024, intMonth, 1)
-            lstSQL.Add(String.Format("INSERT INTO PeriodMonth(Description, YearID, QuarterId, StartDate, EndDate, NoOfDays) VALUES('{0}', 1, {1}, #{2:dd MMM yyyy}#, #{3:dd MMM yyyy}#, {4})",
-                                     MonthName(intMonth), (intMonth + 2) \ 3, dtStart, dtStart.AddMonths(1).AddDays(-1), Date.DaysInMonth(2024, intMonth)))
-        Next
-        Using conn As New OleDbConnection(New constr().ConnectDB())
-            conn.Open()
-            For Each strSQL As String In lstSQL
-                Call New OleDbCommand(strSQL, conn).ExecuteNonQuery()
-            Next
-        End Using
-
-        ' What frmSplashLogin leaves behind for the admin: the company file, the group's rights and no
-        ' data lock; the licence check leaves a trial copy.
-        Dim dtblRights As DataTable = dtblMain("SELECT formCode, SaveAction, UpdateAction, DeleteAction, ViewAction, UserSetup.UserID " &
-                                               "FROM SecuritiesTrans INNER JOIN UserSetup ON SecuritiesTrans.GroupID = UserSetup.GroupID " &
-                                               "WHERE SecuritiesTrans.GroupID = ? AND UserSetup.UserID = ?", 1, "admin")
-        dtLoginAction.Rows.Clear()
-        dtLoginAction.Columns.Clear()
-        dtLoginAction.Merge(dtblRights)
-        blnDataLock = False
-        blnTrialVersion = True
-
         intOptionID = Issued(2, 15, 4)
         intWarrantID = Issued(3, 16, 5)
     End Sub
 
-    Public Sub Dispose() Implements IDisposable.Dispose
-        For Each frm As Form In lstForms
-            frm.Dispose()
-        Next
-        blnTrialVersion = False
-        Directory.Delete(strFolder, True)
-    End Sub
-
-    ''' <summary>The screen as the menu opens it: mdlMenu.ShowForm by class name, a child of frmMDI.</summary>
-    Private Function Opened(Of T As Form)() As T
-        Dim frmMain As frmMDI = FinEPS.My.MyProject.Forms.frmMDI
-        ' As after the login: the main window is shown, its menus set from the rights.
-        If Not frmMain.Visible Then frmMain.Show()
-        Assert.Equal(GetType(T).Name, ShowForm(GetType(T).Name, frmMain)(0))
-        lstForms.Add(frmMain.MdiChildren.OfType(Of T).Single())
-        Return lstForms.Last()
-    End Function
-
-    ''' <summary>Runs the action and returns the text of each message box it opened (Mono's MessageBoxForm), answering Yes where it asks.</summary>
-    Private Shared Function Messages(ByVal act As Action) As List(Of String)
-        Dim lstText As New List(Of String)
-        Using tmr As New Timer With {.Interval = 50}
-            AddHandler tmr.Tick, Sub()
-                                     For Each frm As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                         If frm.GetType().Name = "MessageBoxForm" Then
-                                             lstText.Add(CStr(frm.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(frm)))
-                                             Dim btnYes As Button = frm.Controls.OfType(Of Button).FirstOrDefault(Function(btn) btn.Text.Replace("&", "") = "Yes")
-                                             If btnYes IsNot Nothing Then btnYes.PerformClick() Else frm.Close()
-                                         End If
-                                     Next
-                                 End Sub
-            tmr.Start()
-            act()
-        End Using
-        Return lstText
+    Protected Overrides Function SubCategories() As String()
+        Return {"2, 'ESOS 2024', 'ESOS 2024', 4, 0", "3, 'Warrant A', 'Warrant A', 5, 1"}
     End Function
 
     Private Function Balance(ByVal intID As Integer) As Double()
@@ -138,7 +66,7 @@ Public Class OptionWarrantScreensTests
         Assert.Equal({750.0, 0.0, 250.0}, Balance(intWarrantID))
         Assert.Equal({1000.0, 0.0, 0.0}, Balance(intOptionID))
         Assert.Equal(21, CInt(dtblMain("SELECT TypeOfShareID FROM OptionRedemption WHERE OptionID = ?", intWarrantID).Rows(0)(0)))
-        Assert.Single(frm.dgvLapse.Rows.Cast(Of DataGridViewRow))
+        Assert.Single(frm.dgvConv.Rows.Cast(Of DataGridViewRow))
     End Sub
 
     <Fact>
@@ -163,7 +91,7 @@ Public Class OptionWarrantScreensTests
         Messages(Sub() frm.btnSave.PerformClick())
 
         ' A double click on the exercise opens it for editing.
-        GetType(DataGridView).GetMethod("OnCellDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm.dgvConv, {New DataGridViewCellEventArgs(3, 0)})
+        DoubleClick(frm.dgvConv.Rows(0).Cells(3))
         Assert.Equal({"400", "600"}, {frm.txtNoOption.Text, frm.txtBalance.Text})
         frm.txtNoOption.Text = "1000"
         Assert.Equal({clsYesNo.strClsYesNoChanges}, Messages(Sub() frm.btnSave.PerformClick()))

@@ -1,7 +1,6 @@
 Imports System.IO
 Imports System.Runtime.InteropServices
 Imports LanleTor
-Imports FinEPS
 
 ''' <summary>
 ''' A fresh install for the licence tests: the shipped FMerge_Info.lic and LanleTor.lic copied into a temp folder that
@@ -18,6 +17,7 @@ Friend Class StartFolder
 
     Friend ReadOnly strFolder As String = Path.Combine(Path.GetTempPath(), "StartFolder-" & Guid.NewGuid().ToString("N"))
     Private ReadOnly strArgs() As String = Environment.GetCommandLineArgs()
+    Private ReadOnly lstWizards As New List(Of Form)
 
     Friend Sub New()
         Directory.CreateDirectory(strFolder)
@@ -29,6 +29,9 @@ Friend Class StartFolder
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        For Each frm As Form In lstWizards
+            frm.Dispose()
+        Next
         fs.Dispose()
         cInfo.Dispose()
         mono_runtime_set_main_args(strArgs.Length, strArgs)
@@ -48,26 +51,27 @@ Friend Class StartFolder
         dtblSecurity = Nothing
         myLicenseStructure = New LicenseStructure
         myApplicationProfile = New ApplicationProfile
-        SolleZo.EPSLibrary.strOriginalEPS2ApplicationPath = Application.StartupPath & "\eps2.mdb"
     End Sub
 
-    ''' <summary>
-    ''' The first start's activation wizard through its No path, which saves a trial record and asks for a restart
-    ''' (refused by the test host), then the next start.
-    ''' </summary>
+    ''' <summary>The wizard as frmEPSmain opens it on a first start, moved on to its question page.</summary>
+    Friend Function WizardAtQuestion() As frmActivation
+        Dim frm As New frmActivation With {.blnFirstTime = True}
+        lstWizards.Add(frm)
+        frm.Show()
+        frm.txtCompany.Text = "Test Co"
+        frm.txtPerson.Text = "Tester"
+        frm.btnNext.PerformClick()
+        Return frm
+    End Function
+
+    ''' <summary>After a first start, the wizard's No path to its end: Finish saves the trial record and asks for a restart.</summary>
     Friend Sub StartTrial()
-        StartProgram()
-        Call New clsSecurity().gf_LoadSecurity()
-        Dim frmWizard As New frmActivation With {.blnFirstTime = True}
-        frmWizard.Show()
-        frmWizard.txtCompany.Text = "Test Co"
-        frmWizard.txtPerson.Text = "Tester"
-        frmWizard.btnNext.PerformClick()
-        frmWizard.rbtnNo.Checked = True
-        frmWizard.btnQuestionNext.PerformClick()
-        Assert.Throws(Of NotSupportedException)(Sub() frmWizard.btnNotFinish.PerformClick())
-        frmWizard.Dispose()
-        StartProgram()
+        Dim frm As frmActivation = WizardAtQuestion()
+        frm.rbtnNo.Checked = True
+        frm.btnQuestionNext.PerformClick()
+        Assert.True(frm.gboNot.Visible)
+        ' The test host is no program that Restart can start again: that refusal is the restart.
+        Assert.Throws(Of NotSupportedException)(Sub() frm.btnNotFinish.PerformClick())
     End Sub
 
 End Class
@@ -75,17 +79,19 @@ End Class
 Friend Module MessageBoxes
 
     ''' <summary>
-    ''' Runs the action and returns the text of each message box it opened (Mono's MessageBoxForm), closing each one or
-    ''' answering it with the given button.
+    ''' Runs the action and returns the text of each message box it opened (Mono's MessageBoxForm), answering No to the
+    ''' question strNo, and Yes, or else OK, to each other.
     ''' </summary>
-    Friend Function Messages(ByVal act As Action, Optional ByVal answer As DialogResult = DialogResult.None) As List(Of String)
+    Friend Function Messages(ByVal act As Action, Optional ByVal strNo As String = Nothing) As List(Of String)
         Dim lstText As New List(Of String)
         Using tmr As New Timer With {.Interval = 50}
             AddHandler tmr.Tick, Sub()
                                      For Each frm As Form In Application.OpenForms.Cast(Of Form).ToList()
                                          If frm.GetType().Name = "MessageBoxForm" Then
-                                             lstText.Add(CStr(frm.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(frm)))
-                                             If answer = DialogResult.None Then frm.Close() Else frm.DialogResult = answer
+                                             Dim strText As String = CStr(frm.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(frm))
+                                             lstText.Add(strText)
+                                             Dim btnAnswer As Button = frm.Controls.OfType(Of Button).FirstOrDefault(Function(btn) {If(strText = strNo, "No", "Yes"), "OK"}.Contains(btn.Text.Replace("&", "")))
+                                             If btnAnswer IsNot Nothing Then btnAnswer.PerformClick() Else frm.Close()
                                          End If
                                      Next
                                  End Sub
@@ -93,24 +99,6 @@ Friend Module MessageBoxes
             act()
         End Using
         Return lstText
-    End Function
-
-End Module
-
-''' <summary>A company's securities as the program's own code saves them.</summary>
-Friend Module Securities
-
-    ''' <summary>
-    ''' 1,000 issued on 1 Jan 2024 as the issue screens save them: one exercise period up to the
-    ''' expiry on 31 Dec 2026, 2 of them for 3 ordinary shares at an exercise price of 1.50.
-    ''' </summary>
-    Friend Function Issued(ByVal intSubID As Integer, ByVal intType As Short, ByVal intMainID As Short) As Integer
-        Dim htbl As New Hashtable
-        For Each kv In New Dictionary(Of String, String) From {{"dtpFrom1", "01 Jan 2024"}, {"dtpTo1", "31 Dec 2026"}, {"txtPrice1", "1.50"}, {"txtNoPS1", "2"}, {"txtNoOS1", "3"}}
-            htbl.Add(kv.Key, New TextBox With {.Text = kv.Value})
-        Next
-        Assert.True(New clsIssueOptionWarrant().optionWarrantSaveRecord("01 Jan 2024", intSubID, intType, "1000", "31 Dec 2026", 1, htbl, intMainID))
-        Return CInt(dtblMain("SELECT Max(ID) FROM Options").Rows(0)(0))
     End Function
 
 End Module

@@ -25,10 +25,16 @@ Public Class UserAndDeleteCompanyTests
         For Each strFile As String In {"EPSsys.mdb", "eps2.mdb"}
             File.Copy(Path.Combine(strFinEPSOut, strFile), Path.Combine(start.strFolder, strFile))
         Next
+        ' What a start of FinEPS sets beside LanleTor's fields.
+        strOriginalEPS2ApplicationPath = Application.StartupPath & "\eps2.mdb"
 
-        ' The first start's wizard saves a trial record; the next start runs the trial: frmEPSmain checks
-        ' the licence, then New company.
+        ' The first start: LanleTor's wizard saves a trial record and asks for a restart, which the
+        ' test host refuses.
+        Call New clsSecurity().gf_LoadSecurity()
         start.StartTrial()
+
+        ' The next start runs the trial: frmEPSmain checks the licence, then New company.
+        start.StartProgram()
         FinEPS.My.MyProject.Forms.frmEPSmain.Show()
         Assert.True(blnTrialVersion)
         FinEPS.My.MyProject.Forms.frmEPSmain.btnNew.PerformClick()
@@ -67,7 +73,7 @@ Public Class UserAndDeleteCompanyTests
         frm.txtName.Text = "User " & strID
         frm.txtPassword.Text = strPassword
         frm.txtConfirm.Text = strPassword
-        Return Messages(Sub() frm.btnSave.PerformClick(), DialogResult.Yes)
+        Return Messages(Sub() frm.btnSave.PerformClick())
     End Function
 
     Private Function UserRow(ByVal frm As frmUser, ByVal strID As String) As DataGridViewRow
@@ -120,7 +126,7 @@ Public Class UserAndDeleteCompanyTests
         frm.txtPassword.Text = "newpw"
         frm.txtConfirm.Text = "newpw"
 
-        Assert.Equal({strClsYesNoChanges}, Messages(Sub() frm.btnSave.PerformClick(), DialogResult.Yes))
+        Assert.Equal({strClsYesNoChanges}, Messages(Sub() frm.btnSave.PerformClick()))
 
         Assert.Equal({strClsErrorMsgSVerifyIDandPW}, LogIn("clerk", "oldpw"))
         Assert.Empty(LogIn("clerk", "newpw"))
@@ -133,7 +139,7 @@ Public Class UserAndDeleteCompanyTests
         AddUser(frm, "clerk", "clerkpw")
         frm.dgvUser.CurrentCell = UserRow(frm, "clerk").Cells("UserID")
 
-        Assert.Equal({strClsYesNoDeleteUser}, Messages(Sub() frm.btnDelete.PerformClick(), DialogResult.Yes))
+        Assert.Equal({strClsYesNoDeleteUser}, Messages(Sub() frm.btnDelete.PerformClick()))
 
         Assert.Null(UserRow(frm, "clerk"))
         Assert.Equal({strClsErrorMsgSVerifyIDandPW}, LogIn("clerk", "clerkpw"))
@@ -143,7 +149,7 @@ Public Class UserAndDeleteCompanyTests
     Public Sub UserSetupKeepsTheAdminUserAndRefusesATakenUserIDAndAnUnverifiedPassword()
         Dim frm As frmUser = OpenUserSetup()
         frm.dgvUser.CurrentCell = UserRow(frm, "admin").Cells("UserID")
-        Assert.Equal({strClsErrorMsgSDeleteAdminUser}, Messages(Sub() frm.btnDelete.PerformClick(), DialogResult.Yes))
+        Assert.Equal({strClsErrorMsgSDeleteAdminUser}, Messages(Sub() frm.btnDelete.PerformClick()))
 
         Assert.Equal({strClsErrorMsgSSameUserID}, AddUser(frm, "admin", "otherpw"))
 
@@ -152,7 +158,7 @@ Public Class UserAndDeleteCompanyTests
         frm.txtName.Text = "Clerk"
         frm.txtPassword.Text = "clerkpw"
         frm.txtConfirm.Text = "clerkpx"
-        Assert.Equal({strClsErrorMsgSNerifyPW}, Messages(Sub() frm.btnSave.PerformClick(), DialogResult.Yes))
+        Assert.Equal({strClsErrorMsgSNerifyPW}, Messages(Sub() frm.btnSave.PerformClick()))
 
         Assert.Equal({"admin"}, frm.dgvUser.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("UserID").Value)))
         Assert.Empty(LogIn("admin", AdminPassword))
@@ -165,7 +171,7 @@ Public Class UserAndDeleteCompanyTests
         mdi.DeleteCompanyToolStripMenuItem.PerformClick()
         Dim frm As frmDelete = mdi.MdiChildren.OfType(Of frmDelete).Single()
 
-        Assert.Equal({strClsYesNoDeleteComp}, Messages(Sub() frm.btnYes.PerformClick(), DialogResult.Yes))
+        Assert.Equal({strClsYesNoDeleteComp}, Messages(Sub() frm.btnYes.PerformClick()))
         frm.txtPassword.Text = AdminPassword
         ' The session ends with a restart, which the test host refuses.
         Assert.Equal({strClsErrorMsgSDeleteSuccess},
@@ -179,7 +185,7 @@ Public Class UserAndDeleteCompanyTests
     Public Sub DeleteCompanyRefusesAWrongPasswordAndKeepsTheCompany()
         mdi.DeleteCompanyToolStripMenuItem.PerformClick()
         Dim frm As frmDelete = mdi.MdiChildren.OfType(Of frmDelete).Single()
-        Messages(Sub() frm.btnYes.PerformClick(), DialogResult.Yes)
+        Messages(Sub() frm.btnYes.PerformClick())
         frm.txtPassword.Text = "wrong"
 
         Assert.Equal({strClsErrorMsgSPW}, Messages(Sub() frm.btnFinish.PerformClick()))

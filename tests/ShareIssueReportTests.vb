@@ -1,0 +1,119 @@
+Imports FinEPS
+Imports SolleZo
+Imports System.Data.OleDb
+
+''' <summary>
+''' The share-issue screens and the EPS report (issue 11): each event saved through its screen, then
+''' the report run from RptParam as a user runs it, on the company of Company with 1,000,000 ordinary
+''' shares issued at full market price on its first day and a profit of 12,000 for the year.
+''' </summary>
+<Collection("FinEPS company")>
+Public Class ShareIssueReportTests
+    Inherits Company
+
+    Public Sub New()
+        Dim frm As FullMrkPrice = Opened(Of FullMrkPrice)()
+        frm.btnNew.PerformClick()
+        frm.dtpDate.Text = "01 Jan 2024"
+        frm.txtNoIssue.Text = "1000000"
+        frm.txtIssuePrice.Text = "1.00"
+        Messages(Sub() frm.btn_save.PerformClick())
+        Using conn As New OleDbConnection(New constr().ConnectDB())
+            conn.Open()
+            For intMonth As Integer = 1 To 12
+                Dim cmd As New OleDbCommand("INSERT INTO OperationProfitOrLoss(YearId, QuarterId, MonthId, ProfitCon, ProfitDcon, Total) VALUES(?, 0, ?, 1000, 0, 1000)", conn)
+                cmd.Parameters.AddWithValue("?", YearID)
+                cmd.Parameters.AddWithValue("?", intMonth)
+                cmd.ExecuteNonQuery()
+            Next
+        End Using
+    End Sub
+
+    ''' <summary>Display on RptParam for the financial year; the EPS report's rows by their description, the year's figure of each.</summary>
+    Private Function Report() As Dictionary(Of String, String)
+        Dim frm As RptParam = Opened(Of RptParam)()
+        Assert.Empty(Messages(Sub() frm.btnDisplayReport.PerformClick()))
+        Dim dicEPS As New Dictionary(Of String, String)
+        For Each drow As DataRow In CType(frm.rptVwMain.LocalReport.DataSources(0).Value, DataTable).Rows
+            dicEPS(drow("colReportDesc").ToString()) = drow("colCYrDil").ToString()
+        Next
+        Return dicEPS
+    End Function
+
+    <Fact>
+    Public Sub FullMarketPriceIssueGivesTheBasicEps()
+        Dim dicEPS As Dictionary(Of String, String) = Report()
+        Assert.Equal("1,000,000", dicEPS("Weighted average number of ordinary shares outstanding"))
+        Assert.Equal("0.0120", dicEPS("Basic earning per share (Total)"))
+    End Sub
+
+    <Fact>
+    Public Sub BonusIssueDoublesTheSharesBeforeIt()
+        Dim frm As frmBonusIssue = Opened(Of frmBonusIssue)()
+        frm.cmdNew.PerformClick()
+        frm.dpIssueDate.Text = "01 Jul 2024"
+        frm.btnNext.PerformClick()
+        frm.txtRatioFrom.Text = "1"
+        frm.txtRatioTo.Text = "1"
+        frm.btnLoad.PerformClick()
+        Assert.Equal({clsYesNo.strClsYesNoShareIssue, "Records save successfully."}, Messages(Sub() frm.btnSave.PerformClick()))
+        Assert.Equal(1, frm.dgBonus.Rows.Count)
+        Dim dicEPS As Dictionary(Of String, String) = Report()
+        Assert.Equal("2,000,000", dicEPS("Weighted average number of ordinary shares outstanding"))
+        Assert.Equal("0.0060", dicEPS("Basic earning per share (Total)"))
+    End Sub
+
+    <Fact>
+    Public Sub TwoForOneSplitDoublesTheSharesBeforeIt()
+        Dim frm As frmShareSplit = Opened(Of frmShareSplit)()
+        frm.btnNew.PerformClick()
+        frm.dpIssueDate.Text = "01 Jul 2024"
+        frm.btnNext.PerformClick()
+        frm.txtRatioFrom.Text = "1"
+        frm.txtRatioTo.Text = "2"
+        frm.btnLoad.PerformClick()
+        Assert.Equal({clsYesNo.strClsYesNoShareIssue, "Records save successfully."}, Messages(Sub() frm.btnSave.PerformClick()))
+        Assert.Equal("2,000,000", Report()("Weighted average number of ordinary shares outstanding"))
+    End Sub
+
+    <Fact>
+    Public Sub BuyBackLowersTheSharesFromItsDate()
+        Dim frm As shareBuyBackFrm = Opened(Of shareBuyBackFrm)()
+        frm.btnNew.PerformClick()
+        frm.rdoBuyBack.Checked = True
+        frm.dtpPurchase.Text = "01 Jul 2024"
+        frm.txtNoIssue.Text = "366000"
+        Assert.Equal({clsYesNo.strClsYesNoShareBuyBack}, Messages(Sub() frm.btnSave.PerformClick()))
+        ' 366,000 shares bought back on 1 July weigh 184 of the year's 366 days.
+        Assert.Equal("816,000", Report()("Weighted average number of ordinary shares outstanding"))
+    End Sub
+
+    <Fact>
+    Public Sub OptionsNeedMarketPricesAndDiluteTheEpsAsTheAntiDilutionTestDecides()
+        ' Two issues of 100,000 options for one share each, at 0.50 and at 1.50, on the first day, as the Issue of Option screen saves them.
+        For Each strPrice As String In {"0.50", "1.50"}
+            Dim htbl As New Hashtable
+            For Each strPair As String In {"dtpFrom1=01 Jan 2024", "dtpTo1=31 Dec 2026", "txtPrice1=" & strPrice, "txtNoPS1=1", "txtNoOS1=1"}
+                htbl(strPair.Split("="c)(0)) = New TextBox With {.Text = strPair.Split("="c)(1)}
+            Next
+            Assert.True(New clsIssueOptionWarrant().optionWarrantSaveRecord("01 Jan 2024", OptionSubID, 15, "100000", "31 Dec 2026", 1, htbl, 4))
+        Next
+        Assert.Equal({clsErrorMsg.strClsErrorMsgRNoDaily("FY2024")}, ReportMessages())
+
+        Using conn As New OleDbConnection(New constr().ConnectDB())
+            conn.Open()
+            For intDay As Integer = 0 To 365
+                Dim cmd As New OleDbCommand("INSERT INTO MarketPriceDaily(MarketPrice, PriceDate, TradingDay) VALUES(1, ?, True)", conn)
+                cmd.Parameters.AddWithValue("?", New Date(2024, 1, 1).AddDays(intDay))
+                cmd.ExecuteNonQuery()
+            Next
+        End Using
+        ' At an average price of 1.00 the options at 0.50 pass the anti-dilution test and add 100,000 * (1 - 0.50 / 1.00)
+        ' shares; those at 1.50 fail it and add none.
+        Dim dicEPS As Dictionary(Of String, String) = Report()
+        Assert.Equal("1,000,000", dicEPS("Weighted average number of ordinary shares outstanding"))
+        Assert.Equal("1,050,000", dicEPS("Weighted average number of ordinary shares for Diluted EPS"))
+        Assert.Equal("0.0114", dicEPS("Diluted earnings per share (Total)"))
+    End Sub
+
+End Class
