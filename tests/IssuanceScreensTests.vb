@@ -119,6 +119,19 @@ Public Class IssuanceScreensTests
         Assert.Equal(3, clsOtherLisRptIssuance.IssuanceReport(11).Rows.Count)
     End Sub
 
+    <Fact>
+    Public Sub EditedOptionsExpiryBeforeItsLastExerciseIsRefused()
+        Dim frm As frmOption = CType(Opened("frmOption"), frmOption)
+        EnterTwoPeriods(frm, 2)
+        Messages(Sub() frm.btnSave.PerformClick())
+        Execute("INSERT INTO OptionTrans(OptionID, TypeOfShareID, TransDate, NoOfCovOption) VALUES(1, 13, #01 Jun 2022#, 100)")
+
+        DoubleClick(frm.dgvOption.Rows(0).Cells("Name"))
+        frm.dtpExpiry.Value = #3/31/2022#
+        Assert.Equal({clsErrorMsg.strClsErrorMsgEditOPWRExpiryDate("01 Jun 2022")}, Messages(Sub() Leave(frm.dtpExpiry)))
+        Assert.Equal(#12/31/2022#, frm.dtpExpiry.Value)
+    End Sub
+
     ''' <summary>500,000 redeemable shares at 1.20 issued 1 Mar 2020, expiring 28 Feb 2025, 5% dividend.</summary>
     Private Function NonConvertibleIssued() As NonPrefFullMarketPriceFrm
         Dim frm As NonPrefFullMarketPriceFrm = CType(Opened("NonPrefFullMarketPriceFrm"), NonPrefFullMarketPriceFrm)

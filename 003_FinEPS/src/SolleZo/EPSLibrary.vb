@@ -1175,9 +1175,9 @@ Module EPSLibrary
         Dim strSQL As String
         Dim strMaxDate As String
         If (strType = "Conversion") Then
-            strSQL = "SELECT IIf(Max(TransDate) <> Null, Max(TransDate), #1/1/1799#) AS TransDate FROM OptionTrans WHERE TypeOfShareID = " & intTypeID & " AND OptionID = " & intID
+            strSQL = "SELECT IIf(Not IsNull(Max(TransDate)), Max(TransDate), #1/1/1799#) AS TransDate FROM OptionTrans WHERE TypeOfShareID = " & intTypeID & " AND OptionID = " & intID
         Else
-            strSQL = "SELECT IIf(Max(TransDate) <> Null, Max(TransDate), #1/1/1799#) AS TransDate FROM OptionRedemption WHERE TypeOfShareID = " & intTypeID & " AND OptionID = " & intID
+            strSQL = "SELECT IIf(Not IsNull(Max(TransDate)), Max(TransDate), #1/1/1799#) AS TransDate FROM OptionRedemption WHERE TypeOfShareID = " & intTypeID & " AND OptionID = " & intID
         End If
         strMaxDate = SelectDateToStringFromDB(strSQL)
         Return strMaxDate
