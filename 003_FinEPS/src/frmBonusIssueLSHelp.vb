@@ -1,9 +1,17 @@
+''' <summary>
+''' The preference share help of the same action, with the loan stock picture.
+''' </summary>
 Public Class frmBonusIssueLSHelp
+    Inherits frmBonusIssuePrefHelp
 
-    Private Sub btnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClose.Click
-        ' Cleared here because the hidden control box leaves no title-bar close.
+    Public Sub New()
+        Me.pbDetail.Image = My.Resources.Resources.BI_LS
+        Me.Name = "frmBonusIssueLSHelp"
+        Me.Text = "Loan Stock Help"
+    End Sub
+
+    Protected Overrides Sub ClearSlot()
         EPSLibrary.frmBonusLS = Nothing
-        Me.Close()
     End Sub
 
 End Class

@@ -2,8 +2,12 @@ Public Class frmBonusIssuePrefHelp
 
     Private Sub btnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClose.Click
         ' Cleared here because the hidden control box leaves no title-bar close.
-        EPSLibrary.frmBonusPref = Nothing
+        ClearSlot()
         Me.Close()
+    End Sub
+
+    Protected Overridable Sub ClearSlot()
+        EPSLibrary.frmBonusPref = Nothing
     End Sub
 
 End Class

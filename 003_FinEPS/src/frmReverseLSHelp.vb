@@ -1,9 +1,17 @@
+''' <summary>
+''' The preference share help of the same action, with the loan stock picture.
+''' </summary>
 Public Class frmReverseLSHelp
+    Inherits frmReversePrefHelp
 
-    Private Sub btnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClose.Click
-        ' Cleared here because the hidden control box leaves no title-bar close.
+    Public Sub New()
+        Me.pbDetail.Image = My.Resources.Resources.RSS_LS
+        Me.Name = "frmReverseLSHelp"
+        Me.Text = "Loan Stock Help"
+    End Sub
+
+    Protected Overrides Sub ClearSlot()
         EPSLibrary.frmReverseLS = Nothing
-        Me.Close()
     End Sub
 
 End Class

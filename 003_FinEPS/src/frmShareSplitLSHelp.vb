@@ -1,9 +1,17 @@
+''' <summary>
+''' The preference share help of the same action, with the loan stock picture.
+''' </summary>
 Public Class frmShareSplitLSHelp
+    Inherits frmShareSplitPrefHelp
 
-    Private Sub btnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClose.Click
-        ' Cleared here because the hidden control box leaves no title-bar close.
+    Public Sub New()
+        Me.pbDetail.Image = My.Resources.Resources.SP_LS
+        Me.Name = "frmShareSplitLSHelp"
+        Me.Text = "Loan Stock Help"
+    End Sub
+
+    Protected Overrides Sub ClearSlot()
         EPSLibrary.frmShareSplitLS = Nothing
-        Me.Close()
     End Sub
 
 End Class
