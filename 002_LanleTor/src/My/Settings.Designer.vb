@@ -19,7 +19,7 @@ Namespace My
         
         <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.Configuration.DefaultSettingValueAttribute("http://127.0.0.1:8731/CRM/Web%20Service/WebService.asmx"),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("http://server.example/CRM/Web%20Service/WebService.asmx"),  _
          Global.System.Configuration.SpecialSettingAttribute(Global.System.Configuration.SpecialSetting.WebServiceUrl)>  _
         Public ReadOnly Property LanleTor_MimetiaWebServices_finWebService() As String
             Get
