@@ -155,6 +155,23 @@ Public Class DatabaseTests
     End Sub
 
     <Fact>
+    Public Sub SideMenuButtonsKeepACaptionColourMonoCanDraw()
+        NewCompany("secret")
+        Dim tabMenu As TabControl = FinEPS.My.MyProject.Forms.frmMenu.TabMenu
+        Dim btns() As Button = tabMenu.TabPages.Cast(Of TabPage).SelectMany(Function(p) p.Controls.OfType(Of Panel).SelectMany(Function(pnl) pnl.Controls.OfType(Of Button))).ToArray()
+        ' Mono draws a caption in a colour's alpha, so one of alpha 0 is not drawn at all.
+        Assert.All(btns, Sub(btn) Assert.Equal(255, btn.ForeColor.A))
+
+        ' The mouse on Issuance's first button.
+        tabMenu.SelectedIndex = 1
+        Dim btnOrdinary As Button = btns.First(Function(btn) btn.Name = "btnOrdinary")
+        GetType(Control).GetMethod("OnMouseClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(btnOrdinary, {New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)})
+
+        Assert.Equal({Color.CornflowerBlue, Color.Beige}, {btnOrdinary.BackColor, btnOrdinary.ForeColor})
+        Assert.All(btns, Sub(btn) Assert.Equal(255, btn.ForeColor.A))
+    End Sub
+
+    <Fact>
     Public Sub OpenCompanyLogsInWithItsPasswordOnly()
         NewCompany("secret")
         mdi.Hide()

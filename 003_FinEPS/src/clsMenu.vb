@@ -34,7 +34,7 @@ Public Class clsMenu
             TAB.TabPages.Add(TabText(i))
             ' Count - 1 is the page just added on this pass.
             TAB.TabPages(TAB.TabPages.Count - 1).ImageIndex = 0
-            TAB.TabPages(TAB.TabCount - 1).ForeColor = Color.Transparent
+            TAB.TabPages(TAB.TabCount - 1).ForeColor = Color.White
             ' AddNodeSec adds its panels to the last page, so it must run after the Add above.
             ' subMenu(i) relies on the same 0 to 4 order as TabText.
             AddNodeSec(subMenu(CShort(i)), TAB)
@@ -282,7 +282,7 @@ Public Class clsMenu
                     .Controls(i).Font = New System.Drawing.Font("Microsoft Sans Serif", 9, FontStyle.Bold)
                 Else
                     .Controls(i).BackColor = Color.RoyalBlue
-                    .Controls(i).ForeColor = Color.Transparent
+                    .Controls(i).ForeColor = Color.White
                     .Controls(i).Font = New System.Drawing.Font("Microsoft Sans Serif", 9, FontStyle.Regular)
                 End If
 
