@@ -2,9 +2,10 @@ Imports FinEPS
 Imports SolleZo
 
 ''' <summary>
-''' The Issuance menu's screens of issue 13: frmOption, frmWarrant and NonPrefFullMarketPriceFrm,
-''' opened as mdlMenu.ShowForm opens them, on the company of Company with the first full-market-price
-''' issue the issue screens require and one new subcategory of each kind.
+''' The Issuance menu's screens of issue 13: frmOption, frmWarrant and NonPrefFullMarketPriceFrm, and of
+''' issue 23: PrefFullMarketPriceFrm and IssueConvLSFrm, opened as mdlMenu.ShowForm opens them, on the
+''' company of Company with the first full-market-price issue the issue screens require and one
+''' subcategory of each kind.
 ''' </summary>
 <Collection("FinEPS company")>
 Public Class IssuanceScreensTests
@@ -15,12 +16,14 @@ Public Class IssuanceScreensTests
     End Sub
 
     Protected Overrides Function SubCategories() As String()
-        Return {"2, 'ESOS', 'ESOS', 4, 1", "3, 'Warrant A', 'Warrant A', 5, 1", "4, 'NCPS', 'NCPS', 6, 1"}
+        Return {"2, 'ESOS', 'ESOS', 4, 1", "3, 'Warrant A', 'Warrant A', 5, 1", "4, 'NCPS', 'NCPS', 6, 1", "5, 'CLS A', 'CLS A', 3, 0", "6, 'CPS A', 'CPS A', 2, 1"}
     End Function
 
-    ''' <summary>Leaving the date picker as the user does, which runs its Validated handler.</summary>
+    ''' <summary>Leaving the date picker as the user does, which runs its Validated and then its LostFocus handlers.</summary>
     Private Shared Sub Leave(ByVal dtp As DateTimePicker)
-        GetType(Control).GetMethod("OnValidated", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(dtp, {EventArgs.Empty})
+        For Each strEvent As String In {"OnValidated", "OnLostFocus"}
+            GetType(Control).GetMethod(strEvent, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(dtp, {EventArgs.Empty})
+        Next
     End Sub
 
     Private Shared Function ReportLine(ByVal dtblReport As DataTable, ByVal i As Integer) As Object()
@@ -130,6 +133,52 @@ Public Class IssuanceScreensTests
         frm.dtpExpiry.Value = #3/31/2022#
         Assert.Equal({clsErrorMsg.strClsErrorMsgEditOPWRExpiryDate("01 Jun 2022")}, Messages(Sub() Leave(frm.dtpExpiry)))
         Assert.Equal(#12/31/2022#, frm.dtpExpiry.Value)
+    End Sub
+
+    <Fact>
+    Public Sub ConvertiblePreferenceSharesFirstPeriodStartsOnItsIssueDate()
+        Dim frm As PrefFullMarketPriceFrm = Opened(Of PrefFullMarketPriceFrm)()
+        frm.btnAddNew.PerformClick()
+        frm.cboSub.SelectedValue = 6
+        frm.dtpDate.Value = #3/1/2020#
+        Leave(frm.dtpDate)
+        frm.txtNoIssue.Text = "1,000"
+        frm.txtPrice.Text = "1.00"
+        frm.cboRed.SelectedItem = "Yes"
+        frm.dtpExpiry.Value = #12/31/2022#
+        Leave(frm.dtpExpiry)
+        frm.txtNoPS1.Text = "1"
+        frm.txtNoOS1.Text = "1"
+        Assert.Equal(#3/1/2020#, frm.dtpFrom1.Value)
+        Assert.Equal({clsYesNo.strClsYesNoShareIssue}, Messages(Sub() frm.btnSave.PerformClick()))
+        Assert.Equal(#3/1/2020#, CDate(dtblMain("SELECT ConvStartDate FROM PrefShareRatio").Rows(0)(0)))
+    End Sub
+
+    ''' <summary>
+    ''' The first loan stock, option or warrant, issued on 1 Jan 2024, is ShareID 1 in ImpactOfRevise,
+    ''' as is preference share #1 (MainID 2); a new issue date moves only its own row.
+    ''' </summary>
+    <Theory>
+    <InlineData("IssueConvLSFrm", "dgvLoanStock", 3, 5, 11)>
+    <InlineData("frmOption", "dgvOption", 4, 2, 15)>
+    <InlineData("frmWarrant", "dgvOption", 5, 3, 16)>
+    Public Sub EditedIssueDateMovesOnlyItsOwnImpactRow(ByVal strScreen As String, ByVal strGrid As String, ByVal intMainID As Short, ByVal intSubID As Integer, ByVal intType As Short)
+        Execute("INSERT INTO ImpactOfRevise(ShareID, MainID, SubID, IssueDate, ShareImpact) VALUES(1, 2, 6, #01 Mar 2020#, 0)")
+        If intMainID = 3 Then
+            Execute("INSERT INTO LoanStock(SubCategoryID, IssueDate, ExpiryDate, FaceValue, LoanStockBalance, Redeemable, Remarks, Interest, TypeOfShareID) VALUES(5, #01 Jan 2024#, #31 Dec 2026#, 100000, 100000, True, '', 5, 11)",
+                    "INSERT INTO LoanStockRatio(LoanStockID, ConvStartDate, ConvEndDate, ConvFrom, ConvTo) VALUES(1, #01 Jan 2024#, #31 Dec 2026#, 100, 1)",
+                    "INSERT INTO ImpactOfRevise(ShareID, MainID, SubID, IssueDate, ShareImpact) VALUES(1, 3, 5, #01 Jan 2024#, 0)")
+        Else
+            Issued(intSubID, intType, intMainID)
+        End If
+        Dim frm As Form = Opened(strScreen)
+        DoubleClick(Ctl(Of DataGridView)(frm, strGrid).Rows(0).Cells("Name"))
+        Ctl(Of DateTimePicker)(frm, "dtpDate").Value = #2/1/2024#
+        Leave(Ctl(Of DateTimePicker)(frm, "dtpDate"))
+        Assert.Equal({clsYesNo.strClsYesNoChanges}, Messages(Sub() Ctl(Of Button)(frm, "btnSave").PerformClick()))
+
+        Dim dtbl As DataTable = dtblMain("SELECT MainID, IssueDate FROM ImpactOfRevise ORDER BY MainID")
+        Assert.Equal({"2 01 Mar 2020", intMainID & " 01 Feb 2024"}, dtbl.Rows.Cast(Of DataRow).Select(Function(drow) drow(0) & " " & CDate(drow(1)).ToString("dd MMM yyyy")))
     End Sub
 
     ''' <summary>500,000 redeemable shares at 1.20 issued 1 Mar 2020, expiring 28 Feb 2025, 5% dividend.</summary>

@@ -279,7 +279,7 @@ Partial Public Class IssueConvLSFrm
 
                     ' Keeps the ImpactOfRevise entry for this issue in step with the edited issue
                     ' date.
-                    strSQL = "UPDATE ImpactOfRevise SET IssueDate = #" & dtpDate.Text & "# WHERE ShareID = " & intLSID
+                    strSQL = "UPDATE ImpactOfRevise SET IssueDate = #" & dtpDate.Text & "# WHERE ShareID = " & intLSID & " AND MainID = 3"
                     dbCmd.CommandText = strSQL
                     dbCmd.ExecuteNonQuery()
 

@@ -1,6 +1,11 @@
 Partial Public Class PrefFullMarketPriceFrm
     Inherits System.Windows.Forms.Form
 
+    Private Sub dtpDate_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles dtpDate.LostFocus
+        ' The first period always starts on the issue date.
+        dtpFrom1.Value = dtpDate.Value
+    End Sub
+
     Private Sub dtpExpiry_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles dtpExpiry.Validated
 
         ' Every period row registers six controls in htbl (ratio, from, to, two share counts,

@@ -567,10 +567,10 @@ Public Class clsIssueOptionWarrant
             End While
 
             ' Keeps the impact row's date in step with the edited issue date.
-            strSQL4 = "UPDATE ImpactOfRevise SET IssueDate = ? WHERE ShareID = ?"
+            strSQL4 = "UPDATE ImpactOfRevise SET IssueDate = ? WHERE ShareID = ? AND MainID = ?"
 
             cmd.CommandText = strSQL4
-            SetParameters(cmd, CDate(strDate), intID)
+            SetParameters(cmd, CDate(strDate), intID, If(intType = 15, 4, 5))
             cmd.ExecuteNonQuery()
             ITransaction.Commit()
         Catch exec As OleDb.OleDbException
