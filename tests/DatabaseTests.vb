@@ -258,20 +258,40 @@ Public Class DatabaseTests
         Assert.Equal(1, clsLibrary.SelectInt32FromDB("SELECT ShareImpact FROM ImpactOfRevise"))
     End Sub
 
+    ''' <summary>
+    ''' Data Lock opened, a click on the first year's box, then Ok answered Yes; returns the messages. The grid begins the
+    ''' cell's edit and toggles it, and Ok comes with the edit still open.
+    ''' </summary>
+    Private Shared Function ClickedAndOk() As List(Of String)
+        Dim frm As frmLock = Opened(Of frmLock)(mdi.DataLockToolStripMenuItem1)
+        frm.dgvLock.CurrentCell = frm.dgvLock.Rows(0).Cells("DataLock")
+        GetType(DataGridView).GetMethod("OnCellContentClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm.dgvLock, {New DataGridViewCellEventArgs(frm.dgvLock.CurrentCell.ColumnIndex, 0)})
+        Return Messages(Sub() frm.btnOk.PerformClick())
+    End Function
+
     <Fact>
     Public Sub DataLockLocksTheYearAndHidesItFromFiscalYearSetup()
         NewCompany("secret")
         FiscalYear().btnClose.PerformClick()
-        Dim frm As frmLock = Opened(Of frmLock)(mdi.DataLockToolStripMenuItem1)
-        ' The tick as the grid commits it when the user leaves the cell.
-        frm.dgvLock.Rows(0).Cells("DataLock").Value = True
-        frm.BindingContext(frm.dgvLock.DataSource).EndCurrentEdit()
 
-        Assert.Equal({clsYesNo.strClsYesNoChanges}, Messages(Sub() frm.btnOk.PerformClick()))
+        Assert.Equal({clsYesNo.strClsYesNoChanges}, ClickedAndOk())
 
         Assert.True(blnDataLock)
-        Assert.Equal({True, 1}, clsLibrary.dtblMain("SELECT DataLock, LatestLockYearID FROM Systems").Rows(0).ItemArray)
+        Assert.Equal({True, 1, New Date(Now.Year + 1, 1, 1)}, clsLibrary.dtblMain("SELECT DataLock, LatestLockYearID, LatestNonLockYearDate FROM Systems").Rows(0).ItemArray)
         Assert.Empty(Opened(Of frmFiscalYear)(mdi.FiscalYearSetupToolStripMenuItem1).dgvFiscal.Rows)
+    End Sub
+
+    <Fact>
+    Public Sub DataLockUntickedClearsTheLock()
+        NewCompany("secret")
+        FiscalYear().btnClose.PerformClick()
+        ClickedAndOk()
+        Assert.True(blnDataLock)
+
+        Assert.Equal({clsYesNo.strClsYesNoChanges}, ClickedAndOk())
+
+        Assert.False(blnDataLock)
+        Assert.Equal({False, 0}, clsLibrary.dtblMain("SELECT DataLock, LatestLockYearID FROM Systems").Rows(0).ItemArray)
     End Sub
 
     <Fact>

@@ -58,6 +58,10 @@ Public Class frmLock
         ' refused.
         If MsgBox(clsYesNo.strClsYesNoChanges, MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.Critical, strErrorMsgTitle) = MsgBoxResult.Yes Then
 
+            ' A tick the grid still holds in edit is committed to the table before it is read.
+            dgvLock.EndEdit()
+            dgvLock.BindingContext(dgvLock.DataSource).EndCurrentEdit()
+
             If Not btnOkValidation() Then
                 Exit Sub
             End If
