@@ -85,6 +85,22 @@ Public Class MarketPriceTests
     End Sub
 
     <Fact>
+    Public Sub DaysArePricedInTheSessionThatMadeTheCompany()
+        ' frmNewCompany opens frmMDI without frmSplashLogin: no data lock, strDataLockYear never set.
+        strDataLockYear = Nothing
+        Dim frm As frmDaily = Opened(Of frmDaily)()
+        Dim lstText As New List(Of String)
+        For Each dte As Date In {#3/4/2024#, #3/5/2024#, #3/4/2024#}
+            frm.btnNew.PerformClick()
+            frm.dtpDate.Value = dte
+            frm.txtMarketPrice.Text = "1.25"
+            lstText.AddRange(Messages(Sub() frm.btn_save.PerformClick()))
+        Next
+        Assert.Equal({clsYesNo.strClsYesNoDaily, clsYesNo.strClsYesNoDaily, clsYesNo.strClsYesNoDaily, clsErrorMsg.strClsErrorMsgMPSameDate}, lstText)
+        Assert.Equal({#3/4/2024#, #3/5/2024#}, frm.dgvDaily.Rows.Cast(Of DataGridViewRow).Select(Function(r) CDate(r.Cells("PriceDate").Value)))
+    End Sub
+
+    <Fact>
     Public Sub DayIsEditedToANonTradingDayAndDeleted()
         Dim frm As frmDaily = Opened(Of frmDaily)()
         frm.btnNew.PerformClick()

@@ -39,7 +39,7 @@ Public Class frmDaily
             strGrid = "SELECT ID, PriceDate, TradingDay, MarketPrice FROM MarketPriceDaily WHERE PriceDate >= ? ORDER BY PriceDate"
         End If
         ' With the data lock on, prices dated before strDataLockYear are hidden.
-        dgvDaily.DataSource = clsLibrary.dtblMain(strGrid, IIf(blnDataLock, CDate(strDataLockYear), #1/1/1753#))
+        dgvDaily.DataSource = clsLibrary.dtblMain(strGrid, If(blnDataLock, CDate(strDataLockYear), #1/1/1753#))
 
         btnDelete.Enabled = strSecurities(2) = True And dgvDaily.Rows.Count > 0
     End Sub
