@@ -58,6 +58,7 @@ Public Class ShareIssueReportTests
         frm.btnLoad.PerformClick()
         Assert.Equal({clsYesNo.strClsYesNoShareIssue, "Records save successfully."}, Messages(Sub() frm.btnSave.PerformClick()))
         Assert.Equal(1, frm.dgBonus.Rows.Count)
+        Assert.Equal("1:1", CStr(frm.dgBonus.Rows(0).Cells("Conversion").Value))
         Dim dicEPS As Dictionary(Of String, String) = Report()
         Assert.Equal("2,000,000", dicEPS("Weighted average number of ordinary shares outstanding"))
         Assert.Equal("0.0060", dicEPS("Basic earning per share (Total)"))

@@ -32,6 +32,7 @@ Namespace Global.System.Data.OleDb
         Shared Sub New()
             SqliteFunction.RegisterFunction(GetType(AccessStrFunction))
             SqliteFunction.RegisterFunction(GetType(AccessFormatFunction))
+            SqliteFunction.RegisterFunction(GetType(AccessTextFunction))
         End Sub
 
         ' The file named by Data Source; paths are written with "\".
@@ -176,7 +177,7 @@ Namespace Global.System.Data.OleDb
             Return sb.ToString()
         End Function
 
-        ' The one-token rules: #date# -> the stored date text; & -> ||; / divides in floating point as in
+        ' The one-token rules: #date# -> the stored date text; / divides in floating point as in
         ' Access; Yes / True / False -> 1 / 0; @@IDENTITY -> last_insert_rowid(); a named marker @X -> ?;
         ' ; (never a second statement here) -> space.
         Private Shared Function Tokenize(ByVal s As String) As List(Of Node)
@@ -230,7 +231,7 @@ Namespace Global.System.Data.OleDb
                     cur = stack.Pop()
                     cur.Add(group)
                 ElseIf c = "&"c Then
-                    cur.Add(New Node("||"))
+                    cur.Add(New Node("&"))
                 ElseIf c = "/"c Then
                     cur.Add(New Node("* 1.0 /"))
                 ElseIf (c = "<"c OrElse c = ">"c) AndAlso j < s.Length AndAlso (s(j) = "="c OrElse s(j) = ">"c) Then
@@ -279,6 +280,13 @@ Namespace Global.System.Data.OleDb
                         k = NextToken(seq, i)
                     End If
                     If (p >= 0 AndAlso IsString(seq(p))) OrElse (k < seq.Count AndAlso IsString(seq(k))) Then seq(i) = New Node("||")
+                End If
+                ' x & y -> accesstext(x) || accesstext(y)
+                If seq(i).Text = "&" Then
+                    For Each j In {PrevToken(seq, i), NextToken(seq, i)}
+                        If Not IsString(seq(j)) Then seq(j) = New Node(New List(Of Node) From {New Node("accesstext"), New Node(New List(Of Node) From {seq(j)})})
+                    Next
+                    seq(i) = New Node("||")
                 End If
                 ' x BETWEEN a AND b takes its bounds in either order, as in Access: BETWEEN min(a, b) AND max(a, b)
                 ' (not where a bound holds a "?" marker, which would then be bound twice)
@@ -423,6 +431,16 @@ Namespace Global.System.Data.OleDb
             Dim v As Object = args(0)
             If IsDBNull(v) OrElse TypeOf v Is String Then Return v
             Return Str(v)
+        End Function
+    End Class
+
+    ' Access &: a number joins as its text (a stored 1 as "1", where SQLite writes a DOUBLE column's 1 as "1.0").
+    <SqliteFunction(Name:="accesstext", Arguments:=1, FuncType:=FunctionType.Scalar)>
+    Friend Class AccessTextFunction
+        Inherits SqliteFunction
+
+        Public Overrides Function Invoke(ByVal args() As Object) As Object
+            Return If(TypeOf args(0) Is Double, CStr(args(0)), args(0))
         End Function
     End Class
 
