@@ -203,9 +203,9 @@ Public Class BizAcquisitionFrm
             If CDate(dtpDate.Text) < CDate(EPSLibrary.strDataLockYear) Then
                 Dim strErrMsg As String = ""
                 If gintMode = EPSLibrary.FormMode.md_Update Then
-                    strErrMsg = clsErrorMsg.strClsErrorMsgDataLockTransaction("save", "issue date")
-                Else
                     strErrMsg = clsErrorMsg.strClsErrorMsgDataLockTransaction("edit", "issue date")
+                Else
+                    strErrMsg = clsErrorMsg.strClsErrorMsgDataLockTransaction("save", "issue date")
                 End If
 
                 MsgBox(strErrMsg, MsgBoxStyle.Exclamation, EPSLibrary.strErrorMsgTitle)
