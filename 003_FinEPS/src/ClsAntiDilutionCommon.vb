@@ -182,7 +182,11 @@ Public Class clsAntiDilutionCommon
                                     .Rows(i).Item("shareAmount") = 0
                                 End If
                             End Try
-                            .Rows(i).Item("eps") = .Rows(i).Item("EarningsAmount") / .Rows(i).Item("shareAmount")
+                            Try
+                                .Rows(i).Item("eps") = .Rows(i).Item("EarningsAmount") / .Rows(i).Item("shareAmount")
+                            Catch ex As Exception
+                                .Rows(i).Item("eps") = 0
+                            End Try
                         End If
                     Case Else
                         If .Rows(i).Item("TransDate") >= lRptParam.CurrentYearStartDate And .Rows(i).Item("TransDate") <= lRptParam.CurrentYearEndDate Then
