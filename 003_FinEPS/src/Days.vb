@@ -1,5 +1,6 @@
 Imports System.Data.SqlClient
 Imports System.Data.Sql
+Imports System.Globalization
 Imports Microsoft.Reporting.WinForms
 Imports System.Security.Principal
 Imports Microsoft.Win32.Registry
@@ -106,9 +107,9 @@ Public Class Days
         ' The three clauses pick months fully inside the range, the month holding the start date
         ' and the month holding the end date, so partly covered months at either edge are
         ' included.
-        filterByDate = "(MonthStart >= #" & tempDate.ToString("MM/dd/yyyy") & "# and MonthEnd <= #" & tempDate2.ToString("MM/dd/yyyy") & "#) " _
-                     & "or (MonthStart <= #" & tempDate.ToString("MM/dd/yyyy") & "# and MonthEnd >= #" & tempDate.ToString("MM/dd/yyyy") & "#) " _
-                     & "or (MonthStart <= #" & tempDate2.ToString("MM/dd/yyyy") & "# and MonthEnd >= #" & tempDate2.ToString("MM/dd/yyyy") & "#)"
+        filterByDate = "(MonthStart >= #" & tempDate.ToString("MM/dd/yyyy", CultureInfo.InvariantCulture) & "# and MonthEnd <= #" & tempDate2.ToString("MM/dd/yyyy", CultureInfo.InvariantCulture) & "#) " _
+                     & "or (MonthStart <= #" & tempDate.ToString("MM/dd/yyyy", CultureInfo.InvariantCulture) & "# and MonthEnd >= #" & tempDate.ToString("MM/dd/yyyy", CultureInfo.InvariantCulture) & "#) " _
+                     & "or (MonthStart <= #" & tempDate2.ToString("MM/dd/yyyy", CultureInfo.InvariantCulture) & "# and MonthEnd >= #" & tempDate2.ToString("MM/dd/yyyy", CultureInfo.InvariantCulture) & "#)"
 
         selectRows = dtYear.Select(filterByDate)
         totalDays = 0
