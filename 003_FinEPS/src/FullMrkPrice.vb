@@ -241,7 +241,7 @@ Public Class FullMrkPrice
                     ITransaction.Commit()
                     tcbFullMrkPrice.SelectTab("tcbFullMrkPriceB")
 
-                Catch SqlExceptionErr As SqlClient.SqlException
+                Catch SqlExceptionErr As OleDbException
                     MsgBox(SqlExceptionErr.ToString, MsgBoxStyle.Critical, strErrorMsgTitle)
                     ITransaction.Rollback()
                     Throw
