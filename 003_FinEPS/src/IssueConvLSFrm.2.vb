@@ -231,8 +231,8 @@ Partial Public Class IssueConvLSFrm
                 With dgvLoanStock
                     If .CurrentRow.Cells("ExpiryDate").Value = "N/A" Then .CurrentRow.Cells("ExpiryDate").Value = "31 Dec 2999"
                     dtpExpiry.Text = clsLibrary.formatDate(.CurrentRow.Cells("ExpiryDate").Value)
-                    If .CurrentRow.Cells("ExpiryDate").Value = "31 Dec 2999" Then .CurrentRow.Cells("ExpiryDate").Value = "N/A"
                     htbl("dtpTo" & intlastindex).text = .CurrentRow.Cells("ExpiryDate").Value
+                    If .CurrentRow.Cells("ExpiryDate").Value = "31 Dec 2999" Then .CurrentRow.Cells("ExpiryDate").Value = "N/A"
                 End With
             Else
                 htbl("dtpTo" & intlastindex).text = dtpExpiry.Text
