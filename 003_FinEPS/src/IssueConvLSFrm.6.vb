@@ -158,7 +158,7 @@ Partial Public Class IssueConvLSFrm
                 ' When the start date is today or later, the enabled state set at creation is left
                 ' as it is.
                 If dtpFrom.Value < Date.Today Then
-                    If dtpTo.Value > Date.Today Then
+                    If dtpTo.Value >= Date.Today Then
                         dtpTo.Enabled = True
                         txtNoPS.Enabled = True
                         txtNoOS.Enabled = True
@@ -392,7 +392,7 @@ Partial Public Class IssueConvLSFrm
         ' options reset it to today.
         If cboRed.SelectedIndex = 2 Then
             Try
-                dtpExpiry.Value = "31 Dec 2999"
+                dtpExpiry.Value = New Date(2999, 12, 31)
                 Me.dtpExpiry.Enabled = False
                 Dim maxRecord As Short
                 ' Each ratio row registers six controls in htbl, so the count divided by 6 is the
@@ -434,7 +434,7 @@ Partial Public Class IssueConvLSFrm
         ' Only edit mode checks face value changes. Add mode and an unchanged value return at
         ' once.
         If intMode = 1 Then
-            If CDec(dgvLoanStock.CurrentRow.Cells("FaceValue").Value) <> CDec(txtFacevalue.Text) Then
+            If txtFacevalue.Text <> "" AndAlso CDec(dgvLoanStock.CurrentRow.Cells("FaceValue").Value) <> CDec(txtFacevalue.Text) Then
 
                 Dim dt As DataTable
                 dt = loanStockSelectDetail(dgvLoanStock.CurrentRow.Cells("ID").Value)
