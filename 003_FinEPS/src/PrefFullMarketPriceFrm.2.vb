@@ -98,10 +98,10 @@ Partial Public Class PrefFullMarketPriceFrm
                         .CurrentRow.Cells("ExpiryDate").Value = "31 Dec 2999"
                     End If
                     dtpExpiry.Text = clsLibrary.formatDate(.CurrentRow.Cells("ExpiryDate").Value)
+                    htbl("dtpTo" & i).text = .CurrentRow.Cells("ExpiryDate").Value
                     If .CurrentRow.Cells("ExpiryDate").Value = "31 Dec 2999" Then
                         .CurrentRow.Cells("ExpiryDate").Value = "N/A"
                     End If
-                    htbl("dtpTo" & i).text = .CurrentRow.Cells("ExpiryDate").Value
                 End With
                 ' End revert
 
