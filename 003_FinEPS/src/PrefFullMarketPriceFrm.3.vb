@@ -48,11 +48,11 @@ Partial Public Class PrefFullMarketPriceFrm
                 ElseIf (CBool(item.item("Redeemable").ToString)) = False Then
                     Me.cboRed.SelectedItem = "No"
                 End If
-                Me.txtRemarks.Text = item.item("Remarks")
-                Me.txtDividend.Text = item.item("Dividend")
+                Me.txtRemarks.Text = item.item("Remarks").ToString
+                Me.txtDividend.Text = item.item("Dividend").ToString
                 ' decDividend keeps the dividend as loaded, apart from whatever the user types
                 ' into the text box.
-                decDividend = item.item("Dividend")
+                If Not IsDBNull(item.item("Dividend")) Then decDividend = item.item("Dividend")
 
                 'Row 3
                 Me.dtpDate.Text = item.item("IssueDate")
