@@ -361,9 +361,9 @@ Partial Public Class PrefFullMarketPriceFrm
                     Catch ex As OleDb.OleDbException
                         MsgBox(ex.ToString, MsgBoxStyle.Critical, EPSLibrary.strErrorMsgTitle)
                         ITransaction.Rollback()
-                        ' Rethrown after the rollback, so the grid refresh below is skipped on
+                        ' Leaves after the rollback, so the grid refresh below is skipped on
                         ' failure.
-                        Throw
+                        Exit Sub
                     Finally
                         ' Runs after both commit and rollback.
                         objConn.Close()
