@@ -16,6 +16,8 @@ Partial Public Class PrefFullMarketPriceFrm
             Dim _dtSelect As DataTable
             Dim _dStockBal, _dNoOfShare As Long
 
+            If Not IsNumeric(txtNoIssue.Text) Then Exit Sub
+
             ' check if the no of shares is the same as before, if not, do checking
             If CDbl(dgvPreference.CurrentRow.Cells("NoOfShares").Value) <> CDbl(txtNoIssue.Text) Then
 
