@@ -15,10 +15,9 @@ Partial Public Class RptParam
         Dim i As Int16
         Dim strStart1, strStart2, strStart3, strStart4 As String
 
-        ' CDate throws unless the date boxes hold valid dates. When current start and end differ,
-        ' entries are fetched from the comparison start to the current end, so one lookup covers
-        ' both periods.
-        If CDate(cuStartDate.Text) <> CDate(cuEndDate.Text) Then 'Comparative
+        ' When current start and comparison start differ, entries are fetched from the comparison
+        ' start to the current end, so one lookup covers both periods.
+        If cuStartDate.Text <> coStartDate.Text Then 'Comparative
             rsSubCat = GetSubCat(strType, coStartDate.Text, cuEndDate.Text)
         Else
             rsSubCat = GetSubCat(strType, cuStartDate.Text, cuEndDate.Text)
@@ -31,7 +30,6 @@ Partial Public Class RptParam
                 ' Item 0 is the first period checked in every mode; item 1 is passed unchanged to
                 ' every schedule call.
                 intFromYearID = arSelectedYrID.Item(0)
-                ' Compared as text, unlike the date test above, so the two tests need not agree.
                 If cuStartDate.Text <> coStartDate.Text Then 'Comparative
                     ' If no period option is checked, no schedule is worked out and the function
                     ' still returns True.
