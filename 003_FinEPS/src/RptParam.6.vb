@@ -54,9 +54,9 @@ Partial Public Class RptParam
                                     Dim dtYTDMonPayDivZeroAmt As DataTable = GetYTDMonPayDivScheduleZeroAmt("loanStock", .Rows(x)("ID"), sYrID, intYrID, .Rows(x)("MonthID"))
                                     If dtYTDMonPayDivZeroAmt.Rows.Count > 0 Then
                                         ' Entries are stored at the schedule row position i, not
-                                        ' at the count y. Slots 0 to 50 therefore limit this to 51
-                                        ' schedule rows, and skipped rows leave gaps.
-                                        Dim arrzeroAmt(50) As String
+                                        ' at the count y. The array has one slot per schedule
+                                        ' row, and skipped rows leave gaps.
+                                        Dim arrzeroAmt(dtYTDMonPayDivZeroAmt.Rows.Count - 1) As String
                                         ' The message begins with the provision header for this
                                         ' stock's Name. Each listed period is added on its own
                                         ' line below it.
@@ -103,7 +103,7 @@ Partial Public Class RptParam
                                 If monID >= .Rows(x)("MonthID") Then
                                     Dim dtYTDMonPayDivZeroAmt As DataTable = GetYTDMonPayDivScheduleZeroAmt("loanStock", .Rows(x)("ID"), eYrID, monID, .Rows(x)("MonthID"))
                                     If dtYTDMonPayDivZeroAmt.Rows.Count > 0 Then
-                                        Dim arrzeroAmt(50) As String
+                                        Dim arrzeroAmt(dtYTDMonPayDivZeroAmt.Rows.Count - 1) As String
                                         Dim sMsg As String = clsErrorMsg.strClsErrorMsgRProvision("int", .Rows(x)("Name"))
                                         Dim y, i As Short
                                         y = 0
@@ -135,7 +135,7 @@ Partial Public Class RptParam
                                     ' pass above, sYrID, ending at intYrID.
                                     Dim dtYTDQtrPayDivZeroAmt As DataTable = GetYTDQtrPayDivScheduleZeroAmt("loanStock", .Rows(x)("ID"), sYrID, intYrID, .Rows(x)("MonthID"))
                                     If dtYTDQtrPayDivZeroAmt.Rows.Count > 0 Then
-                                        Dim arrzeroAmt(50) As String
+                                        Dim arrzeroAmt(dtYTDQtrPayDivZeroAmt.Rows.Count - 1) As String
                                         Dim sMsg As String = clsErrorMsg.strClsErrorMsgRProvision("int", .Rows(x)("Name"))
                                         Dim y, i As Short
                                         y = 0
@@ -160,7 +160,7 @@ Partial Public Class RptParam
                                     ' pair as the monthly second pass.
                                     Dim dtYTDQtrPayDivZeroAmt As DataTable = GetYTDQtrPayDivScheduleZeroAmt("loanStock", .Rows(x)("ID"), eYrID, monID, .Rows(x)("MonthID"))
                                     If dtYTDQtrPayDivZeroAmt.Rows.Count > 0 Then
-                                        Dim arrzeroAmt(50) As String
+                                        Dim arrzeroAmt(dtYTDQtrPayDivZeroAmt.Rows.Count - 1) As String
                                         Dim sMsg As String = clsErrorMsg.strClsErrorMsgRProvision("int", .Rows(x)("Name"))
                                         Dim y, i As Short
                                         y = 0
@@ -194,7 +194,7 @@ Partial Public Class RptParam
 
                                 Dim dtPayDivZeroAmt As DataTable = GetPayDivScheduleZeroAmt("loanStock", .Rows(x)("ID"), intYrID, .Rows(x)("MonthID"))
                                 If dtPayDivZeroAmt.Rows.Count > 0 Then
-                                    Dim arrzeroAmt(50) As String
+                                    Dim arrzeroAmt(dtPayDivZeroAmt.Rows.Count - 1) As String
                                     Dim sMsg As String = clsErrorMsg.strClsErrorMsgRProvision("int", .Rows(x)("Name"))
                                     Dim y, i As Short
                                     y = 0
@@ -219,7 +219,7 @@ Partial Public Class RptParam
                             If monID >= .Rows(x)("YearID") Then
                                 Dim dtPayDivZeroAmt As DataTable = GetPayDivScheduleZeroAmt("loanStock", .Rows(x)("ID"), monID, .Rows(x)("MonthID"))
                                 If dtPayDivZeroAmt.Rows.Count > 0 Then
-                                    Dim arrzeroAmt(50) As String
+                                    Dim arrzeroAmt(dtPayDivZeroAmt.Rows.Count - 1) As String
                                     Dim sMsg As String = clsErrorMsg.strClsErrorMsgRProvision("int", .Rows(x)("Name"))
                                     Dim y, i As Short
                                     y = 0
@@ -249,7 +249,7 @@ Partial Public Class RptParam
 
                                 Dim dtQtrPayDivZeroAmt As DataTable = GetQtrPayDivScheduleZeroAmt("loanStock", .Rows(x)("ID"), intYrID, .Rows(x)("MonthID"))
                                 If dtQtrPayDivZeroAmt.Rows.Count > 0 Then
-                                    Dim arrzeroAmt(50) As String
+                                    Dim arrzeroAmt(dtQtrPayDivZeroAmt.Rows.Count - 1) As String
                                     Dim sMsg As String = clsErrorMsg.strClsErrorMsgRProvision("int", .Rows(x)("Name"))
                                     Dim y, i As Short
                                     y = 0
@@ -272,7 +272,7 @@ Partial Public Class RptParam
                             If monID >= .Rows(x)("QuarterID") Then
                                 Dim dtQtrPayDivZeroAmt As DataTable = GetQtrPayDivScheduleZeroAmt("loanStock", .Rows(x)("ID"), monID, .Rows(x)("MonthID"))
                                 If dtQtrPayDivZeroAmt.Rows.Count > 0 Then
-                                    Dim arrzeroAmt(50) As String
+                                    Dim arrzeroAmt(dtQtrPayDivZeroAmt.Rows.Count - 1) As String
                                     Dim sMsg As String = clsErrorMsg.strClsErrorMsgRProvision("int", .Rows(x)("Name"))
                                     Dim y, i As Short
                                     y = 0
@@ -301,7 +301,7 @@ Partial Public Class RptParam
 
                                 Dim dtMonthPayDivZeroAmt As DataTable = GetMonthPayDivScheduleZeroAmt("loanStock", .Rows(x)("ID"), intYrID, .Rows(x)("MonthID"))
                                 If dtMonthPayDivZeroAmt.Rows.Count > 0 Then
-                                    Dim arrzeroAmt(50) As String
+                                    Dim arrzeroAmt(dtMonthPayDivZeroAmt.Rows.Count - 1) As String
                                     Dim sMsg As String = clsErrorMsg.strClsErrorMsgRProvision("int", .Rows(x)("Name"))
                                     Dim y, i As Short
                                     y = 0
@@ -324,7 +324,7 @@ Partial Public Class RptParam
                             If monID >= .Rows(x)("MonthID") Then
                                 Dim dtMonthPayDivZeroAmt As DataTable = GetMonthPayDivScheduleZeroAmt("loanStock", .Rows(x)("ID"), monID, .Rows(x)("MonthID"))
                                 If dtMonthPayDivZeroAmt.Rows.Count > 0 Then
-                                    Dim arrzeroAmt(50) As String
+                                    Dim arrzeroAmt(dtMonthPayDivZeroAmt.Rows.Count - 1) As String
                                     Dim sMsg As String = clsErrorMsg.strClsErrorMsgRProvision("int", .Rows(x)("Name"))
                                     Dim y, i As Short
                                     y = 0
@@ -363,7 +363,7 @@ Partial Public Class RptParam
                                     ' pass, with eMonID where sYrID was used there.
                                     Dim dtYTDMonPayDivZeroAmt As DataTable = GetYTDMonPayDivScheduleZeroAmt("loanStock", .Rows(x)("ID"), eMonID, intYrID, .Rows(x)("MonthID"))
                                     If dtYTDMonPayDivZeroAmt.Rows.Count > 0 Then
-                                        Dim arrzeroAmt(50) As String
+                                        Dim arrzeroAmt(dtYTDMonPayDivZeroAmt.Rows.Count - 1) As String
                                         Dim sMsg As String = clsErrorMsg.strClsErrorMsgRProvision("int", .Rows(x)("Name"))
                                         Dim y, i As Short
                                         y = 0
@@ -392,7 +392,7 @@ Partial Public Class RptParam
                                     ' stock's MonthID is passed to the query.
                                     Dim dtYTDQtrPayDivZeroAmt As DataTable = GetYTDQtrPayDivScheduleZeroAmt("loanStock", .Rows(x)("ID"), eMonID, intYrID, .Rows(x)("MonthID"))
                                     If dtYTDQtrPayDivZeroAmt.Rows.Count > 0 Then
-                                        Dim arrzeroAmt(50) As String
+                                        Dim arrzeroAmt(dtYTDQtrPayDivZeroAmt.Rows.Count - 1) As String
                                         Dim sMsg As String = clsErrorMsg.strClsErrorMsgRProvision("int", .Rows(x)("Name"))
                                         Dim y, i As Short
                                         y = 0
@@ -422,7 +422,7 @@ Partial Public Class RptParam
 
                                 Dim dtPayDivZeroAmt As DataTable = GetPayDivScheduleZeroAmt("loanStock", .Rows(x)("ID"), intYrID, .Rows(x)("MonthID"))
                                 If dtPayDivZeroAmt.Rows.Count > 0 Then
-                                    Dim arrzeroAmt(50) As String
+                                    Dim arrzeroAmt(dtPayDivZeroAmt.Rows.Count - 1) As String
                                     Dim sMsg As String = clsErrorMsg.strClsErrorMsgRProvision("int", .Rows(x)("Name"))
                                     Dim y, i As Short
                                     y = 0
@@ -450,7 +450,7 @@ Partial Public Class RptParam
 
                                 Dim dtQtrPayDivZeroAmt As DataTable = GetQtrPayDivScheduleZeroAmt("loanStock", .Rows(x)("ID"), intYrID, .Rows(x)("MonthID"))
                                 If dtQtrPayDivZeroAmt.Rows.Count > 0 Then
-                                    Dim arrzeroAmt(50) As String
+                                    Dim arrzeroAmt(dtQtrPayDivZeroAmt.Rows.Count - 1) As String
                                     Dim sMsg As String = clsErrorMsg.strClsErrorMsgRProvision("int", .Rows(x)("Name"))
                                     Dim y, i As Short
                                     y = 0
@@ -478,7 +478,7 @@ Partial Public Class RptParam
 
                                 Dim dtMonthPayDivZeroAmt As DataTable = GetMonthPayDivScheduleZeroAmt("loanStock", .Rows(x)("ID"), intYrID, .Rows(x)("MonthID"))
                                 If dtMonthPayDivZeroAmt.Rows.Count > 0 Then
-                                    Dim arrzeroAmt(50) As String
+                                    Dim arrzeroAmt(dtMonthPayDivZeroAmt.Rows.Count - 1) As String
                                     Dim sMsg As String = clsErrorMsg.strClsErrorMsgRProvision("int", .Rows(x)("Name"))
                                     Dim y, i As Short
                                     y = 0
