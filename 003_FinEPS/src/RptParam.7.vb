@@ -134,7 +134,7 @@ Partial Public Class RptParam
                                         ' are indexed by table row position, so rows skipped by
                                         ' the expiry test leave empty slots.
                                         Erase strMthDiv
-                                        ReDim strMthDiv(50)
+                                        ReDim strMthDiv(tblYTDMonth.Rows.Count - 1)
                                         ' The message is restarted here, so each prompt names
                                         ' exactly one bond.
                                         strMthDivError = clsErrorMsg.strClsErrorMsgRProvision("bond", .Rows(intDLS).Item("Name"))
@@ -178,7 +178,7 @@ Partial Public Class RptParam
                                     tblMthDLS = EPSLibrary.GetYTDMonPayDivScheduleZeroAmt("DisCounted", .Rows(intDLS).Item("ID"), intEndYrID, intEndMthID, .Rows(intDLS).Item("MonthID"))
                                     If tblMthDLS.Rows.Count > 0 Then
                                         Erase strSchDiv
-                                        ReDim strSchDiv(50)
+                                        ReDim strSchDiv(tblMthDLS.Rows.Count - 1)
                                         strSchError = clsErrorMsg.strClsErrorMsgRProvision("bond", .Rows(intDLS).Item("Name"))
                                         intSchCount = 0
                                         For intSch = 0 To tblMthDLS.Rows.Count - 1
@@ -208,7 +208,7 @@ Partial Public Class RptParam
                                     tblYTDQtr = EPSLibrary.GetYTDQtrPayDivScheduleZeroAmt("DisCounted", .Rows(intDLS).Item("ID"), intStartYrID, intStartMthID, .Rows(intDLS).Item("MonthID"))
                                     If tblYTDQtr.Rows.Count > 0 Then
                                         Erase strQtrDiv
-                                        ReDim strQtrDiv(50)
+                                        ReDim strQtrDiv(tblYTDQtr.Rows.Count - 1)
                                         strQtrError = clsErrorMsg.strClsErrorMsgRProvision("bond", .Rows(intDLS).Item("Name"))
                                         intQtrCount = 0
                                         For intQtr = 0 To tblYTDQtr.Rows.Count - 1
@@ -236,7 +236,7 @@ Partial Public Class RptParam
                                     tblQtrDLS = EPSLibrary.GetYTDQtrPayDivScheduleZeroAmt("DisCounted", .Rows(intDLS).Item("ID"), intEndYrID, intEndMthID, .Rows(intDLS).Item("MonthID"))
                                     If tblQtrDLS.Rows.Count > 0 Then
                                         Erase strQtrSchDiv
-                                        ReDim strQtrSchDiv(50)
+                                        ReDim strQtrSchDiv(tblQtrDLS.Rows.Count - 1)
                                         strQtrSchError = clsErrorMsg.strClsErrorMsgRProvision("bond", .Rows(intDLS).Item("Name"))
                                         intQtrSchCount = 0
                                         For intQtrSch = 0 To tblQtrDLS.Rows.Count - 1
@@ -275,7 +275,7 @@ Partial Public Class RptParam
                                     tblYrPayDiv = EPSLibrary.GetPayDivScheduleZeroAmt("DisCounted", .Rows(intDLS).Item("ID"), intStartMthID, .Rows(intDLS).Item("MonthID"))
                                     If tblYrPayDiv.Rows.Count > 0 Then
                                         Erase strYrPayDivDiv
-                                        ReDim strYrPayDivDiv(50)
+                                        ReDim strYrPayDivDiv(tblYrPayDiv.Rows.Count - 1)
                                         strYrPayDivError = clsErrorMsg.strClsErrorMsgRProvision("bond", .Rows(intDLS).Item("Name"))
                                         intYrPayDivCount = 0
                                         For intYrPayDiv = 0 To tblYrPayDiv.Rows.Count - 1
@@ -301,7 +301,7 @@ Partial Public Class RptParam
                                     tblYrlyPayDivSch = EPSLibrary.GetPayDivScheduleZeroAmt("DisCounted", .Rows(intDLS).Item("ID"), intEndMthID, .Rows(intDLS).Item("MonthID"))
                                     If tblYrlyPayDivSch.Rows.Count > 0 Then
                                         Erase strYrlyPayDivSchDiv
-                                        ReDim strYrlyPayDivSchDiv(50)
+                                        ReDim strYrlyPayDivSchDiv(tblYrlyPayDivSch.Rows.Count - 1)
                                         strYrlyPayDivSchError = clsErrorMsg.strClsErrorMsgRProvision("bond", .Rows(intDLS).Item("Name"))
                                         intYrlyPayDivSchCount = 0
                                         For intYrlyPayDivSch = 0 To tblYrlyPayDivSch.Rows.Count - 1
@@ -334,7 +334,7 @@ Partial Public Class RptParam
                                     tblQtrPayDiv = EPSLibrary.GetQtrPayDivScheduleZeroAmt("DisCounted", .Rows(intDLS).Item("ID"), intStartMthID, .Rows(intDLS).Item("MonthID"))
                                     If tblQtrPayDiv.Rows.Count > 0 Then
                                         Erase strQtrPayDivDiv
-                                        ReDim strQtrPayDivDiv(50)
+                                        ReDim strQtrPayDivDiv(tblQtrPayDiv.Rows.Count - 1)
                                         strQtrPayDivError = clsErrorMsg.strClsErrorMsgRProvision("bond", .Rows(intDLS).Item("Name"))
                                         intQtrPayDivCount = 0
                                         For intQtrPayDiv = 0 To tblQtrPayDiv.Rows.Count - 1
@@ -360,7 +360,7 @@ Partial Public Class RptParam
                                     tblQtrPayDivSch = EPSLibrary.GetQtrPayDivScheduleZeroAmt("DisCounted", .Rows(intDLS).Item("ID"), intEndMthID, .Rows(intDLS).Item("MonthID"))
                                     If tblQtrPayDivSch.Rows.Count > 0 Then
                                         Erase strQtrPayDivSchDiv
-                                        ReDim strQtrPayDivSchDiv(50)
+                                        ReDim strQtrPayDivSchDiv(tblQtrPayDivSch.Rows.Count - 1)
                                         strQtrPayDivSchError = clsErrorMsg.strClsErrorMsgRProvision("bond", .Rows(intDLS).Item("Name"))
                                         intQtrPayDivSchCount = 0
                                         For intQtrPayDivSch = 0 To tblQtrPayDivSch.Rows.Count - 1
@@ -393,7 +393,7 @@ Partial Public Class RptParam
                                     tblMonthPayDiv = EPSLibrary.GetMonthPayDivScheduleZeroAmt("DisCounted", .Rows(intDLS).Item("ID"), intStartMthID, .Rows(intDLS).Item("MonthID"))
                                     If tblMonthPayDiv.Rows.Count > 0 Then
                                         Erase strMonthPayDivDiv
-                                        ReDim strMonthPayDivDiv(50)
+                                        ReDim strMonthPayDivDiv(tblMonthPayDiv.Rows.Count - 1)
                                         strMonthPayDivError = clsErrorMsg.strClsErrorMsgRProvision("bond", .Rows(intDLS).Item("Name"))
                                         intMonthPayDivCount = 0
                                         For intMonthPayDiv = 0 To tblMonthPayDiv.Rows.Count - 1
@@ -419,7 +419,7 @@ Partial Public Class RptParam
                                     tblMonthPayDivSch = EPSLibrary.GetMonthPayDivScheduleZeroAmt("DisCounted", .Rows(intDLS).Item("ID"), intEndMthID, .Rows(intDLS).Item("MonthID"))
                                     If tblMonthPayDivSch.Rows.Count > 0 Then
                                         Erase strMonthPayDivSchDiv
-                                        ReDim strMonthPayDivSchDiv(50)
+                                        ReDim strMonthPayDivSchDiv(tblMonthPayDivSch.Rows.Count - 1)
                                         strMonthPayDivSchError = clsErrorMsg.strClsErrorMsgRProvision("bond", .Rows(intDLS).Item("Name"))
                                         intMonthPayDivSchCount = 0
                                         For intMonthPayDivSch = 0 To tblMonthPayDivSch.Rows.Count - 1
@@ -461,7 +461,7 @@ Partial Public Class RptParam
                                     ' If the query returns no rows, this bond raises no prompt.
                                     If tblYTDMthDLS.Rows.Count > 0 Then
                                         Erase strDLSYTDDiv
-                                        ReDim strDLSYTDDiv(50)
+                                        ReDim strDLSYTDDiv(tblYTDMthDLS.Rows.Count - 1)
                                         strYTDDLSError = clsErrorMsg.strClsErrorMsgRProvision("bond", .Rows(intDLS).Item("Name"))
                                         intYTDMthDLSCount = 0
                                         For intYTDMthDLS = 0 To tblYTDMthDLS.Rows.Count - 1
@@ -494,7 +494,7 @@ Partial Public Class RptParam
                                     tblYTDQtrDLS = EPSLibrary.GetYTDQtrPayDivScheduleZeroAmt("DisCounted", .Rows(intDLS).Item("ID"), intYrID, intStartMthID, .Rows(intDLS).Item("MonthID"))
                                     If tblYTDQtrDLS.Rows.Count > 0 Then
                                         Erase strYTDQtrDiv
-                                        ReDim strYTDQtrDiv(50)
+                                        ReDim strYTDQtrDiv(tblYTDQtrDLS.Rows.Count - 1)
                                         strDLSYTDError = clsErrorMsg.strClsErrorMsgRProvision("bond", .Rows(intDLS).Item("Name"))
                                         intYTDQtrDLSCount = 0
                                         For intYTDQtrDLS = 0 To tblYTDQtrDLS.Rows.Count - 1
@@ -526,7 +526,7 @@ Partial Public Class RptParam
                                     tblYrPayDivSch = EPSLibrary.GetPayDivScheduleZeroAmt("DisCounted", .Rows(intDLS).Item("ID"), intStartMthID, .Rows(intDLS).Item("MonthiD"))
                                     If tblYrPayDivSch.Rows.Count > 0 Then
                                         Erase strYrPayDivSchDiv
-                                        ReDim strYrPayDivSchDiv(50)
+                                        ReDim strYrPayDivSchDiv(tblYrPayDivSch.Rows.Count - 1)
                                         strYrPayDivSchError = clsErrorMsg.strClsErrorMsgRProvision("bond", .Rows(intDLS).Item("Name"))
                                         intYrPayDivSchCount = 0
                                         For intYrPayDivSch = 0 To tblYrPayDivSch.Rows.Count - 1
@@ -558,7 +558,7 @@ Partial Public Class RptParam
                                     tblQtrPayDivDLS = EPSLibrary.GetQtrPayDivScheduleZeroAmt("DisCounted", .Rows(intDLS).Item("ID"), intStartMthID, .Rows(intDLS).Item("MonthID"))
                                     If tblQtrPayDivDLS.Rows.Count > 0 Then
                                         Erase strQtrPayDivDLSDiv
-                                        ReDim strQtrPayDivDLSDiv(50)
+                                        ReDim strQtrPayDivDLSDiv(tblQtrPayDivDLS.Rows.Count - 1)
                                         strQtrPayDivDLSError = clsErrorMsg.strClsErrorMsgRProvision("bond", .Rows(intDLS).Item("Name"))
                                         intQtrPayDivDLSCount = 0
                                         For intQtrPayDivDLS = 0 To tblQtrPayDivDLS.Rows.Count - 1
@@ -592,7 +592,7 @@ Partial Public Class RptParam
                                     tblMonthPayDivDLS = EPSLibrary.GetMonthPayDivScheduleZeroAmt("DisCounted", .Rows(intDLS).Item("ID"), intStartMthID, .Rows(intDLS).Item("MonthID"))
                                     If tblMonthPayDivDLS.Rows.Count > 0 Then
                                         Erase strMonthPayDivDLSDiv
-                                        ReDim strMonthPayDivDLSDiv(50)
+                                        ReDim strMonthPayDivDLSDiv(tblMonthPayDivDLS.Rows.Count - 1)
                                         strMonthPayDivDLSError = clsErrorMsg.strClsErrorMsgRProvision("bond", .Rows(intDLS).Item("Name"))
                                         intMonthPayDivDLSCount = 0
                                         For intMonthPayDivDLS = 0 To tblMonthPayDivDLS.Rows.Count - 1
