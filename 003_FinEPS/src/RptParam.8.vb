@@ -26,6 +26,7 @@ Partial Public Class RptParam
         ' ShowDialog blocks until the loading form closes, so the tables it fills in objPreReport
         ' are ready before the report below reads dtEPS.
         objLoading.ShowDialog()
+        objLoading.Dispose()
 
         With rptVwMain
             ' Reset runs before the path, data sources and parameters are set, so the new report
