@@ -60,12 +60,16 @@ Partial Public Class RptParam
         ElseIf rdbQuarter.Checked Then
             ' The quarter's months are checked as a MonthId range from its first to its last
             ' month.
-            strQCurrentYear = "SELECT YearId FROM OperationProfitOrLoss WHERE MonthId BETWEEN " & dtblCMonthFND.Rows(0).Item("Id") & " AND " & dtblCMonthFND.Rows(dtblCMonthFND.Rows.Count - 1).Item("Id") & " AND QuarterId = 0"
+            If dtblCMonthFND.Rows.Count > 0 Then
+                strQCurrentYear = "SELECT YearId FROM OperationProfitOrLoss WHERE MonthId BETWEEN " & dtblCMonthFND.Rows(0).Item("Id") & " AND " & dtblCMonthFND.Rows(dtblCMonthFND.Rows.Count - 1).Item("Id") & " AND QuarterId = 0"
+            End If
         ElseIf rdbMonth.Checked Then
             strQCurrentYear = "SELECT YearId FROM OperationProfitOrLoss WHERE MonthId = " & cbMonth.SelectedValue & " AND QuarterId = 0"
         End If
 
-        dtblCMonthFNDY = clsLibrary.dtblMain(strQCurrentYear)
+        If dtblCMonthFND.Rows.Count > 0 Then
+            dtblCMonthFNDY = clsLibrary.dtblMain(strQCurrentYear)
+        End If
 
         ' Completeness is judged by row count alone. For a three-month quarter, three monthly
         ' rows pass and two fail. A period with no PeriodMonth rows also fails.
@@ -152,7 +156,9 @@ Partial Public Class RptParam
             ElseIf rdbQuarter.Checked Then
                 ' Bounds come from dtblPMonthFND, which is ordered by Id, so its first and
                 ' last rows are the quarter's lowest and highest month.
-                strQPreviousYear = "SELECT YearId FROM OperationProfitOrLoss WHERE MonthId BETWEEN " & dtblPMonthFND.Rows(0).Item("Id") & " AND " & dtblPMonthFND.Rows(dtblPMonthFND.Rows.Count - 1).Item("Id") & " AND QuarterId = 0"
+                If dtblPMonthFND.Rows.Count > 0 Then
+                    strQPreviousYear = "SELECT YearId FROM OperationProfitOrLoss WHERE MonthId BETWEEN " & dtblPMonthFND.Rows(0).Item("Id") & " AND " & dtblPMonthFND.Rows(dtblPMonthFND.Rows.Count - 1).Item("Id") & " AND QuarterId = 0"
+                End If
 
             ElseIf rdbMonth.Checked Then
                 If cbMonth.SelectedIndex + 1 < dtblPreviousMonth.Rows.Count Then
@@ -162,7 +168,9 @@ Partial Public Class RptParam
                 End If
             End If
 
-            dtblPMonthFNDY = clsLibrary.dtblMain(strQPreviousYear)
+            If dtblPMonthFND.Rows.Count > 0 Then
+                dtblPMonthFNDY = clsLibrary.dtblMain(strQPreviousYear)
+            End If
 
             ' The prior year uses the same count rule as the current period. Its warnings name
             ' that year's FiscalYear value, not CbYear.Text.
