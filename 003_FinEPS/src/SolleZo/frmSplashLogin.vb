@@ -119,7 +119,7 @@ Public Class frmSplashLogin
                     ad.Fill(dtSystems)
 
                     With dtSystems
-                        If .Rows(0).Item("DataLock") Is System.DBNull.Value Or _
+                        If .Rows(0).Item("DataLock") Is System.DBNull.Value OrElse _
                             .Rows(0).Item("DataLock") = False Then
                             blnDataLock = False
                             intDataLockYearID = 0
