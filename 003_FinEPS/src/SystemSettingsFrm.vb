@@ -24,6 +24,7 @@ Public Class SystemSettingsFrm
         oleConn = New OleDbConnection(db_conn.ConnectDB)
         oleComm = New OleDbCommand(strSQL, oleConn)
         oleConn.Open()
+        Try
         oleRead = oleComm.ExecuteReader
         If oleRead.HasRows = True Then
             While oleRead.Read
@@ -68,7 +69,9 @@ Public Class SystemSettingsFrm
         Else
             gboSplit.Enabled = False
         End If
-        oleConn.Close()
+        Finally
+            oleConn.Close()
+        End Try
     End Sub
 
     Private Sub rbtnConvSecuritiesYes_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rbtnConvSecuritiesYes.CheckedChanged
