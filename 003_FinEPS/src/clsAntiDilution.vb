@@ -145,13 +145,13 @@ Public Class clsAntiDilution
                           "PrefShare.IssueDate AS ShareIssueDate, " & _
                           "(SELECT iif(isNull(sum(PrefTrans.NoOfPrefShares)),0,sum(PrefTrans.NoOfPrefShares)) from PrefTrans where " & _
                                   "PrefTrans.PresShareID =  PrefShare.ID And " & _
-                                  "PrefTrans.TransDate<= #" & lRptParam.CorrespondYearEndDate & "# ) AS conversion, " & _
+                                  "PrefTrans.TransDate<= #" & Format(lRptParam.CorrespondYearEndDate, "dd MMM yyyy") & "# ) AS conversion, " & _
                           "(Select iif(isNull(sum(NOOfPrefShares)),0,sum(NoOfPrefShares)) from PrefRedemption where  " & _
                                   "PrefRedemption.PresShareID = PrefShare.ID And " & _
-                                  "PrefRedemption.TransDate<= #" & lRptParam.CorrespondYearEndDate & "#) AS Redempted, " & _
+                                  "PrefRedemption.TransDate<= #" & Format(lRptParam.CorrespondYearEndDate, "dd MMM yyyy") & "#) AS Redempted, " & _
                           "(TransAmt-conversion-Redempted) AS balance " & _
                           "FROM PrefShare INNER JOIN SubCategory ON PrefShare.SubCategoryID=SubCategory.ID " & _
-                          "WHERE(((PrefShare.IssueDate) <= #" & lRptParam.CorrespondYearEndDate & "#) " & _
+                          "WHERE(((PrefShare.IssueDate) <= #" & Format(lRptParam.CorrespondYearEndDate, "dd MMM yyyy") & "#) " & _
                            "And ((PrefShare.ExpiryDate) >= #" & Format(lRptParam.CorrespondYearStartDate, "dd MMM yyyy") & "#)) " & _
                            "and PrefShare.TypeOfShareID = 9 ; "
         End If
@@ -263,15 +263,15 @@ Public Class clsAntiDilution
                         "LoanStock.IssueDate AS ShareIssueDate, " & _
                         "(SELECT iif(isNull(sum(LoanStockTrans.NoOfLSShares)),0,sum(LoanStockTrans.NoOfLSShares)) from LoanStockTrans where " & _
                                      "LoanStockTrans.LoanStockID =  LoanStock.ID And " & _
-                                     "LoanStockTrans.TransDate<= #" & lRptParam.CorrespondYearEndDate & "# ) AS conversion, " & _
+                                     "LoanStockTrans.TransDate<= #" & Format(lRptParam.CorrespondYearEndDate, "dd MMM yyyy") & "# ) AS conversion, " & _
                                "(Select iif(isNull(sum(NoOfLoanStock)),0,sum(NoOfLoanStock)) from LoanStockRedemption where  " & _
                                     "LoanStockRedemption.LoanStockID = LoanStock.ID And " & _
-                                    "LoanStockRedemption.TransDate<= #" & lRptParam.CorrespondYearEndDate & "#) AS Redempted, " & _
+                                    "LoanStockRedemption.TransDate<= #" & Format(lRptParam.CorrespondYearEndDate, "dd MMM yyyy") & "#) AS Redempted, " & _
                       "(TransAmt-conversion-Redempted) AS balance " & _
                       "FROM LoanStock INNER JOIN SubCategory ON LoanStock.SubCategoryID = SubCategory.ID " & _
                       "WHERE (((LoanStock.TypeOfShareID)=11) AND ((LoanStock.ExpiryDate)>=#" & _
-                      lRptParam.CorrespondYearStartDate & _
-                      "#) AND ((LoanStock.IssueDate)<=#" & lRptParam.CorrespondYearEndDate & _
+                      Format(lRptParam.CorrespondYearStartDate, "dd MMM yyyy") & _
+                      "#) AND ((LoanStock.IssueDate)<=#" & Format(lRptParam.CorrespondYearEndDate, "dd MMM yyyy") & _
                       "#));"
         End If
 
@@ -376,7 +376,7 @@ Public Class clsAntiDilution
                 "       SubCategory.Name AS ShareCategory, Options.ExpiryDate AS ShareExpiryDate, Options.IssueDate AS ShareIssueDate, " & _
                 "       (SELECT iif(isNull(sum(OptionTrans.NoOfCovOption)),0,sum(OptionTrans.NoOfCovOption)) FROM OptionTrans " & _
                 "        WHERE OptionTrans.OptionID =  Options.ID AND " & _
-                "              OptionTrans.TransDate<= #" & lRptParam.CorrespondYearEndDate & "# ) AS conversion, " & _
+                "              OptionTrans.TransDate<= #" & Format(lRptParam.CorrespondYearEndDate, "dd MMM yyyy") & "# ) AS conversion, " & _
                 "       (SELECT IIf(SUM(NoOfOption) > 0, SUM(NoOfOption), 0) FROM OptionRedemption " & _
                 "        WHERE OptionID = Options.ID AND TransDate <= #" & Format(lRptParam.CorrespondYearEndDate, "dd MMM yyyy") & "#) AS Redempted, " & _
                 "       (TransAmt-conversion-Redempted) AS balance " & _
@@ -405,7 +405,7 @@ Public Class clsAntiDilution
                  "WHERE(OptionTrans.TransDate <= #" & _
                           Format(lRptParam.CurrentYearEndDate, "dd MMM yyyy") & _
                           "#) and (OptionTrans.TransDate > #" & _
-                          lRptParam.CurrentYearStartDate & _
+                          Format(lRptParam.CurrentYearStartDate, "dd MMM yyyy") & _
                           "#) AND OptionTrans.AntiDilution=0 " & _
                 "UNION " & _
                 "SELECT OptionRedemption.ID AS TransId, OptionRedemption.TransDate AS TransDate, " & _
@@ -441,7 +441,7 @@ Public Class clsAntiDilution
                      "WHERE(OptionTrans.TransDate <= #" & _
                               Format(lRptParam.CorrespondYearEndDate, "dd MMM yyyy") & _
                               "#) and (OptionTrans.TransDate > #" & _
-                              lRptParam.CorrespondYearStartDate & _
+                              Format(lRptParam.CorrespondYearStartDate, "dd MMM yyyy") & _
                               "#) AND OptionTrans.AntiDilution=0 " & _
                       "UNION " & _
                       "SELECT OptionRedemption.ID AS TransId, OptionRedemption.TransDate AS TransDate, " & _
@@ -488,12 +488,13 @@ Public Class clsAntiDilution
     End Sub
     ''' <summary>
     ''' Removes at most one row: the last one, in table order, whose TransId and TransDate both
-    ''' match.
+    ''' match and which itself has a balance of zero or below or is dated on its issue date.
     ''' </summary>
     Private Sub removeRow(ByVal intId As Integer, ByVal transDate As Date)
         Dim i As Integer
         For i = dtAntiDilution.Rows.Count - 1 To 0 Step -1
-            If dtAntiDilution.Rows(i)("TransId") = intId And dtAntiDilution.Rows(i)("TransDate") = transDate Then
+            If dtAntiDilution.Rows(i)("TransId") = intId And dtAntiDilution.Rows(i)("TransDate") = transDate And _
+               (dtAntiDilution.Rows(i)("balance") <= 0 Or dtAntiDilution.Rows(i)("TransDate") = dtAntiDilution.Rows(i)("ShareIssueDate")) Then
                 dtAntiDilution.Rows.RemoveAt(i)
                 Exit For
             End If
