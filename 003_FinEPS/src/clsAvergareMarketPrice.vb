@@ -6,9 +6,9 @@ Public Class clsAvergareMarketPrice
 
 #Region "Market Price - Weighted Average Method"
     ''' <summary>
-    ''' Handles transaction types 13, 14, 15, 16, 20 and 21 only. With comparative dates given, both
-    ''' branches call FillMarketPrice, so FillMarketPriceRI is reached only when strCoStartDate is
-    ''' empty.
+    ''' Handles transaction types 13, 14, 15, 16, 20 and 21 only. When blnRI is set,
+    ''' FillMarketPriceRI is used whether or not comparative dates are given; otherwise
+    ''' FillMarketPrice is used.
     ''' </summary>
     Public Sub MarketPriceMain(ByVal blnRI As Boolean, ByVal objDataTable As DataTable, ByVal intMrkPriceCalMethod As Int16, _
                                ByVal strCrStartDate As String, ByVal strCrEndDate As String, ByVal strCrReportDate As String, _
@@ -65,7 +65,7 @@ Public Class clsAvergareMarketPrice
                 Else
                     dtTemp1 = prepareMarketPrice(drTemp, strArray(intTemp), strCrStartDate, strCrEndDate, strCrReportDate, strCoStartDate, strCoEndDate, strCoReportDate)
                     If blnRI Then
-                        FillMarketPrice(objDataTable, intMrkPriceCalMethod, drTemp, dtTemp1, strCrStartDate, strCrEndDate, strCoStartDate, strCoEndDate)
+                        FillMarketPriceRI(objDataTable, intMrkPriceCalMethod, drTemp, dtTemp1, strCrStartDate, strCrEndDate, strCoStartDate, strCoEndDate)
                     Else
                         FillMarketPrice(objDataTable, intMrkPriceCalMethod, drTemp, dtTemp1, strCrStartDate, strCrEndDate, strCoStartDate, strCoEndDate)
                     End If
