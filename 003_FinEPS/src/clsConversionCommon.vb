@@ -126,6 +126,7 @@ Module clsConversionCommon
 
                 Catch ex As Exception
                     MsgBox(ex.ToString, MsgBoxStyle.Critical, strErrorMsgTitle)
+                    e.Cancel = True
                 End Try
             End If
         End If
@@ -249,6 +250,7 @@ Module clsConversionCommon
 
                 Catch ex As Exception
                     MsgBox(ex.ToString, MsgBoxStyle.Critical, strErrorMsgTitle)
+                    e.Cancel = True
                 End Try
             ElseIf objDataGrid.Columns(e.ColumnIndex).Name = "PayDivDiscount" Then
                 Try
@@ -321,6 +323,7 @@ Module clsConversionCommon
 
                 Catch ex As Exception
                     MsgBox(ex.ToString, MsgBoxStyle.Critical, strErrorMsgTitle)
+                    e.Cancel = True
                 End Try
             End If
         End If
