@@ -375,6 +375,8 @@ Public Class clsFullMarketPrice
                             decDaysRatio = 0
                             intTotalDays = 0
                             intTotalExDays = 0
+                            strCalString = ""
+                            strRoughFormulatString = ""
 
                             ' Despite the names, decCumRightAmt receives the ex-rights price and
                             ' decExRightAmt the cum-rights price. The argument is an Object, so
@@ -492,6 +494,7 @@ Public Class clsFullMarketPrice
 
                     objDataTable.AddDtReportRow("Total", "", formatInteger(dTotalAmt), "", formatInteger(dTotalAmtBeBRS), "", "Total")
                 Case 2
+                    dTransDate = #1/1/0001#
                     objDataTable.AddDtReportRow("Right issued as at " & formatDate(lRptParam.CorrespondYearEndDate), "", "", "", "", "", "Title")
                     objDataTable.AddDtReportRow("", "Notional Bonus Shares", "", "Right Issue", "", "", "Subtitle2")
                     ' When the current year had rights rows, the comparative pass lists rights up
@@ -954,8 +957,8 @@ Public Class clsFullMarketPrice
     ''' get zero ratios. Preference, loan-stock and option/warrant conversions come up to the
     ''' current year end. Conversion rows use the transaction date as IssueDate, the instrument's ID
     ''' as ID, a fixed far expiry date, NoOfOrdShares as NoOfShares and the converted units as
-    ''' ConvFromAmt. The inner join drops revision records with no ShareRevisionOrd row. UNION drops
-    ''' rows that are identical in every column.
+    ''' ConvFromAmt. The inner join drops revision records with no ShareRevisionOrd row. The UNION of
+    ''' the two ordinary-share parts drops rows that are identical in every column.
     ''' </summary>
     Private Sub LoadOrdShare()
         Dim mainSQLString As String
@@ -974,19 +977,19 @@ Public Class clsFullMarketPrice
                         "SubCategory ON OrdShare.SubCategoryID = SubCategory.ID) INNER JOIN " & _
                         "ShareRevisionOrd ON OrdShare.ID = ShareRevisionOrd.OrdShareID WHERE OrdShare.IssueDate <= #" & formatDate(lRptParam.CurrentYearReportDate) & _
                         "# AND OrdShare.TypeOfShareID In (2,4,5,8) " & _
-                        "UNION " & _
+                        "UNION ALL " & _
                         "SELECT PrefShare.ID, PrefTrans.TransDate as IssueDate, PrefTrans.NoOfOrdShares, 0 AS CumRightPrice, 0 AS IssuePrice, " & _
                         "PrefShare.TypeOfShareID, #01/01/2999# AS ExpiryDate, PrefTrans.NoOfPrefShares AS ConvFromAmt, SubCategory.Name AS SubCat, " & _
                         "0 as RevRatioFrom, 0 as RevRatioTo FROM (PrefShare INNER JOIN PrefTrans ON PrefShare.ID = PrefTrans.PresShareID) INNER " & _
                         "JOIN SubCategory ON PrefShare.SubCategoryID = SubCategory.ID " & _
                         "WHERE PrefTrans.TransDate <= #" & formatDate(lRptParam.CurrentYearEndDate) & "# AND PrefShare.TypeOfShareID = 9 " & _
-                        "UNION " & _
+                        "UNION ALL " & _
                         "SELECT LoanStock.ID, LoanStockTrans.TransDate as IssueDate, LoanStockTrans.NoOfOrdShares, 0 AS CumRightPrice, " & _
                         "0 AS IssuePrice, LoanStock.TypeOfShareID, #01/01/2999# AS ExpiryDate, LoanStockTrans.NoOfLSShares AS ConvFromAmt, " & _
                         "SubCategory.Name AS SubCat, 0 as RevRatioFrom, 0 as RevRatioTo FROM (LoanStock INNER JOIN LoanStockTrans ON " & _
                         "LoanStock.ID = LoanStockTrans.LoanStockID) INNER JOIN SubCategory ON LoanStock.SubCategoryID = SubCategory.ID " & _
                         "WHERE LoanStockTrans.TransDate <= #" & formatDate(lRptParam.CurrentYearEndDate) & "# AND LoanStock.TypeOfShareID = 11 " & _
-                        "UNION " & _
+                        "UNION ALL " & _
                         "SELECT Options.ID, OptionTrans.TransDate as IssueDate, OptionTrans.NoOfOrdShares, 0 AS CumRightPrice, 0 AS IssuePrice, " & _
                         "Options.TypeOfShareID, #01/01/2999# AS ExpiryDate, OptionTrans.NoOfCovOption AS ConvFromAmt, SubCategory.Name AS SubCat, " & _
                         "0 as RevRatioFrom, 0 as RevRatioTo FROM (Options INNER JOIN OptionTrans ON Options.ID = OptionTrans.OptionID) INNER JOIN " & _
@@ -1064,7 +1067,7 @@ Public Class clsFullMarketPrice
                  "OrdShare.TypeOfShareID AS OrdIsuType, BRSRevised.ID AS BRSId, OrdShare.ID AS OrdIsuID, BRSRevised.RevisionType AS BRSRevisionType, " & _
                  "OrdShare_1.IssueDate AS BRSISUDate, BRSRevised.OrdShareID AS BRSOrdShareID, TypeOfShare.Name AS OrdIsuTypeDesc FROM ((BRSRevised INNER JOIN " & _
                  "OrdShare ON BRSRevised.ShareID = OrdShare.ID) INNER JOIN OrdShare AS OrdShare_1 ON BRSRevised.OrdShareID = OrdShare_1.ID) " & _
-                 "INNER JOIN TypeOfShare ON OrdShare.TypeOfShareID = TypeOfShare.ID WHERE OrdShare_1.IssueDate <= #" & lRptParam.CurrentYearReportDate & "# " & _
+                 "INNER JOIN TypeOfShare ON OrdShare.TypeOfShareID = TypeOfShare.ID WHERE OrdShare_1.IssueDate <= #" & formatDate(lRptParam.CurrentYearReportDate) & "# " & _
                  "UNION " & _
                  "SELECT BRSRevised.ShareAvailableAmt AS AmtB4BRS, BRSRevised.RevisedAmt AS BRSAmt, " & _
                  "PrefTrans.TransDate AS OrdIsuDate, BRSRevised.ShareType AS OrdIsuType, BRSRevised.ID AS BRSId, " & _
@@ -1072,7 +1075,7 @@ Public Class clsFullMarketPrice
                  "BRSRevised.OrdShareID AS BRSOrdShareID, TypeOfShare.Name AS OrdIsuTypeDesc FROM ((PrefTrans INNER JOIN " & _
                  "BRSRevised ON (PrefTrans.PresShareID = BRSRevised.ShareID) AND (PrefTrans.ID = BRSRevised.TransID)) INNER " & _
                  "JOIN OrdShare ON BRSRevised.OrdShareID = OrdShare.ID) INNER JOIN TypeOfShare ON " & _
-                 "BRSRevised.ShareType = TypeOfShare.ID WHERE OrdShare.IssueDate <= #" & lRptParam.CurrentYearReportDate & "# " & _
+                 "BRSRevised.ShareType = TypeOfShare.ID WHERE OrdShare.IssueDate <= #" & formatDate(lRptParam.CurrentYearReportDate) & "# " & _
                  "UNION " & _
                  "SELECT BRSRevised.ShareAvailableAmt AS AmtB4BRS, BRSRevised.RevisedAmt AS BRSAmt, " & _
                  "LoanStockTrans.TransDate AS OrdIsuDate, BRSRevised.ShareType AS OrdIsuType, BRSRevised.ID AS BRSId, " & _
@@ -1080,7 +1083,7 @@ Public Class clsFullMarketPrice
                  "BRSRevised.OrdShareID AS BRSOrdShareID, TypeOfShare.Name AS OrdIsuTypeDesc FROM ((LoanStockTrans INNER JOIN " & _
                  "BRSRevised ON (LoanStockTrans.LoanStockID = BRSRevised.ShareID) AND (LoanStockTrans.ID = BRSRevised.TransID)) " & _
                  "INNER JOIN OrdShare ON BRSRevised.OrdShareID = OrdShare.ID) INNER JOIN TypeOfShare ON " & _
-                 "BRSRevised.ShareType = TypeOfShare.ID WHERE OrdShare.IssueDate <= #" & lRptParam.CurrentYearReportDate & "# " & _
+                 "BRSRevised.ShareType = TypeOfShare.ID WHERE OrdShare.IssueDate <= #" & formatDate(lRptParam.CurrentYearReportDate) & "# " & _
                  "UNION " & _
                  "SELECT BRSRevised.ShareAvailableAmt AS AmtB4BRS, BRSRevised.RevisedAmt AS BRSAmt, " & _
                  "OptionTrans.TransDate AS OrdIsuDate, BRSRevised.ShareType AS OrdIsuType, BRSRevised.ID AS BRSId, " & _
@@ -1088,7 +1091,7 @@ Public Class clsFullMarketPrice
                  "BRSRevised.OrdShareID AS BRSOrdShareID, TypeOfShare.Name AS OrdIsuTypeDesc FROM ((OptionTrans INNER JOIN " & _
                  "BRSRevised ON (OptionTrans.OptionID = BRSRevised.ShareID) AND (OptionTrans.ID = BRSRevised.TransID)) INNER " & _
                  "JOIN OrdShare ON BRSRevised.OrdShareID = OrdShare.ID) INNER JOIN TypeOfShare ON " & _
-                 "BRSRevised.ShareType = TypeOfShare.ID WHERE OrdShare.IssueDate <= #" & lRptParam.CurrentYearReportDate & "# " & _
+                 "BRSRevised.ShareType = TypeOfShare.ID WHERE OrdShare.IssueDate <= #" & formatDate(lRptParam.CurrentYearReportDate) & "# " & _
                  "ORDER BY BRSRevisionType,BRSISUDate,OrdIsuType"
 
         dtBSR = dtblMain(strSQL)
@@ -1381,7 +1384,7 @@ Public Class clsFullMarketPrice
                 objDataTable.AddDtReportRow("List of ordinary shares issued as at " & formatDate(FinEndDate), "", "", "", "", "", "Title")
                 theDataRows = LoadFMPResult(FinEndDate, 1)
             Case "ShareBuyBack"
-                objDataTable.AddDtReportRow("List of shares buy back/resale of treasury shares as at " & formatDate(FinStartDate), "", "", "", "", "", "Title")
+                objDataTable.AddDtReportRow("List of shares buy back/resale of treasury shares as at " & formatDate(FinEndDate), "", "", "", "", "", "Title")
                 theDataRows = LoadFMPResult(FinEndDate, 3)
             Case "BizCombination"
                 objDataTable.AddDtReportRow("List of shares issued for biz combination as at " & formatDate(FinEndDate), "", "", "", "", "", "Title")
