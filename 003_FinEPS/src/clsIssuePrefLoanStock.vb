@@ -8,14 +8,14 @@ Public Class clsIssuePrefLoanStock
         If strTransType = "Conversion" Then
             ' The fallback date #1/1/1799# lets the caller run CDate and compare the result
             ' without a null check.
-            strSQLString = "SELECT IIf(Max(TransDate) <> Null, Max(TransDate), #1/1/1799#) AS TransDate "
+            strSQLString = "SELECT IIf(Max(TransDate) Is Null, #1/1/1799#, Max(TransDate)) AS TransDate "
             If strType = "pref" Then
                 strSQLString = strSQLString & "FROM PrefTrans WHERE PresShareID = " & intID
             Else
                 strSQLString = strSQLString & "FROM LoanStockTrans WHERE LoanStockID = " & intID
             End If
         Else
-            strSQLString = "SELECT IIf(Max(TransDate) <> Null, Max(TransDate), #1/1/1799#) AS TransDate "
+            strSQLString = "SELECT IIf(Max(TransDate) Is Null, #1/1/1799#, Max(TransDate)) AS TransDate "
             If strType = "pref" Then
                 strSQLString = strSQLString & "FROM PrefRedemption WHERE PresShareID = " & intID
             Else
@@ -27,9 +27,9 @@ Public Class clsIssuePrefLoanStock
 
     Public Function removePrefLSRatioRowRecord(ByVal sender As Object, ByVal objPanel As Panel, ByVal intStartIndex As Integer, ByVal htbl As Hashtable, ByVal strDate As String, ByVal intMode As Short, ByVal intInitStartLocationY As Integer, Optional ByVal strType As String = "", Optional ByVal intID As Integer = 0) As String()
         Dim btnSender As Button = DirectCast(sender, Button)
-        ' The row number is the last character of the button name, so "btnRemove3" gives "3"; a
-        ' two-digit row yields only its last digit.
-        Dim intIndex As String = btnSender.Name.Substring(btnSender.Name.Length - 1)
+        ' The row number is the text after "btnRemove" in the button name, so "btnRemove3" gives
+        ' "3" and "btnRemove12" gives "12".
+        Dim intIndex As String = btnSender.Name.Substring(btnSender.Name.IndexOf("btnRemove") + "btnRemove".Length)
         Dim intLocationY As Integer = btnSender.Location.Y
         Dim arrRetString(2) As String
         For Each c As Control In objPanel.Controls
@@ -144,6 +144,7 @@ Public Class clsIssuePrefLoanStock
                 End If
             End If
         Catch ex As Exception
+            MsgBox(ex.ToString, MsgBoxStyle.Critical, EPSLibrary.strErrorMsgTitle)
         End Try
         intStartIndex -= 1
         ' Moves the next insert position up by one row height of 30 pixels.
@@ -165,9 +166,8 @@ Public Class clsIssuePrefLoanStock
                 For Each c As Control In objPanel.Controls
                     If TypeOf c Is LorviRix.TSi_DateTimePicker Then
                         Dim dtp As LorviRix.TSi_DateTimePicker = DirectCast(c, LorviRix.TSi_DateTimePicker)
-                        ' A name match uses IndexOf, so any name containing "dtpFrom1" or "dtpTo1"
-                        ' is also kept.
-                        If (dtp.Name.IndexOf("dtpFrom1") = -1) And (dtp.Name.IndexOf("dtpTo1") = -1) Then
+                        ' A name match is exact, so only "dtpFrom1" and "dtpTo1" are kept.
+                        If (dtp.Name <> "dtpFrom1") And (dtp.Name <> "dtpTo1") Then
                             objPanel.Controls.Remove(dtp)
                         End If
                     End If
@@ -175,8 +175,8 @@ Public Class clsIssuePrefLoanStock
                 For Each c As Control In objPanel.Controls
                     If TypeOf c Is TextBox Then
                         Dim txt As TextBox = DirectCast(c, TextBox)
-                        If (txt.Name.IndexOf("txtNoPS1") = -1) And (txt.Name.IndexOf("txtNoOS1") = -1) _
-                            And (txt.Name.IndexOf("txtRatio1") = -1) Then
+                        If (txt.Name <> "txtNoPS1") And (txt.Name <> "txtNoOS1") _
+                            And (txt.Name <> "txtRatio1") Then
                             objPanel.Controls.Remove(txt)
                         End If
                     End If
@@ -184,7 +184,7 @@ Public Class clsIssuePrefLoanStock
                 For Each c As Control In objPanel.Controls
                     If TypeOf c Is Button Then
                         Dim btn As Button = DirectCast(c, Button)
-                        If btn.Name.IndexOf("btnRemove1") = -1 Then
+                        If btn.Name <> "btnRemove1" Then
                             objPanel.Controls.Remove(btn)
                         End If
                     End If
