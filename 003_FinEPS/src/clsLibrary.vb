@@ -56,6 +56,7 @@ Module clsLibrary
         Dim db_connection As New OleDbConnection(db_conn.ConnectDB())
         db_command = New OleDbCommand(strSelectCmd, db_connection)
         db_connection.Open()
+        Try
 
         Dim DataAdapter = New OleDbDataAdapter(db_command)
         Dim dTable As New DataTable
@@ -74,7 +75,9 @@ Module clsLibrary
         objCombo.ValueMember = strValue
         objCombo.DataSource = dTable
 
-        db_connection.Close()
+        Finally
+            db_connection.Close()
+        End Try
     End Sub
     Public Function dtblMain(ByVal strSelectCmd As String) As DataTable
         'Description   : Build DataTable
@@ -162,9 +165,12 @@ Module clsLibrary
         Dim db_connection As New OleDbConnection(db_SYSConn.ConnectEPSSysDB())
         db_command = New OleDbCommand(strSelectCmd, db_connection)
         db_connection.Open()
-        Dim oleData = New OleDbDataAdapter(db_command)
-        oleData.Fill(dtblMain)
-        db_connection.Close()
+        Try
+            Dim oleData = New OleDbDataAdapter(db_command)
+            oleData.Fill(dtblMain)
+        Finally
+            db_connection.Close()
+        End Try
         Return dtblMain
     End Function
     Public Function SelectInt32FromDB(ByVal strSelectCmd As String) As Int32
@@ -176,8 +182,11 @@ Module clsLibrary
         ' rows gives Nothing, which converts to 0. A DBNull result raises InvalidCastException,
         ' and a value beyond Int32 raises OverflowException. Fractions use banker's rounding, e.g.
         ' 2.5 gives 2 and 3.5 gives 4.
-        SelectInt32FromDB = db_command.ExecuteScalar
-        db_connection.Close()
+        Try
+            SelectInt32FromDB = db_command.ExecuteScalar
+        Finally
+            db_connection.Close()
+        End Try
     End Function
     Public Function SelectInt64FromDB(ByVal strSelectCmd As String) As Int64
         Dim db_command As OleDbCommand
@@ -185,8 +194,11 @@ Module clsLibrary
         db_command = New OleDbCommand(strSelectCmd, db_connection)
         db_connection.Open()
         ' Same rules as SelectInt32FromDB, with the Int64 range.
-        SelectInt64FromDB = db_command.ExecuteScalar
-        db_connection.Close()
+        Try
+            SelectInt64FromDB = db_command.ExecuteScalar
+        Finally
+            db_connection.Close()
+        End Try
     End Function
     Public Function SelectDecFromDB(ByVal strSelectCmd As String) As Decimal
         Dim db_command As OleDbCommand
@@ -194,8 +206,11 @@ Module clsLibrary
         db_command = New OleDbCommand(strSelectCmd, db_connection)
         db_connection.Open()
         ' No rows gives 0. A DBNull result fails the conversion.
-        SelectDecFromDB = db_command.ExecuteScalar
-        db_connection.Close()
+        Try
+            SelectDecFromDB = db_command.ExecuteScalar
+        Finally
+            db_connection.Close()
+        End Try
     End Function
     Public Function SelectInt32FromSysDB(ByVal strSelectCmd As String) As Int32
         Dim db_command As OleDbCommand
@@ -203,8 +218,11 @@ Module clsLibrary
         db_command = New OleDbCommand(strSelectCmd, db_connection)
         db_connection.Open()
         ' Same rules as SelectInt32FromDB, but the query runs against the system database.
-        SelectInt32FromSysDB = db_command.ExecuteScalar
-        db_connection.Close()
+        Try
+            SelectInt32FromSysDB = db_command.ExecuteScalar
+        Finally
+            db_connection.Close()
+        End Try
     End Function
     Public Function SelectDateToStringFromDB(ByVal strSelectCmd As String) As String
         Dim db_command As OleDbCommand
@@ -214,8 +232,11 @@ Module clsLibrary
         db_connection.Open()
         ' No rows gives Nothing, which becomes the default Date and is formatted instead of
         ' failing. A DBNull result raises InvalidCastException.
-        dTemp = db_command.ExecuteScalar
-        db_connection.Close()
+        Try
+            dTemp = db_command.ExecuteScalar
+        Finally
+            db_connection.Close()
+        End Try
         SelectDateToStringFromDB = formatDate(dTemp)
     End Function
     Public Sub ShowSubMain(ByVal objFrm As Object, ByVal intMain As Short)
@@ -250,6 +271,7 @@ Module clsLibrary
             ' at run time.
             objFrm.Subcategory()
             .Close()
+            .Dispose()
         End With
     End Sub
     Public Sub CalculateExisting(ByVal objDGV As Object, ByVal objLbl As Object, ByVal intColumn As Short)
