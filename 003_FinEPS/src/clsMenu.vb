@@ -473,7 +473,7 @@ Public Class clsMenu
 
     ''' <summary>
     ''' Each call adds a new panel at x 230, beside the 230-pixel side menu, and brings it to the
-    ''' front. Panels from earlier clicks stay on the page underneath it.
+    ''' front. Panels from earlier clicks on the same page are disposed before it is added.
     ''' </summary>
     Private Sub AddNode(ByVal objDatatable As DataTable, ByVal Tab As TabControl)
         Dim p As New Panel
@@ -512,6 +512,7 @@ Public Class clsMenu
             ' createMenu must run before any list is built or the icons are missing.
             lv.SmallImageList = imglistIcon
             imglist.ColorDepth = ColorDepth.Depth32Bit
+            imglist.Dispose()
             lvitem = New ListViewItem(CType(objDatatable.Rows(i).Item("name"), String), intIcon)
             With lvitem
                 .Font = New System.Drawing.Font("Microsoft Sans Serif", 9)
@@ -530,6 +531,9 @@ Public Class clsMenu
         AddHandler lv.Click, AddressOf Lv_Click
 
         ' SelectedIndex picks the page, not the page that AddNodeSec last filled.
+        For Each oldPanel As Control In Tab.TabPages(Tab.SelectedIndex).Controls.Find("Secpanel", False)
+            oldPanel.Dispose()
+        Next
         Tab.TabPages(Tab.SelectedIndex).Controls.Add(p)
         p.BringToFront()
     End Sub
