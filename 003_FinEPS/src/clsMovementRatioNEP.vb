@@ -138,7 +138,7 @@ Module clsMovementRatioNEP
                         ' If several ratio periods contain the transaction date, the last matching
                         ' row wins.
                         objDataTable.Rows(intRowIndex).Item("ActualConvRatioFrom") = CInt(objRatioDatatable.Rows(i).Item("finalRatioFrom"))
-                        objDataTable.Rows(intRowIndex).Item("ActualConvRatioTo") = CInt(objRatioDatatable.Rows(i).Item("finalRatioTo"))
+                        objDataTable.Rows(intRowIndex).Item("ActualConvRatioTo") = CDec(objRatioDatatable.Rows(i).Item("finalRatioTo"))
                         objDataTable.Rows(intRowIndex).Item("ExercisePrice") = CDec(objRatioDatatable.Rows(i).Item("FinalExcersicePrice"))
                     End If
 
