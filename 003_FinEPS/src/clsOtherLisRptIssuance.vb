@@ -1091,12 +1091,23 @@ Module clsOtherLisRptIssuance
 
                         Else
 
+                            If drRow(intX).Item("RevisedRatioTo") <> 0 And drRow(intX).Item("RevisedPrice") <> 0 Then
+                                .AddDtReportRow("", "", "", "", _
+                                        formatDate(drRow(intX).Item("ConvStartDate")), _
+                                            formatDate(drRow(intX).Item("ConvEndDate")), _
+                                            drRow(intX).Item("ConvFrom") & " : " & formatDecimal(CStr(drRow(intX).Item("ConvTo")), 6), _
+                                               formatDecimal(drRow(intX).Item("Price"), 4), _
+                                            drRow(intX).Item("ConvFrom") & " : " & formatDecimal(CStr(drRow(intX).Item("RevisedRatioTo")), 6), _
+                                                formatDecimal(drRow(intX).Item("RevisedPrice"), 4), _
+                                                    "", "", "")
+                            Else
                             .AddDtReportRow("", "", "", "", _
                                     formatDate(drRow(intX).Item("ConvStartDate")), _
                                         formatDate(drRow(intX).Item("ConvEndDate")), _
                                         drRow(intX).Item("ConvFrom") & " : " & formatDecimal(CStr(drRow(intX).Item("ConvTo")), 6), _
                                            formatDecimal(drRow(intX).Item("Price"), 4), _
                                             " - ", " - ", "", "", "")
+                            End If
 
                         End If
 
