@@ -62,7 +62,7 @@ Module clsOtherLisRptSetup
         End With
 
         'string to array  for sub two reads down
-        SubCategories = Split(Trim(MainCategories), " ")
+        SubCategories = Trim(MainCategories).Split(New Char() {" "c}, StringSplitOptions.RemoveEmptyEntries)
 
         'here we select sub categories for maincategory, maincategory distinct values saved in an array, outer loop runs through array
         'inner loop runs through the rows for each maincategory in the array
