@@ -217,15 +217,13 @@ Module clsOtherListingRptConversion
         With objDataTable
             If .Rows.Count > 0 Then
                 ' Collects the transaction IDs as a space-separated list in first-seen order,
-                ' merging only adjacent repeats: rows with IDs 4, 4, 7 give "4 7". An ID that
-                ' turns up again after a different ID is appended a second time, and its rows are
-                ' then printed a second time.
+                ' listing each ID once: rows with IDs 4, 7, 4 give "4 7".
                 For i = 0 To .Rows.Count - 1
                     If i = 0 Then
                         objStrID = .Rows(i).Item("ID")
                         objID = .Rows(i).Item("ID")
                     Else
-                        If .Rows(i).Item("ID") <> objID Then
+                        If .Rows(i).Item("ID") <> objID AndAlso InStr(" " & objStrID & " ", " " & .Rows(i).Item("ID") & " ") = 0 Then
                             objStrID = objStrID & " " & .Rows(i).Item("ID")
                             objID = .Rows(i).Item("ID")
                         End If
@@ -310,8 +308,8 @@ Module clsOtherListingRptConversion
                         objStrID = .Rows(i).Item("ID")
                         objID = .Rows(i).Item("ID")
                     Else
-                        ' Only adjacent repeats are merged, so 4, 7, 4 gives "4 7 4".
-                        If .Rows(i).Item("ID") <> objID Then
+                        ' Each ID is listed once, so 4, 7, 4 gives "4 7".
+                        If .Rows(i).Item("ID") <> objID AndAlso InStr(" " & objStrID & " ", " " & .Rows(i).Item("ID") & " ") = 0 Then
                             objStrID = objStrID & " " & .Rows(i).Item("ID")
                             objID = .Rows(i).Item("ID")
                         End If
