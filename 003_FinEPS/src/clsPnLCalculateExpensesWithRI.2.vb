@@ -385,11 +385,10 @@ Partial Public Class clsPnlCalculateExpensesWithRI
                                         lRptPnL.CRNetPnLConBas = lRptPnL.CRNetPnLConBas + PnLDividendAmt
                                         lRptPnL.CRNetPnLConDil = lRptPnL.CRNetPnLConDil + 0
 
-                                        ' This reads the first row of the whole query result, not
-                                        ' the current transaction's row, so every transaction
-                                        ' shares one start date.
-                                        If dtTmpConv.Rows(0).Item("IssueDate") >= CDate(strYearStartDate) Then
-                                            strStartDate = formatDate(dtTmpConv.Rows(0).Item("IssueDate"))
+                                        ' This reads the current transaction's row, so each
+                                        ' transaction takes its own start date.
+                                        If dtTmpConv.Rows(intIndex).Item("IssueDate") >= CDate(strYearStartDate) Then
+                                            strStartDate = formatDate(dtTmpConv.Rows(intIndex).Item("IssueDate"))
                                         Else
                                             strStartDate = formatDate(strYearStartDate)
                                         End If
@@ -761,12 +760,12 @@ Partial Public Class clsPnlCalculateExpensesWithRI
                         .Add("TransType", GetType(String))
                     End With
 
-                    drSelect = dtblConvDividend.Select(strSelect2 & " AND TransDate <= #" & strYearEndDate & "#")
+                    drSelect = dtblConvDividend.Select(strSelect2 & " AND TransDate <= #" & strYearEndDate & "#", "TransId")
 
                     For intIndex = 0 To drSelect.Length - 1
                         ' A new entry starts only when TransId differs from the previous row's.
-                        ' This relies on rows of one transaction being adjacent in the Select
-                        ' result, which has no sort order.
+                        ' The Select result is sorted by TransId, so rows of one transaction
+                        ' are adjacent.
                         If lastConvTransId = 0 Or drSelect(intIndex).Item("TransId") <> lastConvTransId Then
                             lastConvTransId = drSelect(intIndex).Item("TransId")
                             strSelect = strSelect2 & " AND TransDate <= #" & strYearEndDate & "# AND TransId = " & lastConvTransId
