@@ -239,9 +239,9 @@ Partial Public Class clsPnlCalculateExpensesWithRI
                         strMinIssueDate = formatDate(x(i - 1).Item("IssueDate"))
 
                         If DateAdd("d", -1, x(i).Item("IssueDate")) >= CDate(strYearEndDate) Then
-                            strMaxIssueDate = formatDate(DateAdd("d", -1, x(i).Item("IssueDate")))
-                        Else
                             strMaxIssueDate = formatDate(DateAdd("d", 0, x(i).Item("IssueDate")))
+                        Else
+                            strMaxIssueDate = formatDate(DateAdd("d", -1, x(i).Item("IssueDate")))
                         End If
 
                         ' A repeated issue date adds nothing to CRNetPnLConDil; the zero line only
@@ -251,7 +251,7 @@ Partial Public Class clsPnlCalculateExpensesWithRI
                                 objDataTable.AddDtReportRow(dtblMWD.Rows(0).Item("SubCatName") & " loan stock " & "interest (net of tax)", "", clsReportLibrary.formatInteger(0), "", "", _
                                                                                                                 "LS|" & dtblMWD.Rows(0).Item("ShareId") & "|" & dtblMWD.Rows(0).Item("ShareId"), "True", strMinIssueDate, strMaxIssueDate, "", "", "", "")
                             Else
-                                objDataTable.AddDtReportRow(dtblMWD.Rows(0).Item("SubCatName") & " loan stock ", "interest (net of tax)", "", "", clsReportLibrary.formatInteger(0), _
+                                objDataTable.AddDtReportRow(dtblMWD.Rows(0).Item("SubCatName") & " loan stock " & "interest (net of tax)", "", "", "", clsReportLibrary.formatInteger(0), _
                                                                                                                 "LS|" & dtblMWD.Rows(0).Item("ShareId") & "|" & dtblMWD.Rows(0).Item("ShareId"), "True", strMinIssueDate, strMaxIssueDate, "", "", "", "")
                             End If
                         Else
@@ -259,8 +259,8 @@ Partial Public Class clsPnlCalculateExpensesWithRI
                                 objDataTable.AddDtReportRow(dtblMWD.Rows(0).Item("SubCatName") & " amortasation of " & "discount (net of tax)", "", clsReportLibrary.formatInteger(0), "", "", "LS|" & dtblMWD.Rows(0).Item("ShareId") & "|" & dtblMWD.Rows(0).Item("ShareId"), _
                                                             "True", strMinIssueDate, strMaxIssueDate, "", "", "", "")
                             Else
-                                objDataTable.AddDtReportRow(dtblMWD.Rows(0).Item("SubCatName") & "amortasation of discount (net of tax)", "", "", clsReportLibrary.formatInteger(0), "LS|" & dtblMWD.Rows(0).Item("ShareId") & "|" & dtblMWD.Rows(0).Item("ShareId"),
-                                                            "True", strMinIssueDate, strMaxIssueDate, "", "", "", "", "")
+                                objDataTable.AddDtReportRow(dtblMWD.Rows(0).Item("SubCatName") & "amortasation of discount (net of tax)", "", "", "", clsReportLibrary.formatInteger(0), "LS|" & dtblMWD.Rows(0).Item("ShareId") & "|" & dtblMWD.Rows(0).Item("ShareId"),
+                                                            "True", strMinIssueDate, strMaxIssueDate, "", "", "", "")
                             End If
                         End If
                     End If
@@ -425,7 +425,7 @@ Partial Public Class clsPnlCalculateExpensesWithRI
                                                     objDataTable.AddDtReportRow("Interest (net of tax) for conversion of " & dtblDividend.Rows(intRowIndex).Item("SubCatName") & " loan stock that converted on " & formatDate(.Rows(intMWD).Item("TransDate")), "", clsReportLibrary.formatInteger(dclCompInterestExpenses), "", "", _
                                                                                                                                                          "LS|" & dtblDividend.Rows(intRowIndex).Item("ShareId") & "|" & intTransId, "True", strMinIssueDate, strMaxIssueDate, "", "", "", "")
                                                 Else
-                                                    objDataTable.AddDtReportRow("Interests (net of tax) for conversion of " & dtblDividend.Rows(intRowIndex).Item("SubCatName") & " loan stock that converted on " & formatDate(.Rows(0).Item("TransDate")), "", "", "", clsReportLibrary.formatInteger(dclCompInterestExpenses), _
+                                                    objDataTable.AddDtReportRow("Interests (net of tax) for conversion of " & dtblDividend.Rows(intRowIndex).Item("SubCatName") & " loan stock that converted on " & formatDate(.Rows(intMWD).Item("TransDate")), "", "", "", clsReportLibrary.formatInteger(dclCompInterestExpenses), _
                                                                                                                                                          "LS|" & dtblDividend.Rows(intRowIndex).Item("ShareId") & "|" & intTransId, "True", strMinIssueDate, strMaxIssueDate, "", "", "", "")
                                                 End If
 
