@@ -606,7 +606,7 @@ Partial Public Class clsPnlCalculateExpensesWithRI
                                           "GROUP BY LSId, Name, SubCategoryID, IssueDate, ExpiryDate, " & _
                                           "DivPaymentLSMonthly.YearId, DivPaymentLSMonthly.QuarterId, MonthId, DividentAmt, StartDate, " & _
                                           "EndDate HAVING DividentAmt > 0 AND MonthId BETWEEN " & intCoStart & " AND " & intCoEnd & _
-                                          " ORDER BY SubCategoryID, DivPaymentLSMonthly.YearId DESC , StartDate"
+                                          " ORDER BY SubCatId, DivPaymentLSMonthly.YearId DESC , StartDate"
                             Else
                                 ' A one-year report needs only the current quarter's bounds.
                                 Dim intCurStart As Integer = SelectInt32FromDB("SELECT Min(Id) FROM PeriodMonth WHERE QuarterId = " & lRptParam.CurrentYearId)
