@@ -59,7 +59,7 @@ Partial Public Class clsPnlCalculateExpensesWithRI
                         MaxMonthIdOf1stYr = clsLibrary.SelectInt32FromDB("SELECT MAX(Id) FROM PeriodMonth WHERE QuarterId = " & lRptParam.CorrespondYearId)
                         ' Both quarters' month ranges are kept, the current one and the
                         ' corresponding one, joined by OR.
-                        lStmt04 = "(MonthId BETWEEN " & MinMonthId & " AND " & MaxMonthId & ") OR (MonthId BETWEEN " & MinMonthIdOf1stYr & " AND " & MaxMonthIdOf1stYr & ")"
+                        lStmt04 = "((MonthId BETWEEN " & MinMonthId & " AND " & MaxMonthId & ") OR (MonthId BETWEEN " & MinMonthIdOf1stYr & " AND " & MaxMonthIdOf1stYr & "))"
                     Else
                         Dim MinMonthId, MaxMonthId As Integer
                         MinMonthId = clsLibrary.SelectInt32FromDB("SELECT Min(Id) FROM PeriodMonth WHERE QuarterId = " & lRptParam.CurrentYearId)
