@@ -1568,14 +1568,15 @@ Public Class clsPrepareReport
         ' period and every "> 1" branch below is skipped.
         If PRYearId = 0 Then
             YrInRpt = 1
-            ' In the single-period case a failure to load the period days is dropped without a
-            ' message, and the report steps below still run.
+            ' In the single-period case a failure to load the period days shows its message, and
+            ' the report steps below still run.
             Try
                 ObjDaysCRY = New Days()
                 ObjDaysCRY.ReportStartDate = CRStartDate
                 ObjDaysCRY.ReportEndDate = CREndDate
                 ObjDaysCRY.LoadPeriodData()
             Catch ex As Exception
+                MsgBox(ex.Message)
             End Try
         Else
             YrInRpt = 2
