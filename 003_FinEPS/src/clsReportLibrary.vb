@@ -290,13 +290,14 @@ Module clsReportLibrary
                                   ByVal objCboQuarter As TSi_ComboBox, ByVal objRbtnYearToDate As TSi_RadioButton, ByVal objRbtnYear As TSi_RadioButton, _
                                   ByVal objRbtnQuarter As TSi_RadioButton, ByVal objRbtnMonth As TSi_RadioButton, ByVal objBtnDisplay As TSi_Button, _
                                   ByVal objLblQuarter As Label, ByVal objLblMonth As Label, ByVal objArray As ArrayList, ByVal strReportType As String)
-        ' The current report box is not cleared here. The month routine overwrites it only when
+        ' All six boxes are cleared here. The month routine overwrites the report boxes only when
         ' the selected month's quarter is found.
         objTxtCoStart.Text = ""
         objTxtCoEnd.Text = ""
         objTxtCoReport.Text = ""
         objTxtCuStart.Text = ""
         objTxtCuEnd.Text = ""
+        objTxtCuReport.Text = ""
 
         With objCboYear
             .DataSource = objDtblYear
