@@ -1368,10 +1368,10 @@ Module clsRevise
             If blnTakeOutID = False Then
 
                 'if not dc then take out from which select
-                strSQL = "SELECT ID, 'Bonus Issue' AS Type, TypeOfShareID, IssueDate FROM OrdShare WHERE TypeOfShareID = 2 AND IssueDate >= #" & strDate & "# ORDER BY IssueDate DESC, ID DESC " & _
-                "UNION ALL SELECT ID, 'Share Split' AS Type, TypeOfShareID, IssueDate FROM OrdShare WHERE TypeOfShareID = 4 AND IssueDate >= #" & strDate & "# ORDER BY IssueDate DESC, ID DESC " & _
-                "UNION ALL SELECT ID, 'Reverse Share Split' AS Type, TypeOfShareID, IssueDate FROM OrdShare WHERE TypeOfShareID = 5 AND IssueDate >= #" & strDate & "# ORDER BY IssueDate DESC, ID DESC " & _
-                "UNION ALL SELECT ID, 'Right Issue' AS Type, TypeOfShareID, IssueDate FROM OrdShare WHERE TypeOfShareID = 8 AND IssueDate >= #" & strDate & "# ORDER BY IssueDate DESC, ID DESC"
+                strSQL = "SELECT ID, 'Bonus Issue' AS Type, TypeOfShareID, IssueDate FROM OrdShare WHERE TypeOfShareID = 2 AND IssueDate >= #" & strDate & "# " & _
+                "UNION ALL SELECT ID, 'Share Split' AS Type, TypeOfShareID, IssueDate FROM OrdShare WHERE TypeOfShareID = 4 AND IssueDate >= #" & strDate & "# " & _
+                "UNION ALL SELECT ID, 'Reverse Share Split' AS Type, TypeOfShareID, IssueDate FROM OrdShare WHERE TypeOfShareID = 5 AND IssueDate >= #" & strDate & "# " & _
+                "UNION ALL SELECT ID, 'Right Issue' AS Type, TypeOfShareID, IssueDate FROM OrdShare WHERE TypeOfShareID = 8 AND IssueDate >= #" & strDate & "#"
                 If blnSelectConversion = True Then
                     ' Option conversions of types 13 and 14 are listed as two selects under the
                     ' same label, so both kinds show as 'Conversion of Option'.
@@ -1403,6 +1403,7 @@ Module clsRevise
                     "UNION ALL SELECT ID, 'Conversion of Option' AS Type, TypeOfShareID, TransDate AS IssueDate FROM OptionTrans WHERE TransDate >= #" & strDate & "# AND TypeOfShareID = 14"
                 End If
             End If
+            strSQL = strSQL & " ORDER BY IssueDate DESC, ID DESC"
         End If
         Return dtblMain(strSQL)
     End Function
@@ -1419,25 +1420,25 @@ Module clsRevise
         If bln = False Then
             Select Case intType
                 Case Is = 2
-                    strSQL = "SELECT ID, 'Bonus Issue' AS Type, TypeOfShareID, IssueDate FROM OrdShare WHERE TypeOfShareID = 2 AND IssueDate >= #" & strDate & "# ORDER BY IssueDate DESC, ID DESC"
+                    strSQL = "SELECT ID, 'Bonus Issue' AS Type, TypeOfShareID, IssueDate FROM OrdShare WHERE TypeOfShareID = 2 AND IssueDate >= #" & strDate & "#"
                 Case Is = 4
-                    strSQL = "SELECT ID, 'Share Split' AS Type, TypeOfShareID, IssueDate FROM OrdShare WHERE TypeOfShareID = 4 AND IssueDate >= #" & strDate & "# ORDER BY IssueDate DESC, ID DESC"
+                    strSQL = "SELECT ID, 'Share Split' AS Type, TypeOfShareID, IssueDate FROM OrdShare WHERE TypeOfShareID = 4 AND IssueDate >= #" & strDate & "#"
                 Case Is = 5
-                    strSQL = "SELECT ID, 'Reverse Share Split' AS Type, TypeOfShareID, IssueDate FROM OrdShare WHERE TypeOfShareID = 5 AND IssueDate >= #" & strDate & "# ORDER BY IssueDate DESC, ID DESC"
+                    strSQL = "SELECT ID, 'Reverse Share Split' AS Type, TypeOfShareID, IssueDate FROM OrdShare WHERE TypeOfShareID = 5 AND IssueDate >= #" & strDate & "#"
                 Case Is = 8
-                    strSQL = "SELECT ID, 'Right Issue' AS Type, TypeOfShareID, IssueDate FROM OrdShare WHERE TypeOfShareID = 8 AND IssueDate >= #" & strDate & "# ORDER BY IssueDate DESC, ID DESC"
+                    strSQL = "SELECT ID, 'Right Issue' AS Type, TypeOfShareID, IssueDate FROM OrdShare WHERE TypeOfShareID = 8 AND IssueDate >= #" & strDate & "#"
             End Select
         Else
 
             Select Case intType
                 Case Is = 2
-                    strSQL = "SELECT ID, 'Bonus Issue' AS Type, TypeOfShareID, IssueDate FROM OrdShare WHERE TypeOfShareID = 2 AND IssueDate >= #" & strDate & "# AND ID <> " & intID & " ORDER BY IssueDate DESC, ID DESC"
+                    strSQL = "SELECT ID, 'Bonus Issue' AS Type, TypeOfShareID, IssueDate FROM OrdShare WHERE TypeOfShareID = 2 AND IssueDate >= #" & strDate & "# AND ID <> " & intID
                 Case Is = 4
-                    strSQL = "SELECT ID, 'Share Split' AS Type, TypeOfShareID, IssueDate FROM OrdShare WHERE TypeOfShareID = 4 AND IssueDate >= #" & strDate & "# AND ID <> " & intID & " ORDER BY IssueDate DESC, ID DESC"
+                    strSQL = "SELECT ID, 'Share Split' AS Type, TypeOfShareID, IssueDate FROM OrdShare WHERE TypeOfShareID = 4 AND IssueDate >= #" & strDate & "# AND ID <> " & intID
                 Case Is = 5
-                    strSQL = "SELECT ID, 'Reverse Share Split' AS Type, TypeOfShareID, IssueDate FROM OrdShare WHERE TypeOfShareID = 5 AND IssueDate >= #" & strDate & "# AND ID <> " & intID & " ORDER BY IssueDate DESC, ID DESC"
+                    strSQL = "SELECT ID, 'Reverse Share Split' AS Type, TypeOfShareID, IssueDate FROM OrdShare WHERE TypeOfShareID = 5 AND IssueDate >= #" & strDate & "# AND ID <> " & intID
                 Case Is = 8
-                    strSQL = "SELECT ID, 'Right Issue' AS Type, TypeOfShareID, IssueDate FROM OrdShare WHERE TypeOfShareID = 8 AND IssueDate >= #" & strDate & "# AND ID <> " & intID & " ORDER BY IssueDate DESC, ID DESC"
+                    strSQL = "SELECT ID, 'Right Issue' AS Type, TypeOfShareID, IssueDate FROM OrdShare WHERE TypeOfShareID = 8 AND IssueDate >= #" & strDate & "# AND ID <> " & intID
             End Select
 
         End If
