@@ -57,6 +57,22 @@ Module clsReviseBtnFunction
     End Sub
 
     ''' <summary>
+    ''' Returns "1" for a blank or null ratio side, as saveRecord stores it.
+    ''' </summary>
+    Private Function RatioOrOne(ByVal value As Object) As Object
+        If IsDBNull(value) OrElse CStr(value) = "" Then Return "1"
+        Return value
+    End Function
+
+    ''' <summary>
+    ''' Returns the fallback when the value is null.
+    ''' </summary>
+    Private Function ValueOrFallback(ByVal value As Object, ByVal fallback As Object) As Object
+        If IsDBNull(value) Then Return fallback
+        Return value
+    End Function
+
+    ''' <summary>
     ''' Deletes the share change in the current grid row: every revision row keyed to its
     ''' OrdShare ID, then the OrdShare row, then resets the cut-off date to the latest change
     ''' left. All of it runs in one transaction. Cell 0 of the row must hold the OrdShare ID.
@@ -946,7 +962,7 @@ Module clsReviseBtnFunction
                             strMaxSQL = "INSERT INTO ShareRevisionPref(OrdShareID, PrefSubCatID, PrefShareFrom, PrefShareTo, RevisionType)" & _
                                         "Values(?, ?, ?, ?, ?)"
 
-                            ExecuteParameterized(cmdUpdateCommand, strMaxSQL, intID, .Rows(i)("SubID"), CInt(.Rows(i)("Rfrom")), CInt(.Rows(i)("Rto")), intType)
+                            ExecuteParameterized(cmdUpdateCommand, strMaxSQL, intID, .Rows(i)("SubID"), CInt(RatioOrOne(.Rows(i)("Rfrom"))), CInt(RatioOrOne(.Rows(i)("Rto"))), intType)
                         Next
                     End If
                 End With
@@ -965,7 +981,7 @@ Module clsReviseBtnFunction
                         strMaxSQL = "INSERT INTO PrefRevisedRatio(PrefShareID, PrefShareratioID, OrdinaryShareID, RevisedFrom, RevisedTo, RevisionType, PreviousConvTo)" & _
                                    "Values(?, ?, ?, ?, ?, ?, ?)"
 
-                        ExecuteParameterized(cmdUpdateCommand, strMaxSQL, .Rows(i)("PrefShareID"), .Rows(i)("ID"), intID, CInt(.Rows(i)("ReviseFrom")), CDec(.Rows(i)("ReviseTo")), intType, CDec(.Rows(i)("ConvertTo")))
+                        ExecuteParameterized(cmdUpdateCommand, strMaxSQL, .Rows(i)("PrefShareID"), .Rows(i)("ID"), intID, CInt(ValueOrFallback(.Rows(i)("ReviseFrom"), .Rows(i)("ConvertFrom"))), CDec(ValueOrFallback(.Rows(i)("ReviseTo"), .Rows(i)("ConvertTo"))), intType, CDec(.Rows(i)("ConvertTo")))
                     Next
                 End If
             End With
@@ -984,7 +1000,7 @@ Module clsReviseBtnFunction
                         strMaxSQL = "INSERT INTO ShareRevisonLS(OrdShareID, LSSubCatID, LSFrom, LSTo, RevisionType)" & _
                                     "Values(?, ?, ?, ?, ?)"
 
-                        ExecuteParameterized(cmdUpdateCommand, strMaxSQL, intID, .Rows(i)("SubID"), CInt(.Rows(i)("Rfrom")), CInt(.Rows(i)("Rto")), intType)
+                        ExecuteParameterized(cmdUpdateCommand, strMaxSQL, intID, .Rows(i)("SubID"), CInt(RatioOrOne(.Rows(i)("Rfrom"))), CInt(RatioOrOne(.Rows(i)("Rto"))), intType)
                     Next
 
                 End With
@@ -1005,7 +1021,7 @@ Module clsReviseBtnFunction
                                     "Values(?, ?, ?, ?, ?, ?, ?)"
 
 
-                        ExecuteParameterized(cmdUpdateCommand, strMaxSQL, .Rows(i)("LoanStockID"), .Rows(i)("ID"), intID, CDec(.Rows(i)("ConvertTo")), CDec(.Rows(i)("ReviseFrom")), CDec(.Rows(i)("ReviseTo")), intType)
+                        ExecuteParameterized(cmdUpdateCommand, strMaxSQL, .Rows(i)("LoanStockID"), .Rows(i)("ID"), intID, CDec(.Rows(i)("ConvertTo")), CDec(ValueOrFallback(.Rows(i)("ReviseFrom"), .Rows(i)("ConvertFrom"))), CDec(ValueOrFallback(.Rows(i)("ReviseTo"), .Rows(i)("ConvertTo"))), intType)
                     Next
                 End If
             End With
@@ -1040,7 +1056,7 @@ Module clsReviseBtnFunction
                             strMaxSQL = "INSERT INTO ShareRevisionOption(OrdShareID, OptionID, OptionsSubCatID, OptionsIssueDate, OptionsFrom, OptionsTo, OptionsMktPrice, OptionsExecPrice, RevisionType)" & _
                             "Values(?, ?, ?, ?, ?, ?, ?, ?, ?)"
 
-                            ExecuteParameterized(cmdUpdateCommand, strMaxSQL, intID, .Rows(i)("OptionID"), .Rows(i)("SubID"), CDate(formatDate(.Rows(i)("IssueDate"))), CInt(.Rows(i)("Rfrom")), CInt(.Rows(i)("Rto")), CDec(.Rows(i)("RatioMP")), CDec(.Rows(i)("RatioExcercise")), intType)
+                            ExecuteParameterized(cmdUpdateCommand, strMaxSQL, intID, .Rows(i)("OptionID"), .Rows(i)("SubID"), CDate(formatDate(.Rows(i)("IssueDate"))), CInt(RatioOrOne(.Rows(i)("Rfrom"))), CInt(RatioOrOne(.Rows(i)("Rto"))), CDec(.Rows(i)("RatioMP")), CDec(.Rows(i)("RatioExcercise")), intType)
                         Next
 
                     End If
@@ -1055,7 +1071,7 @@ Module clsReviseBtnFunction
                         strMaxSQL = "INSERT INTO OptionRatioRevised(OptionID, OptionRatioID, OrdinaryShareID, PreviousConvTo, RevisedFrom, RevisedTo, RevisionType)" & _
                                     "Values(?, ?, ?, ?, ?, ?, ?)"
 
-                        ExecuteParameterized(cmdUpdateCommand, strMaxSQL, .Rows(i)("OptionID"), .Rows(i)("ID"), intID, CDec(.Rows(i)("ConvertTo")), CInt(.Rows(i)("ReviseFrom")), CDec(.Rows(i)("ReviseTo")), intType)
+                        ExecuteParameterized(cmdUpdateCommand, strMaxSQL, .Rows(i)("OptionID"), .Rows(i)("ID"), intID, CDec(.Rows(i)("ConvertTo")), CInt(ValueOrFallback(.Rows(i)("ReviseFrom"), .Rows(i)("ConvertFrom"))), CDec(ValueOrFallback(.Rows(i)("ReviseTo"), .Rows(i)("ConvertTo"))), intType)
                     Next
                 End If
             End With
@@ -1086,7 +1102,7 @@ Module clsReviseBtnFunction
                             strMaxSQL = "INSERT INTO ShareRevisionWarrant(OrdShareID, WarrantSubCatID, WarrantFrom, WarrantTo, WarrantMktPrice, WarrantExecPrice, RevisionType)" & _
                                        "Values(?, ?, ?, ?, ?, ?, ?)"
 
-                            ExecuteParameterized(cmdUpdateCommand, strMaxSQL, intID, .Rows(i)("SubID"), CInt(.Rows(i)("Rfrom")), CInt(.Rows(i)("Rto")), CDec(.Rows(i)("RatioMP")), CDec(.Rows(i)("RatioExcercise")), intType)
+                            ExecuteParameterized(cmdUpdateCommand, strMaxSQL, intID, .Rows(i)("SubID"), CInt(RatioOrOne(.Rows(i)("Rfrom"))), CInt(RatioOrOne(.Rows(i)("Rto"))), CDec(.Rows(i)("RatioMP")), CDec(.Rows(i)("RatioExcercise")), intType)
                         Next
                     End If
                 End With
@@ -1100,7 +1116,7 @@ Module clsReviseBtnFunction
                         strMaxSQL = "INSERT INTO OptionRatioRevised(OptionID, OptionRatioID, OrdinaryShareID, PreviousConvTo, RevisedFrom, RevisedTo, RevisionType)" & _
                                     "Values(?, ?, ?, ?, ?, ?, ?)"
 
-                        ExecuteParameterized(cmdUpdateCommand, strMaxSQL, .Rows(i)("OptionID"), .Rows(i)("ID"), intID, CDec(.Rows(i)("ConvertTo")), CInt(.Rows(i)("ReviseFrom")), CDec(.Rows(i)("ReviseTo")), intType)
+                        ExecuteParameterized(cmdUpdateCommand, strMaxSQL, .Rows(i)("OptionID"), .Rows(i)("ID"), intID, CDec(.Rows(i)("ConvertTo")), CInt(ValueOrFallback(.Rows(i)("ReviseFrom"), .Rows(i)("ConvertFrom"))), CDec(ValueOrFallback(.Rows(i)("ReviseTo"), .Rows(i)("ConvertTo"))), intType)
                     Next
                 End If
             End With
