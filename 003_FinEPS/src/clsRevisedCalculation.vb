@@ -42,6 +42,11 @@ Public Class clsRevisedCalculation
             MsgBox(clsErrorMsg.strClsErrorMsgOrdAdMrkPrice, MsgBoxStyle.Exclamation, EPSLibrary.strErrorMsgTitle)
             Return False
 
+        ElseIf CInt(If(intType <> 5, strFrom, strTo)) = 0 Then
+
+            MsgBox(clsErrorMsg.strClsErrorMsgOrdCurrentEntitlement, MsgBoxStyle.Exclamation, EPSLibrary.strErrorMsgTitle)
+            Return False
+
         ElseIf CInt(strFrom) > CInt(strTo) Then
             If intType <> 5 Then
                 MsgBox(clsErrorMsg.strClsErrorMsgOrdRevMoreThanCurrent, MsgBoxStyle.Exclamation, EPSLibrary.strErrorMsgTitle)
