@@ -89,6 +89,7 @@ Module clsRevisedDataGridView
                     End If
                 Catch ex As Exception
                     MsgBox(ex.ToString, MsgBoxStyle.Critical, EPSLibrary.strErrorMsgTitle)
+                    e.Cancel = True
                 End Try
             End If
         End If
@@ -137,6 +138,7 @@ Module clsRevisedDataGridView
                     End If
                 Catch ex As Exception
                     MsgBox(ex.ToString, MsgBoxStyle.Critical, EPSLibrary.strErrorMsgTitle)
+                    e.Cancel = True
                 End Try
             End If
         End If
@@ -186,6 +188,7 @@ Module clsRevisedDataGridView
                     End If
                 Catch ex As Exception
                     MsgBox(ex.ToString, MsgBoxStyle.Critical, EPSLibrary.strErrorMsgTitle)
+                    e.Cancel = True
                 End Try
             End If
         End If
