@@ -38,9 +38,9 @@ Public Class frmBackUp
         If Not File.Exists(strCopyFrom) Then
             Exit Sub
         End If
-        ' The date is yyyyMMdd, but hour and minute are not zero-padded, so 09:05 gives "95".
+        ' The date is yyyyMMdd and the time is HHmm, so 09:05 gives "0905".
         ' Backups made within the same minute share one name.
-        Dim strCopyTo As String = txtCopyTo.Text & "\" & strDBName & "_" & Format(Now.Date, "yyyyMMdd") & "_" & Now.Hour & Now.Minute & ".bak"
+        Dim strCopyTo As String = txtCopyTo.Text & "\" & strDBName & "_" & Format(Now.Date, "yyyyMMdd") & "_" & Format(Now, "HHmm") & ".bak"
 
         ' An existing backup is overwritten only after the user answers Yes.
         If File.Exists(strCopyTo) Then
