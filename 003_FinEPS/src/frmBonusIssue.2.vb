@@ -157,9 +157,9 @@ Partial Public Class frmBonusIssue
                 blnPrefRatioFrom = False
                 Me.txtPrefFrom.Text = ""
                 blnPrefRatioFrom = True
-                blnPrefRatioFrom = False
+                blnPrefRatioTo = False
                 Me.txtPrefTo.Text = ""
-                blnPrefRatioFrom = True
+                blnPrefRatioTo = True
                 Me.txtPrefFrom.Enabled = False
                 Me.txtPrefTo.Enabled = False
                 Me.btnConv.Enabled = False
