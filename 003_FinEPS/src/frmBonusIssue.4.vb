@@ -112,7 +112,7 @@ Partial Public Class frmBonusIssue
     ''' before anything is changed.
     ''' </summary>
     Private Sub PrefReCalculate(ByVal strFrom As String, ByVal strTo As String, ByVal strSub As String, ByVal blnClearDGV As Boolean)
-        If strFrom = "" Then
+        If strFrom = "" OrElse (IsNumeric(strFrom) AndAlso CInt(strFrom) = 0) Then
             MsgBox(clsErrorMsg.strClsErrorMsgOrdCurrentEntitlement, MsgBoxStyle.Exclamation, strErrorMsgTitle)
             Exit Sub
         End If
@@ -337,6 +337,10 @@ Partial Public Class frmBonusIssue
     ''' as done.
     ''' </summary>
     Private Sub SelectLSBonus()
+        If IsNumeric(txtLSFrom.Text) AndAlso CInt(txtLSFrom.Text) = 0 Then
+            MsgBox(clsErrorMsg.strClsErrorMsgOrdCurrentEntitlement, MsgBoxStyle.Exclamation, strErrorMsgTitle)
+            Exit Sub
+        End If
         Dim intRowCount As Short
         Dim intRowPosition As Short
         With LoanStockTempDataTable
