@@ -55,15 +55,21 @@ Public Class frmEPSRestore
             strChieldPath = strOrg
             System.IO.Directory.CreateDirectory(strOrg)
             strOrg = strOrg + "\" + strCutFile + ".mdb"
-            System.IO.File.Copy(strBranches, strOrg, True)
-            ' The path points at the temporary copy from here on; btnOK_Click sets it again to the
-            ' final location.
-            EPSLibrary.strApplicationPath = strOrg
-            strChecking = checkEPSRestore()
-            ' The copy must be deleted first, because Directory.Delete without recursion fails on
-            ' a folder that is not empty.
-            System.IO.File.Delete(strOrg)
-            System.IO.Directory.Delete(strChieldPath)
+            Try
+                System.IO.File.Copy(strBranches, strOrg, True)
+                ' The path points at the temporary copy from here on; btnOK_Click sets it again to
+                ' the final location.
+                EPSLibrary.strApplicationPath = strOrg
+                strChecking = checkEPSRestore()
+            Catch ex As Exception
+                MsgBox(clsErrorMsg.strClsErrorMsgInvalid, MsgBoxStyle.Exclamation, EPSLibrary.strErrorMsgTitle)
+                Exit Sub
+            Finally
+                ' The copy must be deleted first, because Directory.Delete without recursion fails on
+                ' a folder that is not empty.
+                System.IO.File.Delete(strOrg)
+                System.IO.Directory.Delete(strChieldPath)
+            End Try
             ' checkEPSRestore returns two empty strings when the Systems table has no rows, so an
             ' empty backup is also rejected here.
             If strChecking(0) <> "EPS" Then
@@ -110,7 +116,11 @@ Public Class frmEPSRestore
                         System.IO.File.Copy(strBranchPath, TargetPath + "\" + strCutFile + ".mdb", True)
                         EPSLibrary.strApplicationPath = TargetPath + "\" + strCutFile + ".mdb"
 
-                        InsertToEpsSys(strChecking(1), strCutFile, TargetPath + "\" + strCutFile + ".mdb")
+                        Try
+                            InsertToEpsSys(strChecking(1), strCutFile, TargetPath + "\" + strCutFile + ".mdb")
+                        Catch ex As OleDbException
+                            Exit Sub
+                        End Try
                         ' Set before restarting so FormClosing does not show the main form again.
                         blnCont = True
                         Application.Restart()
@@ -121,7 +131,11 @@ Public Class frmEPSRestore
                     ' No overwrite flag here, since the target was just found not to exist.
                     System.IO.File.Copy(strBranchPath, TargetPath + "\" + strCutFile + ".mdb")
                     EPSLibrary.strApplicationPath = TargetPath + "\" + strCutFile + ".mdb"
-                    InsertToEpsSys(strChecking(1), strCutFile, TargetPath + "\" + strCutFile + ".mdb")
+                    Try
+                        InsertToEpsSys(strChecking(1), strCutFile, TargetPath + "\" + strCutFile + ".mdb")
+                    Catch ex As OleDbException
+                        Exit Sub
+                    End Try
                     blnCont = True
                     Application.Restart()
                 End If
