@@ -24,6 +24,16 @@ Public Class frmExerciseLoading
     Private txtCoReport As TextBox
     Private arList As ArrayList
     Private intPnL As Int16
+    Private blnYearToDate As Boolean
+    Private blnYearly As Boolean
+    Private blnQuarter As Boolean
+    Private blnMonth As Boolean
+    Private blnOption As Boolean
+    Private blnWarrant As Boolean
+    Private strCuStart As String
+    Private strCuEnd As String
+    Private strCoStart As String
+    Private strCoEnd As String
 #Region "Variable declaration for Threading"
     ''' <summary>
     ''' A thread can be started only once, so each instance of this form runs one report.
@@ -65,6 +75,16 @@ Public Class frmExerciseLoading
     End Sub
 
     Private Sub Main()
+        blnYearToDate = rdbYearToDate.Checked
+        blnYearly = rdbYearly.Checked
+        blnQuarter = rdbQuarter.Checked
+        blnMonth = rdbMonth.Checked
+        blnOption = rdbOption.Checked
+        blnWarrant = rdbWarrant.Checked
+        strCuStart = txtCuStart.Text
+        strCuEnd = txtCuEnd.Text
+        strCoStart = txtCoStart.Text
+        strCoEnd = txtCoEnd.Text
         thread.Start()
 
     End Sub
@@ -72,21 +92,22 @@ Public Class frmExerciseLoading
 #Region "Main Function"
     Private Sub justDo()
 
+        Try
         With clsPreReport
             ' If no period button is checked, ReportMode keeps whatever value it already had.
-            If rdbYearToDate.Checked = True Then
+            If blnYearToDate = True Then
                 .ReportMode = "YearToDate"
-            ElseIf rdbYearly.Checked = True Then
+            ElseIf blnYearly = True Then
                 .ReportMode = "Yearly"
-            ElseIf rdbQuarter.Checked = True Then
+            ElseIf blnQuarter = True Then
                 .ReportMode = "Quarterly"
-            ElseIf rdbMonth.Checked = True Then
+            ElseIf blnMonth = True Then
                 .ReportMode = "Monthly"
             End If
 
-            .CurrentYearStartDate = txtCuStart.Text
-            .CurrentYearEndDate = txtCuEnd.Text
-            If rdbYearToDate.Checked = True Then
+            .CurrentYearStartDate = strCuStart
+            .CurrentYearEndDate = strCuEnd
+            If blnYearToDate = True Then
                 .CurrentYearId = arList(0)
                 .CurrentYearDesc = arList(1)
                 .CurrentYearToDateID = arList(2)
@@ -98,10 +119,10 @@ Public Class frmExerciseLoading
 
             ' The corresponding year is set only when its start date differs from the current
             ' year's.
-            If CDate(txtCuStart.Text) <> CDate(txtCoStart.Text) Then
-                .CorrespondYearStartDate = txtCoStart.Text
-                .CorrespondYearEndDate = txtCoEnd.Text
-                If rdbYearToDate.Checked = True Then
+            If CDate(strCuStart) <> CDate(strCoStart) Then
+                .CorrespondYearStartDate = strCoStart
+                .CorrespondYearEndDate = strCoEnd
+                If blnYearToDate = True Then
                     ' Corresponding-year entries follow the current year's: index 3 with
                     ' year-to-date (three entries per year), index 2 otherwise.
                     .CorrespondYearId = arList(3)
@@ -114,14 +135,14 @@ Public Class frmExerciseLoading
             End If
 
            
-            If rdbOption.Checked = True Then
+            If blnOption = True Then
                 .reportType = FinancialYearVariance.ReporType.OptionType
-            ElseIf rdbWarrant.Checked = True Then
+            ElseIf blnWarrant = True Then
                 .reportType = FinancialYearVariance.ReporType.WarrantType
             End If
             ' Compares text rather than dates, so it agrees with the check above only while both
             ' fields use the same format.
-            If txtCuStart.Text <> txtCoStart.Text Then
+            If strCuStart <> strCoStart Then
 
                 .YearsInReport = 2
             Else
@@ -129,8 +150,12 @@ Public Class frmExerciseLoading
             End If
             .main()
         End With
-        ' Reached only after .main() returns; the next timer tick then closes the form.
-        lblLabel.Text = "End"
+        Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.ApplicationModal + MsgBoxStyle.Critical, strErrorMsgTitle)
+        Finally
+            ' Reached once .main() returns or fails; the next timer tick then closes the form.
+            lblLabel.Text = "End"
+        End Try
     End Sub
 #End Region
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
