@@ -174,7 +174,7 @@ Partial Public Class frmFiscalYear
                 drFiscalQua("QDesc") = dtblTempQuarter.Rows(k)("Description")
                 drFiscalQua("QYID") = dtblTempQuarter.Rows(k)("YearID")
                 drFiscalQua("QStartDate") = Format(CDate(dtblTempQuarter.Rows(k)("StartDate")), "dd MMM yyyy")
-                drFiscalQua("QEndDate") = Format(CDate(dtblTempQuarter.Rows(k)("EndDate")), "dd, MMM yyyy")
+                drFiscalQua("QEndDate") = Format(CDate(dtblTempQuarter.Rows(k)("EndDate")), "dd MMM yyyy")
                 drFiscalQua("QDays") = dtblTempQuarter.Rows(k)("NoOfDays")
                 drFiscalQua("QReportDate") = Format(CDate(dtblTempQuarter.Rows(k)("ReportDate")), "dd MMM yyyy")
                 dtFiscalQuater.Rows.Add(drFiscalQua)
