@@ -226,6 +226,7 @@ Partial Public Class frmFiscalYear
             ' Tag goes back to its starting mark before the dialog is closed.
             .Tag = 1
             .Close()
+            .Dispose()
 
         End With
     End Sub
