@@ -79,8 +79,8 @@ Partial Public Class frmFiscalYear
             MsgBox(clsErrorMsg.strClsErrorMsgSFEDGreaterFSD, MsgBoxStyle.Exclamation, EPSLibrary.strErrorMsgTitle)
             ' Resets the end date to one day before the start plus twelve months. Example: start 1
             ' Jul 2024 gives 30 Jun 2025.
-            dtTmpDate = DateAdd("d", -1, cboStartDate.Text)
-            cboEndDate.Text = DateAdd("m", 12, dtTmpDate)
+            dtTmpDate = DateAdd("m", 12, CDate(cboStartDate.Text))
+            cboEndDate.Text = DateAdd("d", -1, dtTmpDate)
             Return False
         ElseIf CDate(cboReportDate.Text) <= CDate(cboEndDate.Text) Then
             MsgBox(clsErrorMsg.strClsErrorMsgSRDAfterED, MsgBoxStyle.Exclamation, EPSLibrary.strErrorMsgTitle)
