@@ -21,6 +21,16 @@ Public Class frmLoading
     Private intMrkPriceCal As Int16
     Private intRIConvSecurities As Int16
     Private intSplitPeriod As Int16
+    Private blnYearToDate As Boolean
+    Private blnYearly As Boolean
+    Private blnQuarter As Boolean
+    Private blnMonth As Boolean
+    Private strCuStart As String
+    Private strCuEnd As String
+    Private strCuReport As String
+    Private strCoStart As String
+    Private strCoEnd As String
+    Private strCoReport As String
 
     ''' <summary>
     ''' The thread is created with the form, so this form instance can run the report only once. A
@@ -76,6 +86,16 @@ Public Class frmLoading
     End Sub
 
     Private Sub Main()
+        blnYearToDate = rdbYearToDate.Checked
+        blnYearly = rdbYearly.Checked
+        blnQuarter = rdbQuarter.Checked
+        blnMonth = rdbMonth.Checked
+        strCuStart = txtCuStart.Text
+        strCuEnd = txtCuEnd.Text
+        strCuReport = txtCuReport.Text
+        strCoStart = txtCoStart.Text
+        strCoEnd = txtCoEnd.Text
+        strCoReport = txtCoReport.Text
         thread.Start()
 
     End Sub
@@ -89,26 +109,26 @@ Public Class frmLoading
 
         With clsPreReport
             Try
-                If rdbYearToDate.Checked = True Then
+                If blnYearToDate = True Then
                     .ReportMode = "YearToDate"
-                ElseIf rdbYearly.Checked = True Then
+                ElseIf blnYearly = True Then
                     .ReportMode = "Yearly"
-                ElseIf rdbQuarter.Checked = True Then
+                ElseIf blnQuarter = True Then
                     .ReportMode = "Quarterly"
-                ElseIf rdbMonth.Checked = True Then
+                ElseIf blnMonth = True Then
                     .ReportMode = "Monthly"
                 End If
 
                 ' CDate parses the text in the current culture, and the result is rewritten in
                 ' strDateFormat. Text that does not parse throws and ends the run.
-                .CurrentYearStartDate = Format$(CDate(txtCuStart.Text), strDateFormat)
-                .CurrentYearEndDate = Format$(CDate(txtCuEnd.Text), strDateFormat)
-                .CurrentYearReportDate = Format$(CDate(txtCuReport.Text), strDateFormat)
+                .CurrentYearStartDate = Format$(CDate(strCuStart), strDateFormat)
+                .CurrentYearEndDate = Format$(CDate(strCuEnd), strDateFormat)
+                .CurrentYearReportDate = Format$(CDate(strCuReport), strDateFormat)
 
                 ' arList order depends on mode. In year-to-date mode, items 0-2 are current id,
                 ' description and year-to-date id, and items 3-5 are the same for the
                 ' corresponding year. Otherwise items 0-1 are current and 2-3 are corresponding.
-                If rdbYearToDate.Checked = True Then
+                If blnYearToDate = True Then
                     .CurrentYearId = arList.Item(0)
                     .CurrentYearDesc = arList.Item(1)
                     .CurrentYearToDateID = arList.Item(2)
@@ -132,13 +152,13 @@ Public Class frmLoading
 
                 ' When both start dates format the same, only the corresponding dates are set.
                 ' Year ids, descriptions and tax rate are taken from the current year.
-                If Format$(CDate(txtCuStart.Text), strDateFormat) <> Format$(CDate(txtCoStart.Text), strDateFormat) Then
+                If Format$(CDate(strCuStart), strDateFormat) <> Format$(CDate(strCoStart), strDateFormat) Then
 
-                    .CorrespondYearStartDate = Format$(CDate(txtCoStart.Text), strDateFormat)
-                    .CorrespondYearEndDate = Format$(CDate(txtCoEnd.Text), strDateFormat)
-                    .CorrespondYearReportDate = Format$(CDate(txtCoReport.Text), strDateFormat)
+                    .CorrespondYearStartDate = Format$(CDate(strCoStart), strDateFormat)
+                    .CorrespondYearEndDate = Format$(CDate(strCoEnd), strDateFormat)
+                    .CorrespondYearReportDate = Format$(CDate(strCoReport), strDateFormat)
 
-                    If rdbYearToDate.Checked = True Then
+                    If blnYearToDate = True Then
                         .CorrespondYearId = arList.Item(3)
                         .CorrespondYearDesc = arList.Item(4)
                         .CorrespondYearToDateID = arList.Item(5)
@@ -155,11 +175,11 @@ Public Class frmLoading
                     End If
 
                 Else
-                    .CorrespondYearStartDate = Format$(CDate(txtCoStart.Text), strDateFormat)
-                    .CorrespondYearEndDate = Format$(CDate(txtCoEnd.Text), strDateFormat)
-                    .CorrespondYearReportDate = Format$(CDate(txtCoReport.Text), strDateFormat)
+                    .CorrespondYearStartDate = Format$(CDate(strCoStart), strDateFormat)
+                    .CorrespondYearEndDate = Format$(CDate(strCoEnd), strDateFormat)
+                    .CorrespondYearReportDate = Format$(CDate(strCoReport), strDateFormat)
 
-                    If rdbYearToDate.Checked = True Then
+                    If blnYearToDate = True Then
                         .CurrentYearId = arList.Item(0)
                         .CurrentYearDesc = arList.Item(1)
                         .CurrentYearToDateID = arList.Item(2)
