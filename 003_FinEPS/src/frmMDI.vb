@@ -66,6 +66,8 @@ Public Class frmMDI
     Dim clsMenu As New clsMenu
 
     Dim m_ChildFormNumber As Integer = 0
+    'Row of the strip that the next button is placed on
+    Private intRow As Integer = 0
 
 
     Private Sub CascadeToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CascadeToolStripMenuItem.Click
@@ -90,10 +92,20 @@ Public Class frmMDI
         Next
         ' Old buttons are removed together with their windows. Resetting the counter makes the
         ' next button start at the first slot.
+        Dim oldButtons(pnlMain.Controls.Count - 1) As Control
+        pnlMain.Controls.CopyTo(oldButtons, 0)
         pnlMain.Controls.Clear()
+        For Each ctl As Control In oldButtons
+            If TypeOf ctl Is RadioButton Then
+                Dim fnt As Font = ctl.Font
+                ctl.Dispose()
+                fnt.Dispose()
+            End If
+        Next
         intCounter = 0
+        intRow = 0
         AddPanel("Home", "Home")
-        finEPSHelp.SetHelpString(Me, "Welcome to FinEPS offline help")
+        finEPSHelp.SetHelpKeyword(Me, "Welcome to FinEPS offline help")
     End Sub
 
 
@@ -1142,12 +1154,10 @@ Public Class frmMDI
         ' Once that edge reaches within 200 pixels of the form's width, the counter restarts and
         ' the button moves down by one button height.
         If ((intCounter - 1) * (btnDynamic.Width + 3) + 1) + pnlMain.DisplayRectangle.X >= Me.Width - 200 Then
-            intCounter = 0
-            iPos = btnDynamic.Height
-        Else
-
-            iPos = 1
+            intCounter = 1
+            intRow = intRow + 1
         End If
+        iPos = intRow * btnDynamic.Height + 1
 
         ' Buttons sit 3 pixels apart, and the first one starts 1 pixel in from the panel's display
         ' area.
