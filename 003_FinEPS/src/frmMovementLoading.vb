@@ -28,6 +28,8 @@ Public Class frmMovementLoading
     ''' </summary>
     Private thread As New System.Threading.Thread(AddressOf justDo)
     Private lblLabel As New Label()
+    Private blnYearToDate, blnYearly, blnQuarter, blnMonth, blnOption, blnWarrant As Boolean
+    Private strCuStart, strCuEnd, strCuReport, strCoStart, strCoEnd, strCoReport As String
 #End Region
 
 #Region "Consructor "
@@ -73,6 +75,18 @@ Public Class frmMovementLoading
 #End Region
 
     Private Sub Main()
+        blnYearToDate = rdbYearToDate.Checked
+        blnYearly = rdbYearly.Checked
+        blnQuarter = rdbQuarter.Checked
+        blnMonth = rdbMonth.Checked
+        blnOption = rdbOption.Checked
+        blnWarrant = rdbWarrant.Checked
+        strCuStart = txtCuStart.Text
+        strCuEnd = txtCuEnd.Text
+        strCuReport = txtCuReport.Text
+        strCoStart = txtCoStart.Text
+        strCoEnd = txtCoEnd.Text
+        strCoReport = txtCoReport.Text
         thread.Start()
     End Sub
     Private Sub justDo()
@@ -80,19 +94,19 @@ Public Class frmMovementLoading
         ' only at run time.
         With clsPreReport
             ' If no period button is checked, ReportMode is left unchanged.
-            If rdbYearToDate.Checked = True Then
+            If blnYearToDate = True Then
                 .ReportMode = "YearToDate"
-            ElseIf rdbYearly.Checked = True Then
+            ElseIf blnYearly = True Then
                 .ReportMode = "Yearly"
-            ElseIf rdbQuarter.Checked = True Then
+            ElseIf blnQuarter = True Then
                 .ReportMode = "Quarterly"
-            ElseIf rdbMonth.Checked = True Then
+            ElseIf blnMonth = True Then
                 .ReportMode = "Monthly"
             End If
-            .CurrentYearStartDate = txtCuStart.Text
-            .CurrentYearEndDate = txtCuEnd.Text
-            .CurrentYearReportDate = txtCuReport.Text
-            If rdbYearToDate.Checked = True Then
+            .CurrentYearStartDate = strCuStart
+            .CurrentYearEndDate = strCuEnd
+            .CurrentYearReportDate = strCuReport
+            If blnYearToDate = True Then
                 ' arList layout. For YearToDate, items 0-2 are the current year's Id, Desc and
                 ' ToDateID, and items 3-5 are the corresponding year's. Otherwise items 0-1 are
                 ' current and 2-3 are corresponding, so a two-year Yearly report needs 4 items.
@@ -106,11 +120,11 @@ Public Class frmMovementLoading
             .PnLRecordType = intPnL
             ' Corresponding-year values are passed only when the start dates differ, so a
             ' single-year report leaves them unset.
-            If CDate(txtCuStart.Text) <> CDate(txtCoStart.Text) Then
-                .CorrespondYearStartDate = txtCoStart.Text
-                .CorrespondYearEndDate = txtCoEnd.Text
-                .CorrespondYearReportDate = txtCoReport.Text
-                If rdbYearToDate.Checked = True Then
+            If CDate(strCuStart) <> CDate(strCoStart) Then
+                .CorrespondYearStartDate = strCoStart
+                .CorrespondYearEndDate = strCoEnd
+                .CorrespondYearReportDate = strCoReport
+                If blnYearToDate = True Then
                     .CorrespondYearId = arList(3)
                     .CorrespondYearDesc = arList(4)
                     .CorrespondYearToDateID = arList(5)
@@ -119,12 +133,12 @@ Public Class frmMovementLoading
                     .CorrespondYearDesc = arList(3)
                 End If
             End If
-            If rdbOption.Checked = True Then
+            If blnOption = True Then
                 .reportType = 0
-            ElseIf rdbWarrant.Checked = True Then
+            ElseIf blnWarrant = True Then
                 .reportType = 1
             End If
-            If txtCuStart.Text <> txtCoStart.Text Then
+            If strCuStart <> strCoStart Then
                 .YearsInReport = 2
             Else
                 .YearsInReport = 1
