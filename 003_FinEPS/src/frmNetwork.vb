@@ -50,6 +50,7 @@ Public Class frmNetwork
                 Return True
             End If
         Catch ex As Exception
+            If conn IsNot Nothing Then conn.Close()
             MsgBox("Please select correct FinEPS company file.", MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, strErrorMsgTitle)
             Return False
         End Try
@@ -104,8 +105,8 @@ Public Class frmNetwork
         cmdInsert.Parameters.AddWithValue("@CompanyName", strCompName)
         cmdInsert.Parameters.AddWithValue("@Abbr", strSplit(0))
         cmdInsert.Parameters.AddWithValue("@Path", strLocation)
-        conn.Open()
         Try
+            conn.Open()
             cmdInsert.ExecuteNonQuery()
             conn.Close()
             Return True
