@@ -9,6 +9,7 @@ Public Class frmNewCompany
 
 #Region "Declaration"
     Private blnCont As Boolean = False
+    Private blnBadDateFormat As Boolean = False
     Private dtblEPSSysMaintbl As DataTable
     ''' <summary>
     ''' Shared by Commit and RollBack, which act on whichever transaction was started last. It stays
@@ -143,13 +144,21 @@ Public Class frmNewCompany
         '---------------------------------------------------------------------
         'this coding is to insert a new row into the tblMain table
         '--------------------------------------------------------------------        
+        strEPSApplicationPath = strOriginalEPS2ApplicationPath
+        If Not System.IO.File.Exists(strEPSApplicationPath) Then
+            MsgBox("The template database was not found: " & strEPSApplicationPath, MsgBoxStyle.Exclamation, EPSLibrary.strErrorMsgTitle)
+            Exit Sub
+        End If
+        If System.IO.File.Exists(txtPath.Text & "\" & txtAbbr.Text & ".mdb") Then
+            MsgBox(clsErrorMsg.strClsErrorMsgSSameAbbr, MsgBoxStyle.Exclamation, EPSLibrary.strErrorMsgTitle)
+            Exit Sub
+        End If
+
         setFinalProcess()
 
         'copy the empty template database as the new company database
-        strEPSApplicationPath = strOriginalEPS2ApplicationPath
-        ' File.Copy does not overwrite, so an existing <Abbr>.mdb in the folder throws IOException
-        ' after the tblMain row is already inserted. If the template is missing, nothing is
-        ' copied, but strApplicationPath still points at the new file.
+        ' File.Copy does not overwrite, so the template and the target <Abbr>.mdb are both
+        ' checked before the tblMain row is inserted.
         If System.IO.File.Exists(strEPSApplicationPath) Then
             System.IO.File.Copy(strEPSApplicationPath, txtPath.Text & "\" & txtAbbr.Text & ".mdb")
         End If
@@ -291,6 +300,7 @@ Public Class frmNewCompany
                             strNotProperDateFormatMsg = clsErrorMsg.strClsErrorMsgSShortDate(datetimeformat.ShortDatePattern)
                             MsgBox(strNotProperDateFormatMsg, MsgBoxStyle.Exclamation, EPSLibrary.strErrorMsgTitle)
                             ' Returning here skips the commit and leaves strDateFormat unchanged.
+                            blnBadDateFormat = True
                             Exit Sub
                         End If
                     Next
@@ -354,7 +364,12 @@ Public Class frmNewCompany
             ' The commit comes before frmMDI opens, so the new password and name are stored before
             ' the main window loads.
             ITransaction.Commit()
-            frmMDI.Show()
+            ' Under a short date format with a day name the main window stays shut, as at login.
+            If blnBadDateFormat Then
+                frmEPSmain.Show()
+            Else
+                frmMDI.Show()
+            End If
             Me.Close()
         Catch ex As OleDb.OleDbException
             MsgBox(ex.ToString, MsgBoxStyle.Critical, EPSLibrary.strErrorMsgTitle)
