@@ -571,8 +571,9 @@ Public Class frmOtherListingRpt
 
             ' ShowDialog blocks until loading ends. The viewer below then binds
             ' objPreReport.dtblOtherListingReport.
-            Dim rptLoadingFrom As New frmOtherListingRptLoading(strReportName, intReportID, intFiscalYear, strSubID, intPnLReportType, objPreReport)
-            rptLoadingFrom.ShowDialog()
+            Using rptLoadingFrom As New frmOtherListingRptLoading(strReportName, intReportID, intFiscalYear, strSubID, intPnLReportType, objPreReport)
+                rptLoadingFrom.ShowDialog()
+            End Using
 
             If rbtnSetup.Checked Then
                 Call reportViewer("rptOtherListingSubCategory.rdlc", "FinEPS Subcategories Of Securities Setup Listing Report")
