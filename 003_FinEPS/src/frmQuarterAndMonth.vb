@@ -59,6 +59,9 @@ Public Class frmQuarterAndMonth
             intMonthDays = Date.DaysInMonth(intYear, intNewMonth)
             intSelectedDay = DatePart(DateInterval.Day, cboEndDate.Value)
             intResult = intMonthDays - intSelectedDay
+            If intResult < 0 Then
+                intResult = 0
+            End If
         Else
             intMonth = intNewMonth - 12
             Dim strNewYear As Integer = intYear + 1
@@ -1073,7 +1076,7 @@ Public Class frmQuarterAndMonth
         If dtRow.Length > 0 Then
             For x = 0 To dtRow.Length - 1
                 If Not dtRow(x).Item("MOriID") = "" Then
-                    If Not checkDependencyMonth(dtRow(x).Item("MID"), dtRow(x).Item("MDesc"), txtFiscalYear.Text) Then Return False
+                    If Not checkDependencyMonth(dtRow(x).Item("MQuarterID"), dtRow(x).Item("MDesc"), txtFiscalYear.Text) Then Return False
                 End If
             Next
         End If
