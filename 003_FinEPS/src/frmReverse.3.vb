@@ -457,6 +457,9 @@ Partial Public Class frmReverse
         ElseIf CInt(txtRatioFrom.Text) > CInt(txtRatioTo.Text) Then
             MsgBox(clsErrorMsg.strClsErrorMsgOrdCurrentMoreThanRev, vbExclamation, EPSLibrary.strErrorMsgTitle)
             Exit Sub
+        ElseIf CInt(txtRatioTo.Text) = 0 Then
+            MsgBox(clsErrorMsg.strClsErrorMsgOrdExistOrd, vbExclamation, EPSLibrary.strErrorMsgTitle)
+            Exit Sub
         End If
 
         'Allow recalculate bonus if only last change is changing the ratio or if the whole grid is being reselected
