@@ -133,7 +133,7 @@ Partial Public Class frmRightIssue
         ElseIf Me.txtIssuePrice.Text = "" Then
             MsgBox(clsErrorMsg.strClsErrorMsgOrdSharePrice, vbExclamation, EPSLibrary.strErrorMsgTitle)
             Return False
-        ElseIf Me.txtIssuePrice.Text = "0.0" Or Me.txtIssuePrice.Text = "0.00" Or Me.txtIssuePrice.Text = "0.000" Or Me.txtIssuePrice.Text = "0.0000" Then
+        ElseIf CType(Me.txtIssuePrice.Text, Decimal) = 0 Then
             MsgBox(clsErrorMsg.strClsErrorMsgOrdSPriceZero, vbExclamation, EPSLibrary.strErrorMsgTitle)
             Return False
         ElseIf CType(Me.txtIssuePrice.Text, Decimal) >= CType(Me.txtCumRight.Text, Decimal) Then
