@@ -78,16 +78,16 @@ Partial Public Class frmRightIssue
     End Sub
 
     Private Sub ordCalculate(ByVal blnReCal As Boolean)
-        If txtRatioFrom.Text = "" Then
+        If txtRatioFrom.Text = "" OrElse Not IsNumeric(txtRatioFrom.Text) Then
             MsgBox(clsErrorMsg.strClsErrorMsgOrdCurrentEntitlement, MsgBoxStyle.Exclamation, EPSLibrary.strErrorMsgTitle)
             Exit Sub
         End If
-        If txtRatioTo.Text = "" Then
+        If txtRatioTo.Text = "" OrElse Not IsNumeric(txtRatioTo.Text) Then
             MsgBox(clsErrorMsg.strClsErrorMsgOrdRevEntitlement, MsgBoxStyle.Exclamation, EPSLibrary.strErrorMsgTitle)
             Exit Sub
         End If
-        ' The ratio is rejected when A is greater than B. CInt throws if either box holds text
-        ' that is not a number.
+        ' The ratio is rejected when A is greater than B. Both boxes have been checked above to
+        ' hold numbers.
         If CInt(txtRatioFrom.Text) > CInt(txtRatioTo.Text) Then
             MsgBox(clsErrorMsg.strClsErrorMsgOrdRevMoreThanCurrent, MsgBoxStyle.Exclamation, EPSLibrary.strErrorMsgTitle)
 
@@ -282,7 +282,8 @@ Partial Public Class frmRightIssue
                 If dgvPref.Rows(Index).Cells(10).Value Is DBNull.Value Then
                     dgvPref.Rows(Index).Cells(10).Value = dgvPref.Rows(Index).Cells(8).Value
                 End If
-                If dgvPref.Rows(Index).Cells(11).Value Is DBNull.Value Then
+                If dgvPref.Rows(Index).Cells(11).Value Is DBNull.Value AndAlso _
+                   IsNumeric(txtPrefTo.Text) AndAlso IsNumeric(txtPrefFrom.Text) Then
                     Dim dblValue As Double
                     ' The revised ratio is the existing ratio * B / A. For example, 1.5 * 5 / 4 =
                     ' 1.875000. It is filled only while the cell is DBNull, so an existing value
