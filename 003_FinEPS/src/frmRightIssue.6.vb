@@ -221,7 +221,7 @@ Partial Public Class frmRightIssue
                     ' whether to recalculate the issue being left. The values captured in
                     ' cboSub_Enter are used for this.
                     If btnOPRecal.Enabled = False Then
-                        If txtOptionFrom.Text = "" And txtOptionFrom.Text = "" And txtOPAdjExer.Text = "" Then
+                        If txtOptionFrom.Text = "" And txtOptionTo.Text = "" And txtOPAdjExer.Text = "" Then
                             btnOptBonus.Enabled = True
                             btnOPRecal.Enabled = False
                             btnOPDisplay.Enabled = False
@@ -233,7 +233,7 @@ Partial Public Class frmRightIssue
                             .Rows(id).Item("Re") = 1
                         End If
                     Else
-                        If txtOptionFrom.Text = "" And txtOptionFrom.Text = "" And txtOPAdjExer.Text = "" Then
+                        If txtOptionFrom.Text = "" And txtOptionTo.Text = "" And txtOPAdjExer.Text = "" Then
                             btnOptBonus.Enabled = True
                             Dim strMsg As String
                             Dim strSE() As String
