@@ -14,6 +14,8 @@ Partial Public Class frmRightIssue
             MsgBox(clsErrorMsg.strClsErrorMsgOrdRevEntitlement, MsgBoxStyle.Exclamation, EPSLibrary.strErrorMsgTitle)
         ElseIf strExerPrice = "" Then
             MsgBox(clsErrorMsg.strClsErrorMsgOrdAdExerPrice, MsgBoxStyle.Exclamation, EPSLibrary.strErrorMsgTitle)
+        ElseIf CInt(strFrom) = 0 Then
+            MsgBox(clsErrorMsg.strClsErrorMsgOrdCurrentEntitlement, MsgBoxStyle.Exclamation, EPSLibrary.strErrorMsgTitle)
         ElseIf CInt(strFrom) > CInt(strTo) Then
             MsgBox(clsErrorMsg.strClsErrorMsgOrdRevMoreThanCurrent, MsgBoxStyle.Exclamation, EPSLibrary.strErrorMsgTitle)
         Else
@@ -84,8 +86,7 @@ Partial Public Class frmRightIssue
             For i = 0 To dgvWRBonus.Rows.Count - 1
                 If dgvWRBonus.Rows(i).Visible = True Then
                     ' Column 11 is column 9 times B / A, shown to six places. For example, 1000 *
-                    ' (3 / 2) gives "1,500.000000". The / operator divides as Double here, so an A
-                    ' of 0 gives Infinity instead of an exception.
+                    ' (3 / 2) gives "1,500.000000".
                     dgvWRBonus.Rows(i).Cells(11).Value = CDbl(dgvWRBonus.Rows(i).Cells(9).Value * (CInt(strTo) / CInt(strFrom))).ToString("N6")
                 End If
             Next
