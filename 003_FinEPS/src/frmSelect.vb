@@ -112,6 +112,7 @@ Public Class frmSelect
                 ' The backup is copied over the registered path, replacing any file there, and the
                 ' registered path is left unchanged.
                 Dim sNewFile As String = dgvSelect.CurrentRow.Cells("path").Value
+                strApplicationPath = sNewFile
 
                 If File.Exists(txtPath2.Text) Then
                     File.Copy(txtPath2.Text, sNewFile, True)
