@@ -81,6 +81,7 @@ Public Class frmSetting
             Dim icmd As OleDb.OleDbCommand
             Dim conn As New OleDb.OleDbConnection(db_conn.ConnectDB())
             conn.Open()
+            Try
 
             With dgvSetting
                 Dim i As Integer
@@ -100,7 +101,9 @@ Public Class frmSetting
                     icmd.ExecuteNonQuery()
                 Next
             End With
-            conn.Close()
+            Finally
+                conn.Close()
+            End Try
             clsLibrary.closeForm(Me)
         End If
     End Sub
