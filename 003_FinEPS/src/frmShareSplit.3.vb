@@ -475,14 +475,24 @@ Partial Public Class frmShareSplit
         Dim i As Integer
         Dim intTempSplit As Double
 
-        ' Both blank checks must come before the CInt comparison, because CInt of an empty string
-        ' throws. Non-numeric text still throws there.
+        ' Both blank checks and the numeric checks must come before the CInt comparison, because
+        ' CInt of an empty or non-numeric string throws.
         If txtRatioFrom.Text = "" Then
 
             MsgBox(strClsErrorMsgOrdExistOrd, MsgBoxStyle.Exclamation, _
             strErrorMsgTitle)
 
         ElseIf txtRatioTo.Text = "" Then
+
+            MsgBox(strClsErrorMsgOrdNewShare, MsgBoxStyle.Exclamation, _
+            strErrorMsgTitle)
+
+        ElseIf Not IsNumeric(txtRatioFrom.Text) OrElse CInt(txtRatioFrom.Text) = 0 Then
+
+            MsgBox(strClsErrorMsgOrdExistOrd, MsgBoxStyle.Exclamation, _
+            strErrorMsgTitle)
+
+        ElseIf Not IsNumeric(txtRatioTo.Text) Then
 
             MsgBox(strClsErrorMsgOrdNewShare, MsgBoxStyle.Exclamation, _
             strErrorMsgTitle)
