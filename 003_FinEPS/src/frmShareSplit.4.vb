@@ -250,7 +250,7 @@ Partial Public Class frmShareSplit
     ''' </summary>
     Private Sub btnConv_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnConv.Click
         If cboPrefSub.Text <> "" Then
-            If txtPrefFrom.Text = "" Then
+            If txtPrefFrom.Text = "" OrElse (IsNumeric(txtPrefFrom.Text) AndAlso CInt(txtPrefFrom.Text) = 0) Then
                 MsgBox(clsErrorMsg.strClsErrorMsgOrdCurrentEntitlement, MsgBoxStyle.Exclamation, strErrorMsgTitle)
                 Exit Sub
             End If
@@ -285,7 +285,7 @@ Partial Public Class frmShareSplit
     ''' </summary>
     Private Sub prefRecalculate(ByVal strFrom As String, ByVal strTo As String, ByVal strSub As String, ByVal blnClearDGV As Boolean)
         ' These checks match btnConv_Click, so both ways into the calculation keep the same rules.
-        If strFrom = "" Then
+        If strFrom = "" OrElse (IsNumeric(strFrom) AndAlso CInt(strFrom) = 0) Then
             MsgBox(clsErrorMsg.strClsErrorMsgOrdCurrentEntitlement, MsgBoxStyle.Exclamation, strErrorMsgTitle)
             Exit Sub
         End If
