@@ -107,7 +107,7 @@ Partial Public Class frmShareSplit
 
                 ' Only a null ratio is computed, so a value already stored or typed into the
                 ' editable column 11 survives Display. For example, 1.5 * (3 / 2) gives 2.250000.
-                If dgvWRBonus.Rows(keyrows).Cells(11).Value Is DBNull.Value Then
+                If dgvWRBonus.Rows(keyrows).Cells(11).Value Is DBNull.Value AndAlso IsNumeric(txtWarrant.Text) AndAlso IsNumeric(txtWRFrom.Text) Then
                     ratio = dgvWRBonus.Rows(keyrows).Cells(9).Value * (CInt(txtWarrant.Text) / CInt(txtWRFrom.Text))
                     dgvWRBonus.Rows(keyrows).Cells(11).Value = ratio.ToString("N6")
                 End If
@@ -314,6 +314,11 @@ Partial Public Class frmShareSplit
 
         If strMrkPrice = "" Then
             MsgBox(clsErrorMsg.strClsErrorMsgOrdAdMrkPrice, MsgBoxStyle.Exclamation, EPSLibrary.strErrorMsgTitle)
+            Exit Sub
+        End If
+
+        If CInt(strFrom) = 0 Then
+            MsgBox(clsErrorMsg.strClsErrorMsgOrdCurrentEntitlement, MsgBoxStyle.Exclamation, EPSLibrary.strErrorMsgTitle)
             Exit Sub
         End If
 
