@@ -40,6 +40,7 @@ Module mdlMenu
                         frmMDI.finEPSHelp.SetHelpKeyword(frmMDI, helpFileName(mdiForm.MdiChildren(i)))
                     End If
                 Next i
+                NewForm.Dispose()
                 strName(0) = ""
                 strName(1) = ""
                 Return strName
