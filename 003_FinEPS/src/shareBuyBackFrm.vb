@@ -158,9 +158,8 @@ Public Class shareBuyBackFrm
                 Catch oleDbError As OleDbException
                     MsgBox(oleDbError.ToString, MsgBoxStyle.Critical, EPSLibrary.strErrorMsgTitle)
                     ITransaction.Rollback() 'rollback
-                    ' After rollback the exception is rethrown. The Finally block still disposes
-                    ' the command and closes the connection.
-                    Throw
+                    ' After rollback the Finally block disposes the command and closes the
+                    ' connection.
                 Finally
                     objCmd.Dispose()
                     oleCn.Close()
@@ -229,7 +228,7 @@ Public Class shareBuyBackFrm
         End If
 
         'text validation - number of shares
-        If txtNoIssue.Text = "" Then
+        If txtNoIssue.Text = "" OrElse Not IsNumeric(txtNoIssue.Text) Then
             Dim errMsg As String = clsErrorMsg.strClsErrMsgComNoSecurities("shares")
             MsgBox(errMsg, MsgBoxStyle.Exclamation, EPSLibrary.strErrorMsgTitle)
             Return False
@@ -396,7 +395,6 @@ Public Class shareBuyBackFrm
             Catch oleDbError As OleDbException
                 MsgBox(oleDbError.ToString, MsgBoxStyle.Critical, EPSLibrary.strErrorMsgTitle)
                 ITransaction.Rollback() 'rollback
-                Throw
             Finally
                 oleCn.Close()
                 ' The grid is refreshed even when the delete fails.
