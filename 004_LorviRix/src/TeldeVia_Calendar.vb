@@ -13,7 +13,7 @@ Public Class TeldeVia_CalendarColumn
 
     <System.Diagnostics.DebuggerNonUserCode()> _
     Public Sub New()
-        MyBase.New()
+        MyBase.New(New CalendarCell())
         InitializeComponent()
     End Sub
 
@@ -74,8 +74,12 @@ Public Class CalendarCell
         initialFormattedValue, dataGridViewCellStyle)
         ' The grid has already created an editor of EditType by this point, so the cast matches.
         Dim ctl As CalendarEditingControl = CType(Me.DataGridView.EditingControl, CalendarEditingControl)
-        ' A cell value that cannot convert to a date, such as DBNull, throws here.
-        ctl.Value = CType(Me.Value, Date)
+        ' An unset or null cell value starts the editor at the default new-row value.
+        If Me.Value Is Nothing OrElse TypeOf Me.Value Is DBNull Then
+            ctl.Value = CType(Me.DefaultNewRowValue, Date)
+        Else
+            ctl.Value = CType(Me.Value, Date)
+        End If
     End Sub
 
     Public Overrides ReadOnly Property EditType() As Type
