@@ -81,6 +81,7 @@ ByVal e As System.Windows.Forms.MouseEventArgs) Handles txtDate.MouseDown
         If e.Button = Windows.Forms.MouseButtons.Right Then
             Dim tmpContext As New TeldeVia_ContextMenu()
 
+            If txtDate.ContextMenu IsNot Nothing Then txtDate.ContextMenu.Dispose()
             sender.contextmenu = tmpContext
         End If
 
@@ -99,7 +100,11 @@ ByVal e As System.Windows.Forms.MouseEventArgs) Handles txtDate.MouseDown
         End With
 
         ' Format the date as set in user control parameters
-        txtDate.Text = Format(CDate(txtDate.Text), GetDateFormat())
+        Dim strFormatted As String = Format(CDate(txtDate.Text), GetDateFormat())
+        If txtDate.Text <> strFormatted Then
+            txtDate.Text = strFormatted
+            Exit Sub
+        End If
 
         dtValue = CDate(txtDate.Text)
 
