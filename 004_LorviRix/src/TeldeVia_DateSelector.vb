@@ -147,7 +147,7 @@ Public Class TeldeVia_DateSelector
 
     Private Sub ChangeYear(ByVal intYear As Int16)
 
-        txtYear.Text = CStr(CDbl(txtYear.Text) + intYear)
+        txtYear.Text = CStr(mthDayPicker.SelectionStart.Year + intYear)
         ' DateAdd keeps the day where it can and clamps otherwise: 29 Feb 2024 plus one year gives
         ' 28 Feb 2025.
         mthDayPicker.SelectionStart = DateAdd(DateInterval.Year, intYear, mthDayPicker.SelectionStart)
@@ -198,14 +198,14 @@ Public Class TeldeVia_DateSelector
 
                 ' 1900 matches the calendar's MinDate; an out-of-range year is reselected and the
                 ' Enter swallowed.
-                If sender.text < 1900 Or sender.text > 2999 Then
+                If Val(sender.text) < 1900 Or Val(sender.text) > 2999 Then
                     sender.SelectionStart = 0
                     sender.SelectionLength = 4
                     e.Handled = True
                 Else
-                    ' The day-month-year string is parsed by CDate under the current culture, e.g.
-                    ' "5-3-2025".
-                    mthDayPicker.SelectionStart = CDate(mthDayPicker.SelectionStart.Day & "-" & mthDayPicker.SelectionStart.Month & "-" & txtYear.Text)
+                    ' The selection is moved by whole years to the typed year; DateAdd keeps day and
+                    ' month, clamping 29 February to 28 February when needed.
+                    mthDayPicker.SelectionStart = DateAdd(DateInterval.Year, CInt(txtYear.Text) - mthDayPicker.SelectionStart.Year, mthDayPicker.SelectionStart)
                 End If
 
             End If
