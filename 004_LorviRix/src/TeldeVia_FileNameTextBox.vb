@@ -20,7 +20,7 @@ Public Class TeldeVia_FileNameTextbox
         MyBase.New()
     End Sub
 
-    <DefaultValue("String")> _
+    <DefaultValue(CType(Nothing, String))> _
     Public Property DataType() As String
         Get
             Return strDataType
@@ -89,12 +89,12 @@ Public Class TeldeVia_FileNameTextbox
                     End If
                 ElseIf strDataType.ToLower = "integer" And Not Char.IsDigit(e.KeyChar) Then
                     e.Handled = True
-                ElseIf strDataType.ToLower = "string" And Asc(e.KeyChar) = 60 Or Asc(e.KeyChar) = 58 Or _
+                ElseIf strDataType.ToLower = "string" And (Asc(e.KeyChar) = 60 Or Asc(e.KeyChar) = 58 Or _
                        Asc(e.KeyChar) = 63 Or Asc(e.KeyChar) = 34 Or _
                        Asc(e.KeyChar) = 124 Or Asc(e.KeyChar) = 92 Or _
                        Asc(e.KeyChar) = 47 Or Asc(e.KeyChar) = 42 Or _
                        Asc(e.KeyChar) = 62 Or Asc(e.KeyChar) = 46 Or _
-                       Asc(e.KeyChar) = 39 And Not Char.IsLetterOrDigit(e.KeyChar) Then
+                       Asc(e.KeyChar) = 39) And Not Char.IsLetterOrDigit(e.KeyChar) Then
                     'filename cannot contain these characters < > : " | \ / ? * . '
                     e.Handled = True
                 End If
@@ -128,8 +128,10 @@ Public Class TeldeVia_FileNameTextbox
     Private Sub TeldeVia_FileNameTextbox_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseDown
         If e.Button = MouseButtons.Right Then
             Dim objContextMenu As New TeldeVia_ContextMenu
+            Dim objOldMenu As Object = sender.contextmenu
             ' Late-bound assignment. It compiles only while Option Strict is Off.
             sender.contextmenu = objContextMenu
+            If TypeOf objOldMenu Is TeldeVia_ContextMenu Then DirectCast(objOldMenu, IDisposable).Dispose()
         End If
     End Sub
 
