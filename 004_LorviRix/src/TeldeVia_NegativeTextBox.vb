@@ -124,7 +124,7 @@ Public Class TeldeVia_NegativeTextBox
 
                         If Char.IsDigit(e.KeyChar) = True Or e.KeyChar = "." Or e.KeyChar = "-" Then
                             If Not Text = "" Then
-                                If Not Text = "-" Then
+                                If Not Text = "-" AndAlso Not Text = "-." Then
                                     ' Length is measured on the converted value, so leading zeros
                                     ' drop out ("007" counts as "7"). A minus sign still counts as
                                     ' one character.
