@@ -153,6 +153,7 @@ Public Class TeldeVia_PasswordTextBox
     Private Sub TeldeVia_PasswordTextBox_MouseDown(ByVal sender As Object, _
                                 ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseDown
         If e.Button = MouseButtons.Right Then
+            If TypeOf Me.ContextMenu Is LorviRix.TeldeVia_ContextMenu Then Me.ContextMenu.Dispose()
             Dim m As New LorviRix.TeldeVia_ContextMenu
             ' sender is Object, so this assignment is late-bound, and each right click builds a
             ' new menu.
