@@ -120,8 +120,7 @@ Public Class TeldeVia_TextBox
 
     '------Private Sub to validate all key-press until MAX-LENGTH reached.
     Private Sub TeldeVia_TextBox_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles MyBase.KeyPress
-        ' Any conversion failure below resets the text to "0" for numeric types and to ""
-        ' otherwise.
+        ' Any conversion failure below rejects the key and leaves the text as it is.
         Try
 
             If e.KeyChar <> ChrW(Keys.Back) Then
@@ -194,6 +193,7 @@ Public Class TeldeVia_TextBox
 
                         '-------For INTEGER DataType
                     ElseIf strDataType.ToLower = "integer" Then
+                        If Char.IsControl(e.KeyChar) Then Return
                         If Not Char.IsDigit(e.KeyChar) Then
                             e.Handled = True
                         End If
@@ -217,11 +217,7 @@ Public Class TeldeVia_TextBox
 
 
         Catch ex As Exception
-            If strDataType.ToLower = "integer" Or strDataType.ToLower = "decimal" Then
-                Me.Text = "0"
-            Else
-                Me.Text = ""
-            End If
+            e.Handled = True
 
         End Try
     End Sub
