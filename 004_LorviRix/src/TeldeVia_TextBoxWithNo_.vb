@@ -74,9 +74,9 @@ Public Class TeldeVia_TextboxWithNo_
         Try
             If Me.Text <> "" AndAlso Not strDataType Is Nothing Then
                 If strDataType.ToLower = "integer" Then
-                    ' CInt fails beyond the Int32 range and the Catch sets "0". N0 adds culture
+                    ' CDbl formats values beyond the Int32 range too. N0 adds culture
                     ' group separators, e.g. "1234567" becomes "1,234,567" with commas.
-                    Me.Text = CInt(Me.Text).ToString("N0")
+                    Me.Text = CDbl(Me.Text).ToString("N0")
                 ElseIf strDataType.ToLower = "decimal" Then
                     ' For example, DecimalPoint 2 turns "3.5" into "3.50".
                     Me.Text = CDbl(Me.Text).ToString("N" & intDecimalPoint)
@@ -91,8 +91,8 @@ Public Class TeldeVia_TextboxWithNo_
     Private Sub TeldeVia_TextboxWithNo__KeyPress(ByVal sender As Object, _
            ByVal e As KeyPressEventArgs) Handles MyBase.KeyPress
 
-        '---catches Backspace key
-        If e.KeyChar <> ChrW(Keys.Back) Then
+        '---catches Backspace and other control keys (such as clipboard shortcuts)
+        If e.KeyChar <> ChrW(Keys.Back) AndAlso Not Char.IsControl(e.KeyChar) Then
             '----------------------------------------------------------------------------------
             '------for DECIMAL DataType
             '-----if DataType is specified as "DECIMAL", then only accept valid numeric values
