@@ -425,6 +425,7 @@ Partial Public Class frmFiscalYear
                     dgvTempMonth.DataSource = dtFiscalMonth
 
                     .Close()
+                    .Dispose()
 
                 End With
             End If
