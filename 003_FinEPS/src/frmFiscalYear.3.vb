@@ -36,10 +36,10 @@ Partial Public Class frmFiscalYear
             ' The Text assignment must come first, because the next line reads back
             ' cboStartDate.Value.
             cboStartDate.Text = FormatDateTime(DateAdd("d", 1, dtblTemp.Rows(0)("EndDate")), DateFormat.LongDate)
-            ' Step back to the previous end and add 12 months, e.g. previous end 31 Dec 2023 gives
+            ' Add 12 months to the start and step back a day, e.g. previous end 31 Dec 2023 gives
             ' start 01 Jan 2024 and end 31 Dec 2024.
-            Dim temp As Date = FormatDateTime(DateAdd("d", -1, cboStartDate.Value), DateFormat.LongDate)
-            cboEndDate.Text = FormatDateTime(DateAdd("m", 12, temp), DateFormat.LongDate)
+            Dim temp As Date = FormatDateTime(DateAdd("m", 12, cboStartDate.Value), DateFormat.LongDate)
+            cboEndDate.Text = FormatDateTime(DateAdd("d", -1, temp), DateFormat.LongDate)
             ' The report date is four months after the end, e.g. 31 Dec 2024 gives 30 Apr 2025,
             ' because DateAdd clamps to the month's last day.
             cboReportDate.Value = FormatDateTime(DateAdd("m", 4, cboEndDate.Value), DateFormat.LongDate)
@@ -63,8 +63,8 @@ Partial Public Class frmFiscalYear
                 Dim dtblTemp As DataTable = dtblMain(strSQL)
                 If dtblTemp.Rows.Count > 0 Then
                     cboStartDate.Text = FormatDateTime(DateAdd("d", 1, dtblTemp.Rows(0)("EndDate")), DateFormat.LongDate)
-                    Dim temp As Date = FormatDateTime(DateAdd("d", -1, cboStartDate.Value), DateFormat.LongDate)
-                    cboEndDate.Text = FormatDateTime(DateAdd("m", 12, temp), DateFormat.LongDate)
+                    Dim temp As Date = FormatDateTime(DateAdd("m", 12, cboStartDate.Value), DateFormat.LongDate)
+                    cboEndDate.Text = FormatDateTime(DateAdd("d", -1, temp), DateFormat.LongDate)
                     cboReportDate.Value = FormatDateTime(DateAdd("m", 4, cboEndDate.Value), DateFormat.LongDate)
                     cboStartDate.Enabled = False
                 Else
