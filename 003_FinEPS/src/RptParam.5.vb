@@ -66,7 +66,7 @@ Partial Public Class RptParam
                                 ' quarterly and yearly included.
                                 PayRecYTD = GetYTDMonPayDivScheduleZeroAmt("prefShare", PaySubCatDate.Rows(k)("ID"), intYr, intPayYr, PaySubCatDate.Rows(k)("MonthID"))
                                 If PayRecYTD.Rows.Count > 0 Then
-                                    ReDim strYTDVoucherNo(50)
+                                    ReDim strYTDVoucherNo(PayRecYTD.Rows.Count - 1)
                                     ' The message restarts for each subcategory with a header
                                     ' naming it. Each qualifying period is then appended on its
                                     ' own line.
@@ -115,7 +115,7 @@ Partial Public Class RptParam
                                 ' in the first pass.
                                 PayRecYTD = GetYTDMonPayDivScheduleZeroAmt("prefShare", PaySubCatDate.Rows(k)("ID"), intMthID, intYrID, PaySubCatDate.Rows(k)("MonthID"))
                                 If PayRecYTD.Rows.Count > 0 Then
-                                    ReDim strYTDVoucherNo(50)
+                                    ReDim strYTDVoucherNo(PayRecYTD.Rows.Count - 1)
                                     strMsg = clsErrorMsg.strClsErrorMsgRProvision("div", PaySubCatDate.Rows(k)("Name"))
                                     intMsgCount = 0
                                     For i = 0 To PayRecYTD.Rows.Count - 1
@@ -148,7 +148,7 @@ Partial Public Class RptParam
                                 ' MonthID.
                                 PayRecYTD = GetYTDQtrPayDivScheduleZeroAmt("prefShare", PaySubCatDate.Rows(k)("ID"), intYr, intPayYr, PaySubCatDate.Rows(k)("MonthID"))
                                 If PayRecYTD.Rows.Count > 0 Then
-                                    ReDim strYTDVoucherNo(50)
+                                    ReDim strYTDVoucherNo(PayRecYTD.Rows.Count - 1)
                                     strMsg = clsErrorMsg.strClsErrorMsgRProvision("div", PaySubCatDate.Rows(k)("Name"))
                                     intMsgCount = 0
                                     For i = 0 To PayRecYTD.Rows.Count - 1
@@ -177,7 +177,7 @@ Partial Public Class RptParam
                                 Dim strYTDVoucherNo() As String
                                 PayRecYTD = GetYTDQtrPayDivScheduleZeroAmt("prefShare", PaySubCatDate.Rows(k)("ID"), intMthID, intYrID, PaySubCatDate.Rows(k)("MonthID"))
                                 If PayRecYTD.Rows.Count > 0 Then
-                                    ReDim strYTDVoucherNo(50)
+                                    ReDim strYTDVoucherNo(PayRecYTD.Rows.Count - 1)
                                     strMsg = clsErrorMsg.strClsErrorMsgRProvision("div", PaySubCatDate.Rows(k)("Name"))
                                     intMsgCount = 0
                                     For i = 0 To PayRecYTD.Rows.Count - 1
@@ -212,7 +212,7 @@ Partial Public Class RptParam
                             Dim strVoucherNoYr() As String
                             PayDivRecYear = GetPayDivScheduleZeroAmt("prefShare", PaySubCatDate.Rows(k)("ID"), intPayYr, PaySubCatDate.Rows(k)("MonthID"))
                             If PayDivRecYear.Rows.Count > 0 Then
-                                ReDim strVoucherNoYr(50)
+                                ReDim strVoucherNoYr(PayDivRecYear.Rows.Count - 1)
                                 strMsg = clsErrorMsg.strClsErrorMsgRProvision("div", PaySubCatDate.Rows(k)("Name"))
                                 intMsgCount = 0
                                 For i = 0 To PayDivRecYear.Rows.Count - 1
@@ -240,7 +240,7 @@ Partial Public Class RptParam
                             Dim strVoucherNoYr() As String
                             PayDivRecYear = GetPayDivScheduleZeroAmt("prefShare", PaySubCatDate.Rows(k)("ID"), intYrID, PaySubCatDate.Rows(k)("MonthID"))
                             If PayDivRecYear.Rows.Count > 0 Then
-                                ReDim strVoucherNoYr(50)
+                                ReDim strVoucherNoYr(PayDivRecYear.Rows.Count - 1)
                                 strMsg = clsErrorMsg.strClsErrorMsgRProvision("div", PaySubCatDate.Rows(k)("Name"))
                                 intMsgCount = 0
                                 For i = 0 To PayDivRecYear.Rows.Count - 1
@@ -272,7 +272,7 @@ Partial Public Class RptParam
                             Dim strVoucherNoQtr() As String
                             PayDivRecQtr = GetQtrPayDivScheduleZeroAmt("prefShare", PaySubCatDate.Rows(k)("ID"), intPayYr, PaySubCatDate.Rows(k)("MonthID"))
                             If PayDivRecQtr.Rows.Count > 0 Then
-                                ReDim strVoucherNoQtr(50)
+                                ReDim strVoucherNoQtr(PayDivRecQtr.Rows.Count - 1)
                                 strMsg = clsErrorMsg.strClsErrorMsgRProvision("div", PaySubCatDate.Rows(k)("Name"))
                                 intMsgCount = 0
                                 For i = 0 To PayDivRecQtr.Rows.Count - 1
@@ -300,7 +300,7 @@ Partial Public Class RptParam
                             Dim strVoucherNoQtr() As String
                             PayDivRecQtr = GetQtrPayDivScheduleZeroAmt("prefShare", PaySubCatDate.Rows(k)("ID"), intYrID, PaySubCatDate.Rows(k)("MonthID"))
                             If PayDivRecQtr.Rows.Count > 0 Then
-                                ReDim strVoucherNoQtr(50)
+                                ReDim strVoucherNoQtr(PayDivRecQtr.Rows.Count - 1)
                                 strMsg = clsErrorMsg.strClsErrorMsgRProvision("div", PaySubCatDate.Rows(k)("Name"))
                                 intMsgCount = 0
                                 For i = 0 To PayDivRecQtr.Rows.Count - 1
@@ -332,7 +332,7 @@ Partial Public Class RptParam
                             Dim strVoucherNoMth() As String
                             PayRecMth = GetMonthPayDivScheduleZeroAmt("prefShare", PaySubCatDate.Rows(k)("ID"), intPayYr, PaySubCatDate.Rows(k)("MonthID"))
                             If PayRecMth.Rows.Count > 0 Then
-                                ReDim strVoucherNoMth(50)
+                                ReDim strVoucherNoMth(PayRecMth.Rows.Count - 1)
                                 strMsg = clsErrorMsg.strClsErrorMsgRProvision("div", PaySubCatDate.Rows(k)("Name"))
                                 intMsgCount = 0
                                 For i = 0 To PayRecMth.Rows.Count - 1
@@ -360,7 +360,7 @@ Partial Public Class RptParam
                             Dim strVoucherNoMth() As String
                             PayRecMth = GetMonthPayDivScheduleZeroAmt("prefShare", PaySubCatDate.Rows(k)("ID"), intYrID, PaySubCatDate.Rows(k)("MonthID"))
                             If PayRecMth.Rows.Count > 0 Then
-                                ReDim strVoucherNoMth(50)
+                                ReDim strVoucherNoMth(PayRecMth.Rows.Count - 1)
                                 strMsg = clsErrorMsg.strClsErrorMsgRProvision("div", PaySubCatDate.Rows(k)("Name"))
                                 intMsgCount = 0
                                 For i = 0 To PayRecMth.Rows.Count - 1
@@ -399,7 +399,7 @@ Partial Public Class RptParam
                                 Dim strYTDVoucherNo() As String
                                 PayRecYTD = GetYTDMonPayDivScheduleZeroAmt("prefShare", PaySubCatDate.Rows(k)("ID"), intYr, intPayYr, PaySubCatDate.Rows(k)("MonthID"))
                                 If PayRecYTD.Rows.Count > 0 Then
-                                    ReDim strYTDVoucherNo(50)
+                                    ReDim strYTDVoucherNo(PayRecYTD.Rows.Count - 1)
                                     strMsg = clsErrorMsg.strClsErrorMsgRProvision("div", PaySubCatDate.Rows(k)("Name"))
                                     intMsgCount = 0
                                     For i = 0 To PayRecYTD.Rows.Count - 1
@@ -430,7 +430,7 @@ Partial Public Class RptParam
                                 Dim strYTDVoucherNo() As String
                                 PayRecYTD = GetYTDQtrPayDivScheduleZeroAmt("prefShare", PaySubCatDate.Rows(k)("ID"), intYr, intPayYr, PaySubCatDate.Rows(k)("MonthID"))
                                 If PayRecYTD.Rows.Count > 0 Then
-                                    ReDim strYTDVoucherNo(50)
+                                    ReDim strYTDVoucherNo(PayRecYTD.Rows.Count - 1)
                                     strMsg = clsErrorMsg.strClsErrorMsgRProvision("div", PaySubCatDate.Rows(k)("Name"))
                                     intMsgCount = 0
                                     For i = 0 To PayRecYTD.Rows.Count - 1
@@ -464,7 +464,7 @@ Partial Public Class RptParam
                             Dim strVoucherNoYr() As String
                             PayDivRecYear = GetPayDivScheduleZeroAmt("prefShare", PaySubCatDate.Rows(k)("ID"), intPayYr, PaySubCatDate.Rows(k)("MonthID"))
                             If PayDivRecYear.Rows.Count > 0 Then
-                                ReDim strVoucherNoYr(50)
+                                ReDim strVoucherNoYr(PayDivRecYear.Rows.Count - 1)
                                 strMsg = clsErrorMsg.strClsErrorMsgRProvision("div", PaySubCatDate.Rows(k)("Name"))
                                 intMsgCount = 0
                                 For i = 0 To PayDivRecYear.Rows.Count - 1
@@ -495,7 +495,7 @@ Partial Public Class RptParam
                             Dim strVoucherNoQtr() As String
                             PayDivRecQtr = GetQtrPayDivScheduleZeroAmt("prefShare", PaySubCatDate.Rows(k)("ID"), intPayYr, PaySubCatDate.Rows(k)("MonthID"))
                             If PayDivRecQtr.Rows.Count > 0 Then
-                                ReDim strVoucherNoQtr(50)
+                                ReDim strVoucherNoQtr(PayDivRecQtr.Rows.Count - 1)
                                 strMsg = clsErrorMsg.strClsErrorMsgRProvision("div", PaySubCatDate.Rows(k)("Name"))
                                 intMsgCount = 0
                                 For i = 0 To PayDivRecQtr.Rows.Count - 1
@@ -526,7 +526,7 @@ Partial Public Class RptParam
                             Dim strVoucherNoMth() As String
                             PayRecMth = GetMonthPayDivScheduleZeroAmt("prefShare", PaySubCatDate.Rows(k)("ID"), intPayYr, PaySubCatDate.Rows(k)("MonthID"))
                             If PayRecMth.Rows.Count > 0 Then
-                                ReDim strVoucherNoMth(50)
+                                ReDim strVoucherNoMth(PayRecMth.Rows.Count - 1)
                                 strMsg = clsErrorMsg.strClsErrorMsgRProvision("div", PaySubCatDate.Rows(k)("Name"))
                                 intMsgCount = 0
                                 For i = 0 To PayRecMth.Rows.Count - 1
