@@ -85,6 +85,7 @@ Public Class frmRptExercise
         Dim objLoading As New frmExerciseLoading(rdbYearToDate, rdbYearly, rdbQuarter, rdbMonth, rdbOption, rdbWarrant, objPreReport, _
                                                  cuStartDate, cuEndDate, cuReportDate, coStartDate, coEndDate, coReportDate, arSelectedYrID, intPnLReportType)
         objLoading.ShowDialog()
+        objLoading.Dispose()
         Return objPreReport.dtblExercise
     End Function
 
