@@ -22,6 +22,7 @@ Public Class frmRptMovement
         Dim objLoading As New frmMovementLoading(rdbYearToDate, rdbYearly, rdbQuarter, rdbMonth, rdbOption, rdbWarrant, objPreReport, dtYear, _
                                                  cuStartDate, cuEndDate, cuReportDate, coStartDate, coEndDate, coReportDate, arSelectedYrID, intPnLReportType)
         objLoading.ShowDialog()
+        objLoading.Dispose()
         Return objPreReport.dtblReport
     End Function
 
