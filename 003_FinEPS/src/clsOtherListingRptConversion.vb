@@ -372,8 +372,8 @@ Module clsOtherListingRptConversion
                         objStrID = .Rows(i).Item("ID")
                         objID = .Rows(i).Item("ID")
                     Else
-                        ' Only adjacent repeats are merged, so 4, 7, 4 gives "4 7 4".
-                        If .Rows(i).Item("ID") <> objID Then
+                        ' Each ID is listed once, so 4, 7, 4 gives "4 7".
+                        If .Rows(i).Item("ID") <> objID AndAlso InStr(" " & objStrID & " ", " " & .Rows(i).Item("ID") & " ") = 0 Then
                             objStrID = objStrID & " " & .Rows(i).Item("ID")
                             objID = .Rows(i).Item("ID")
                         End If
@@ -449,8 +449,8 @@ Module clsOtherListingRptConversion
                         objStrID = .Rows(i).Item("ID")
                         objID = .Rows(i).Item("ID")
                     Else
-                        ' Only adjacent repeats are merged, so 4, 7, 4 gives "4 7 4".
-                        If .Rows(i).Item("ID") <> objID Then
+                        ' Each ID is listed once, so 4, 7, 4 gives "4 7".
+                        If .Rows(i).Item("ID") <> objID AndAlso InStr(" " & objStrID & " ", " " & .Rows(i).Item("ID") & " ") = 0 Then
                             objStrID = objStrID & " " & .Rows(i).Item("ID")
                             objID = .Rows(i).Item("ID")
                         End If
