@@ -92,6 +92,7 @@ Public Class frmMovementLoading
     Private Sub justDo()
         ' clsPreReport is typed Object, so these members are late-bound. A misspelt name fails
         ' only at run time.
+        Try
         With clsPreReport
             ' If no period button is checked, ReportMode is left unchanged.
             If blnYearToDate = True Then
@@ -144,16 +145,20 @@ Public Class frmMovementLoading
                 .YearsInReport = 1
             End If
             .main()
-            lblLabel.Text = "End"
         End With
+        Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.ApplicationModal + MsgBoxStyle.Critical, strErrorMsgTitle)
+        Finally
+            lblLabel.Text = "End"
+        End Try
 
     End Sub
 
     Private Sub Timer1_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Timer1.Tick
 
         ' lblLabel is never shown. Its Text acts as a flag: "Start" is set before the worker
-        ' starts, and justDo sets "End" only after the report has been produced. The timer keeps
-        ' polling until that change is seen.
+        ' starts, and justDo sets "End" once the report has been produced or has failed. The
+        ' timer keeps polling until that change is seen.
         If lblLabel.Text <> "Start" Then
             Timer1.Stop()
             Timer1.Enabled = False
