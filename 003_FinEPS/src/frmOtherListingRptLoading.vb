@@ -43,6 +43,7 @@ Public Class frmOtherListingRptLoading
         thread.Start()
     End Sub
     Private Sub JustDo()
+        Try
         With clsPreReport
             .ReportMode = strType
             .Report = intReport
@@ -50,13 +51,17 @@ Public Class frmOtherListingRptLoading
             .SubCategory = strSub
             .PnLRecordType = intPnL
             .main()
-            lblLabel.Text = "End"
         End With
+        Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.ApplicationModal + MsgBoxStyle.Critical, strErrorMsgTitle)
+        Finally
+            lblLabel.Text = "End"
+        End Try
     End Sub
 
     Private Sub Timer_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer.Tick
         ' lblLabel is never shown; its text is the completion flag. JustDo changes it from "Start"
-        ' only after the report object's main returns, so the form closes after that.
+        ' once the report object's main returns or fails, so the form closes after that.
         If lblLabel.Text <> "Start" Then
             Timer.Stop()
             Timer.Enabled = False
