@@ -54,6 +54,23 @@ Public Class ReportTests
     End Sub
 
     <Fact>
+    Public Sub WarrantListingShowsTheRevisedRatioAndPriceOfEachPeriod()
+        ' A bonus issue after the warrant's issue date, so saving the warrant stores a revision of each of its two periods.
+        Execute("INSERT INTO OrdShare(IssueDate, NoOfShares, IssuePrice, SubCategoryID, TypeOfShareID, PaymentMethod) VALUES(#01 Jul 2024#, 100000, 0, 1, 2, 1)",
+                "INSERT INTO SubCategory(ID, Name, Description, MainCategoryID, NewCategory) VALUES(4, 'Warrant A', 'Warrant A', 5, 1)")
+        Dim htbl As New Hashtable
+        For Each kv In New Dictionary(Of String, String) From {{"dtpFrom1", "01 Jan 2024"}, {"dtpTo1", "31 Dec 2024"}, {"txtPrice1", "1.50"}, {"txtNoPS1", "1"}, {"txtNoOS1", "1"},
+                                                               {"dtpFrom2", "01 Jan 2025"}, {"dtpTo2", "31 Dec 2026"}, {"txtPrice2", "2.00"}, {"txtNoPS2", "1"}, {"txtNoOS2", "2"}}
+            htbl.Add(kv.Key, New TextBox With {.Text = kv.Value})
+        Next
+        Messages(Sub() Assert.True(New clsIssueOptionWarrant().optionWarrantSaveRecord("01 Jan 2024", 4, 16, "1000", "31 Dec 2026", 2, htbl, 5)))
+        ' Below the title row, each period shows its latest revised ratio and exercise price.
+        Dim lstRevised = clsOtherLisRptIssuance.IssuanceReport(12).Rows.Cast(Of DataRow).Skip(1).Select(Function(dr) {CStr(dr("colExtra4")), CStr(dr("colExtra5"))}).ToList()
+        Assert.Equal({"1 : 1.000000", "1.5000"}, lstRevised(0))
+        Assert.Equal({"1 : 2.000000", "2.0000"}, lstRevised(1))
+    End Sub
+
+    <Fact>
     Public Sub OtherListingDefinitionsDeclareTheDataSourceTheScreenPasses()
         For Each strReport As String In Directory.GetFiles(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "rdlc", "FinEPS Other Listing Report"))
             Assert.Contains("<DataSet Name=""ds_dtblOtherListingReport"">", File.ReadAllText(strReport))
