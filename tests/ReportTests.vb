@@ -71,6 +71,20 @@ Public Class ReportTests
     End Sub
 
     <Fact>
+    Public Sub ConversionListingPrintsEachTransactionOnce()
+        ' Two conversions of one preference share, the payment rows of the first stored before and after the second's.
+        Execute("INSERT INTO PrefShare(SubCategoryID, IssueDate, NoOfShares) VALUES(2, #01 Jan 2024#, 1000)",
+                "INSERT INTO PrefTrans(PresShareID, PeriodYearId, TransDate, NoOfPrefShares, NoOfOrdShares, MethodOfComputation) VALUES(1, 1, #15 Mar 2024#, 100, 100, 0)",
+                "INSERT INTO PrefTrans(PresShareID, PeriodYearId, TransDate, NoOfPrefShares, NoOfOrdShares, MethodOfComputation) VALUES(1, 1, #15 Apr 2024#, 200, 200, 0)",
+                "INSERT INTO DivPaymentDetails(TransId, MonthId, PayamentAmt, ShareId, YearId) VALUES(1, 1, 10, 1, 1)",
+                "INSERT INTO DivPaymentDetails(TransId, MonthId, PayamentAmt, ShareId, YearId) VALUES(2, 1, 20, 1, 1)",
+                "INSERT INTO DivPaymentDetails(TransId, MonthId, PayamentAmt, ShareId, YearId) VALUES(1, 2, 30, 1, 1)")
+        ' Below the two title rows: each conversion once, with one line per payment.
+        Dim lstRows = clsOtherListingRptConversion.ConversionReport(1, YearID).Rows.Cast(Of DataRow).Skip(2).Select(Function(dr) CStr(dr("colReportDesc")) & "|" & CStr(dr("colExtra2"))).ToList()
+        Assert.Equal({"Pref A|10", "|30", "Pref A|20"}, lstRows)
+    End Sub
+
+    <Fact>
     Public Sub OtherListingDefinitionsDeclareTheDataSourceTheScreenPasses()
         For Each strReport As String In Directory.GetFiles(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "rdlc", "FinEPS Other Listing Report"))
             Assert.Contains("<DataSet Name=""ds_dtblOtherListingReport"">", File.ReadAllText(strReport))
