@@ -187,8 +187,8 @@ Public Class frmEPSRestore
         db_Command.Parameters.AddWithValue("@CompanyName", strComp)
         db_Command.Parameters.AddWithValue("@Abbr", strAbbr)
         db_Command.Parameters.AddWithValue("@Path", strPath)
-        db_Connection.Open()
         Try
+            db_Connection.Open()
             db_Command.ExecuteNonQuery()
         Catch ex As OleDbException
             MsgBox(ex.ToString, MsgBoxStyle.Critical, EPSLibrary.strErrorMsgTitle)
