@@ -203,9 +203,8 @@ Public Class frmSelect
         command.Parameters.AddWithValue("@path", strPath)
         command.Parameters.AddWithValue("@ID", dgvSelect.CurrentRow.Cells("ID").Value)
 
-        ' Open is outside the Try, so a failed open skips the message and Close.
-        command.Connection.Open()
         Try
+            command.Connection.Open()
             command.ExecuteNonQuery()
         Catch ex As OleDbException
             MsgBox(ex.ToString, MsgBoxStyle.Critical, strErrorMsgTitle)
@@ -222,8 +221,8 @@ Public Class frmSelect
             Dim command As New OleDbCommand(strQuery, New OleDbConnection(dbSys_conn.ConnectEPSSysDB))
             command.Parameters.AddWithValue("@ID", dgvSelect.CurrentRow.Cells("ID").Value)
 
-            command.Connection.Open()
             Try
+                command.Connection.Open()
                 command.ExecuteNonQuery()
                 lblPath2.Visible = False
                 txtPath2.Visible = False
