@@ -208,9 +208,8 @@ Public Class frmNewCompany
         sysCmd.Parameters.AddWithValue("@CompanyName", txtName.Text)
         sysCmd.Parameters.AddWithValue("@Abbr", txtAbbr.Text)
         sysCmd.Parameters.AddWithValue("@Path", txtPath.Text & "\" & txtAbbr.Text & ".mdb")
-        DbSysConnection.Open()
-
         Try
+            DbSysConnection.Open()
             sysCmd.ExecuteNonQuery()
 
         Catch ex As OleDb.OleDbException
