@@ -46,7 +46,8 @@ Public Class DatabaseTests
         End Get
     End Property
 
-    Private Sub NewCompany(ByVal strPassword As String)
+    ''' <summary>The New company wizard filled in and finished; returns the messages.</summary>
+    Private Function NewCompanyFinished(ByVal strPassword As String) As List(Of String)
         FinEPS.My.MyProject.Forms.frmEPSmain.btnNew.PerformClick()
         Dim frm As frmNewCompany = FinEPS.My.MyProject.Forms.frmNewCompany
         frm.btnPn1Next.PerformClick()
@@ -55,7 +56,11 @@ Public Class DatabaseTests
         frm.txtPath.Text = start.strFolder
         frm.txtPassword.Text = strPassword
         frm.txtRecomfirm.Text = strPassword
-        Assert.Empty(Messages(Sub() frm.btnFinish.PerformClick()))
+        Return Messages(Sub() frm.btnFinish.PerformClick())
+    End Function
+
+    Private Sub NewCompany(ByVal strPassword As String)
+        Assert.Empty(NewCompanyFinished(strPassword))
     End Sub
 
     ''' <summary>The screen of a menu item, as mdlMenu.ShowForm opens it under frmMDI.</summary>
@@ -152,6 +157,17 @@ Public Class DatabaseTests
         Assert.True(File.Exists(Path.Combine(start.strFolder, strAbbr & ".mdb")))
         Assert.Equal("Company " & strAbbr, clsLibrary.dtblMain("SELECT CompanyName FROM Systems").Rows(0)("CompanyName"))
         Assert.True(mdi.Visible)
+    End Sub
+
+    <Fact>
+    Public Sub NewCompanyIsRefusedWhereAFileOfItsAbbreviationLies()
+        Dim strFile As String = Path.Combine(start.strFolder, strAbbr & ".mdb")
+        File.WriteAllText(strFile, "another file")
+
+        Assert.Equal({clsErrorMsg.strClsErrorMsgSSameAbbr}, NewCompanyFinished("secret"))
+
+        Assert.Empty(CompanyList())
+        Assert.Equal("another file", File.ReadAllText(strFile))
     End Sub
 
     <Fact>
