@@ -216,6 +216,28 @@ Public Class DatabaseTests
     End Sub
 
     <Fact>
+    Public Sub OpenCompanyWhoseFileIsGoneRestoresItsBackupAndOpensTheRestoredFile()
+        NewCompany("secret")
+        mdi.Hide()
+        Dim strFile As String = strApplicationPath
+        ' A backup as frmBackUp names it, in place of the company file.
+        Dim strBackup As String = start.strFolder & "\" & strAbbr & "_20261214_2100.bak"
+        File.Move(strFile, strBackup)
+
+        Dim frmSel As New frmSelect
+        frmSel.Show()
+        Dim intRow As Integer = frmSel.dgvSelect.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("Abbr").Value) = strAbbr).Index
+        frmSel.dgvSelect.CurrentCell = frmSel.dgvSelect.Rows(intRow).Cells("CompanyName")
+        Assert.Equal({clsErrorMsg.strClsErrorMsgOriNotFound}, Messages(Sub() GetType(frmSelect).GetMethod("dgvSelect_CellClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frmSel, {frmSel.dgvSelect, New DataGridViewCellEventArgs(1, intRow)})))
+        Assert.Empty(Chosen(frmSel.OpenFileDialog, strBackup, Sub() frmSel.btnBrowse.PerformClick()))
+        frmSel.btnOk.PerformClick()
+
+        Assert.True(FinEPS.My.MyProject.Forms.frmSplashLogin.Visible)
+        Assert.True(File.Exists(strFile))
+        Assert.Equal(strFile, strApplicationPath)
+    End Sub
+
+    <Fact>
     Public Sub FiscalYearSetupSavesTheYearWithItsQuartersAndMonthsAndOpensTheMenu()
         NewCompany("secret")
         Assert.False(mdi.CompanyProfileToolStripMenuItem.Enabled)
