@@ -215,9 +215,8 @@ Public Class frmCompany
         cmd.Parameters.AddWithValue("@Abbr", rows(0)("Abbr"))
         cmd.Parameters.AddWithValue("@Path", rows(0)("Path"))
         cmd.Parameters.AddWithValue("@ID", rows(0)("ID"))
-        con.Open()
-
         Try
+            con.Open()
             cmd.ExecuteNonQuery()
         Catch ex As OleDbException
             MsgBox(ex.ToString, MsgBoxStyle.Critical, strErrorMsgTitle)
