@@ -64,8 +64,8 @@ Public Class frmDelete
         ' refused when theirs is already listed.
         Dim command As New OleDbCommand("DELETE FROM tblMain WHERE Abbr = ?", New OleDbConnection(dbSys_conn.ConnectEPSSysDB))
         command.Parameters.AddWithValue("@Abbr", strDBName)
-        command.Connection.Open()
         Try
+            command.Connection.Open()
             command.ExecuteNonQuery()
         Catch ex As OleDbException
             MsgBox(ex.ToString, MsgBoxStyle.Critical, strErrorMsgTitle)
