@@ -453,9 +453,8 @@ Partial Public Class PrefFullMarketPriceFrm
         If cboRed.SelectedIndex = 2 Then
             Try
                 Dim mydate As Date
-                ' The string is converted to a Date with the current culture's parsing. Any
-                ' failure in this block is swallowed by the Catch below.
-                mydate = "31 Dec 2999"
+                ' Any failure in this block is swallowed by the Catch below.
+                mydate = New Date(2999, 12, 31)
                 dtpExpiry.Value = mydate
                 dtpExpiry.Enabled = False
                 intRowIndex = htbl.Count / 6
