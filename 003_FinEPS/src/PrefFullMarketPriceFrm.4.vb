@@ -167,10 +167,10 @@ Partial Public Class PrefFullMarketPriceFrm
                     .Add(btnRemove.Name, btnRemove)
                 End With
 
-                ' A later row that has started stays editable only while its end date is after
-                ' today. If it has not started, its controls keep their default enabled state.
+                ' A later row that has started stays editable only while its end date is not yet
+                ' past. If it has not started, its controls keep their default enabled state.
                 If dtpFrom.Value < Date.Today = True Then
-                    If dtpTo.Value > Date.Today = True Then
+                    If dtpTo.Value >= Date.Today = True Then
                         dtpTo.Enabled = True
                         txtNoPS.Enabled = True
                         txtNoOS.Enabled = True
