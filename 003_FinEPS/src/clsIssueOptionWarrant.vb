@@ -104,8 +104,9 @@ Public Class clsIssueOptionWarrant
         Dim objCtrl5 As Control
         Dim btnRemove As Button
 
-        ' Only the last character of the button name is read, so "btnRemove3" gives row "3".
-        strIndex = btn.Name.Substring(btn.Name.Length - 1)
+        ' The row number is the text after "btnRemove", so "btnRemove3" gives row "3" and
+        ' "btnRemove12" gives row "12".
+        strIndex = btn.Name.Substring("btnRemove".Length)
         intLocationY = btn.Location.Y
 
         For Each objCtrl In objPanel.Controls
