@@ -275,13 +275,12 @@ Public Class clsIssueOptionWarrant
             Dim objCtrl6 As Control
             Dim btnRemove As Button
 
-            ' The passes repeat once per row. Controls are kept when their name contains a row-1
-            ' name.
+            ' The passes repeat once per row. Controls are kept when their name is a row-1 name.
             For intSubCounter = 1 To intStartIndex
                 For Each objCtrl10 In objPanel.Controls
                     If TypeOf (objCtrl10) Is LorviRix.TSi_DateTimePicker Then
                         dtpExpiry = CType(objCtrl10, LorviRix.TSi_DateTimePicker)
-                        If Not dtpExpiry.Name.IndexOf("dtpFrom1") <> -1 And Not dtpExpiry.Name.IndexOf("dtpTo1") <> -1 Then
+                        If dtpExpiry.Name <> "dtpFrom1" And dtpExpiry.Name <> "dtpTo1" Then
                             objPanel.Controls.Remove(dtpExpiry)
                         End If
                     End If
@@ -289,8 +288,8 @@ Public Class clsIssueOptionWarrant
                 For Each objCtrl7 In objPanel.Controls
                     If TypeOf (objCtrl7) Is TextBox Then
                         txtEPrice = CType(objCtrl7, TextBox)
-                        If Not txtEPrice.Name.IndexOf("txtPrice1") <> -1 And Not txtEPrice.Name.IndexOf("txtExPrice1") <> -1 And Not txtEPrice.Name.IndexOf("txtNoPS1") <> -1 _
-                        And Not txtEPrice.Name.IndexOf("txtNoOS1") <> -1 And Not txtEPrice.Name.IndexOf("txtRatio1") <> -1 Then
+                        If txtEPrice.Name <> "txtPrice1" And txtEPrice.Name <> "txtExPrice1" And txtEPrice.Name <> "txtNoPS1" _
+                        And txtEPrice.Name <> "txtNoOS1" And txtEPrice.Name <> "txtRatio1" Then
                             objPanel.Controls.Remove(txtEPrice)
                         End If
                     End If
@@ -298,7 +297,7 @@ Public Class clsIssueOptionWarrant
                 For Each objCtrl11 In objPanel.Controls
                     If TypeOf (objCtrl11) Is LorviRix.TSi_TextBox Then
                         txt = CType(objCtrl11, LorviRix.TSi_TextBox)
-                        If Not txt.Name.IndexOf("txtPrice1") <> -1 And Not txt.Name.IndexOf("txtNoPS1") <> -1 And Not txt.Name.IndexOf("txtNoOS1") <> -1 Then
+                        If txt.Name <> "txtPrice1" And txt.Name <> "txtNoPS1" And txt.Name <> "txtNoOS1" Then
                             objPanel.Controls.Remove(txt)
                         End If
                     End If
@@ -306,7 +305,7 @@ Public Class clsIssueOptionWarrant
                 For Each objCtrl6 In objPanel.Controls
                     If TypeOf (objCtrl6) Is Button Then
                         btnRemove = CType(objCtrl6, Button)
-                        If Not btnRemove.Name.IndexOf("btnRemove1") <> -1 Then
+                        If btnRemove.Name <> "btnRemove1" Then
                             objPanel.Controls.Remove(btnRemove)
                         End If
                     End If
