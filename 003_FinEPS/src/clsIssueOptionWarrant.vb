@@ -253,6 +253,7 @@ Public Class clsIssueOptionWarrant
                 htbl("btnRemove" & intStartIndex - 1).enabled = True
             End If
         Catch exec As Exception
+            MsgBox(exec.ToString, MsgBoxStyle.Critical, strErrorMsgTitle)
         End Try
 
         ' Rows sit 30 pixels apart. Start index 4 at Y 150 becomes 3 at Y 120. The result array
