@@ -140,7 +140,7 @@ Partial Public Class IssueConvLSFrm
                     dtpDate.Value = .Item("IssueDate")
                     txtFacevalue.Text = CType(.Item("FaceValue"), Double).ToString("N2")
                     dtpExpiry.Value = .Item("ExpiryDate")
-                    txtRemarks.Text = .Item("Remarks")
+                    txtRemarks.Text = .Item("Remarks").ToString
                     txtInterest.Text = .Item("Interest")
                     ' ReadInterest keeps the loaded rate apart from the text box, which the user
                     ' can change.
