@@ -136,6 +136,18 @@ Public Class IssuanceScreensTests
     End Sub
 
     <Fact>
+    Public Sub EditedLoanStocksExpiryBeforeItsLastConversionIsRefused()
+        Execute("INSERT INTO LoanStock(SubCategoryID, IssueDate, ExpiryDate, FaceValue, LoanStockBalance, Redeemable, Remarks, Interest, TypeOfShareID) VALUES(5, #01 Jan 2024#, #31 Dec 2026#, 100000, 100000, True, '', 5, 11)",
+                "INSERT INTO LoanStockRatio(LoanStockID, ConvStartDate, ConvEndDate, ConvFrom, ConvTo) VALUES(1, #01 Jan 2024#, #31 Dec 2026#, 100, 1)",
+                "INSERT INTO LoanStockTrans(LoanStockID, LSRatioID, PeriodYearId, TransDate, NoOfLSShares, NoOfOrdShares, ActualConvRatioFrom, ActualConvRatioTo, MethodOfComputation, TypeOfShareID) VALUES(1, 1, 1, #01 Jun 2025#, 100, 1, 100, 1, 1, 12)")
+        Dim frm As IssueConvLSFrm = Opened(Of IssueConvLSFrm)()
+        DoubleClick(frm.dgvLoanStock.Rows(0).Cells("Name"))
+        frm.dtpExpiry.Value = #3/31/2025#
+        Assert.Equal({clsErrorMsg.strClsErrorMsgEditExpiryDate("01 Jun 2025", "Conversion")}, Messages(Sub() Leave(frm.dtpExpiry)))
+        Assert.Equal(#12/31/2026#, frm.dtpExpiry.Value)
+    End Sub
+
+    <Fact>
     Public Sub ConvertiblePreferenceSharesFirstPeriodStartsOnItsIssueDate()
         Dim frm As PrefFullMarketPriceFrm = Opened(Of PrefFullMarketPriceFrm)()
         frm.btnAddNew.PerformClick()
