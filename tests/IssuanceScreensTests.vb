@@ -19,10 +19,10 @@ Public Class IssuanceScreensTests
         Return {"2, 'ESOS', 'ESOS', 4, 1", "3, 'Warrant A', 'Warrant A', 5, 1", "4, 'NCPS', 'NCPS', 6, 1", "5, 'CLS A', 'CLS A', 3, 0", "6, 'CPS A', 'CPS A', 2, 1"}
     End Function
 
-    ''' <summary>Leaving the date picker as the user does, which runs its Validated and then its LostFocus handlers.</summary>
-    Private Shared Sub Leave(ByVal dtp As DateTimePicker)
+    ''' <summary>Leaving the control as the user does, which runs its Validated and then its LostFocus handlers.</summary>
+    Private Shared Sub Leave(ByVal ctl As Control)
         For Each strEvent As String In {"OnValidated", "OnLostFocus"}
-            GetType(Control).GetMethod(strEvent, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(dtp, {EventArgs.Empty})
+            GetType(Control).GetMethod(strEvent, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(ctl, {EventArgs.Empty})
         Next
     End Sub
 
@@ -191,6 +191,23 @@ Public Class IssuanceScreensTests
 
         Dim dtbl As DataTable = dtblMain("SELECT MainID, IssueDate FROM ImpactOfRevise ORDER BY MainID")
         Assert.Equal({"2 01 Mar 2020", intMainID & " 01 Feb 2024"}, dtbl.Rows.Cast(Of DataRow).Select(Function(drow) drow(0) & " " & CDate(drow(1)).ToString("dd MMM yyyy")))
+    End Sub
+
+    ''' <summary>Clearing the amount of an issue opened to edit and leaving the box, before Save checks it.</summary>
+    <Theory>
+    <InlineData("IssueConvLSFrm", "dgvLoanStock", "txtFacevalue")>
+    <InlineData("PrefFullMarketPriceFrm", "dgvPreference", "txtNoIssue")>
+    Public Sub ClearedAmountOfAnEditedIssueIsLeftWithoutAnError(ByVal strScreen As String, ByVal strGrid As String, ByVal strBox As String)
+        Execute("INSERT INTO LoanStock(SubCategoryID, IssueDate, ExpiryDate, FaceValue, LoanStockBalance, Redeemable, Remarks, Interest, TypeOfShareID) VALUES(5, #01 Jan 2024#, #31 Dec 2026#, 100000, 100000, True, '', 5, 11)",
+                "INSERT INTO LoanStockRatio(LoanStockID, ConvStartDate, ConvEndDate, ConvFrom, ConvTo) VALUES(1, #01 Jan 2024#, #31 Dec 2026#, 100, 1)",
+                "INSERT INTO PrefShare(SubCategoryID, IssueDate, ExpiryDate, IssuePrice, NoOfShares, PrefShareBalance, Redeemable, Remarks, Dividend, TypeOfShareID) VALUES(6, #01 Jan 2024#, #31 Dec 2026#, 1, 1000, 1000, True, '', 0, 9)",
+                "INSERT INTO PrefShareRatio(PrefShareID, ConvStartDate, ConvEndDate, ConvRateFrom, ConvRateTo) VALUES(1, #01 Jan 2024#, #31 Dec 2026#, 1, 1)")
+        Dim frm As Form = Opened(strScreen)
+        DoubleClick(Ctl(Of DataGridView)(frm, strGrid).Rows(0).Cells("Name"))
+        Dim txt As TextBox = Ctl(Of TextBox)(frm, strBox)
+        txt.Text = ""
+        Assert.Empty(Messages(Sub() Leave(txt)))
+        Assert.Equal("", txt.Text)
     End Sub
 
     ''' <summary>500,000 redeemable shares at 1.20 issued 1 Mar 2020, expiring 28 Feb 2025, 5% dividend.</summary>
