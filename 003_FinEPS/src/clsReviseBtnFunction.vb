@@ -57,7 +57,7 @@ Module clsReviseBtnFunction
     End Sub
 
     ''' <summary>
-    ''' Returns "1" for a blank or null ratio side, as saveRecord stores it.
+    ''' Returns "1" for a blank or null value of a temp ratio row, as saveRecord stores it.
     ''' </summary>
     Private Function RatioOrOne(ByVal value As Object) As Object
         If IsDBNull(value) OrElse CStr(value) = "" Then Return "1"
@@ -1056,7 +1056,7 @@ Module clsReviseBtnFunction
                             strMaxSQL = "INSERT INTO ShareRevisionOption(OrdShareID, OptionID, OptionsSubCatID, OptionsIssueDate, OptionsFrom, OptionsTo, OptionsMktPrice, OptionsExecPrice, RevisionType)" & _
                             "Values(?, ?, ?, ?, ?, ?, ?, ?, ?)"
 
-                            ExecuteParameterized(cmdUpdateCommand, strMaxSQL, intID, .Rows(i)("OptionID"), .Rows(i)("SubID"), CDate(formatDate(.Rows(i)("IssueDate"))), CInt(RatioOrOne(.Rows(i)("Rfrom"))), CInt(RatioOrOne(.Rows(i)("Rto"))), CDec(.Rows(i)("RatioMP")), CDec(.Rows(i)("RatioExcercise")), intType)
+                            ExecuteParameterized(cmdUpdateCommand, strMaxSQL, intID, .Rows(i)("OptionID"), .Rows(i)("SubID"), CDate(formatDate(.Rows(i)("IssueDate"))), CInt(RatioOrOne(.Rows(i)("Rfrom"))), CInt(RatioOrOne(.Rows(i)("Rto"))), CDec(RatioOrOne(.Rows(i)("RatioMP"))), CDec(RatioOrOne(.Rows(i)("RatioExcercise"))), intType)
                         Next
 
                     End If
@@ -1083,7 +1083,7 @@ Module clsReviseBtnFunction
                         strMaxSQL = "INSERT INTO OptionPriceRevised(OptionID, OptionExercisePriceID, OrdinaryShareID, RevisedPrice, RevisionType, PreviousConvPrice)" & _
                         "Values(?, ?, ?, ?, ?, ?)"
 
-                        ExecuteParameterized(cmdUpdateCommand, strMaxSQL, .Rows(i)("EOID"), .Rows(i)("EID"), intID, CDec(CDbl(.Rows(i)("RevisePrice")).ToString("N4")), intType, CDec(CDbl(.Rows(i)("ConvertPrice")).ToString("N4")))
+                        ExecuteParameterized(cmdUpdateCommand, strMaxSQL, .Rows(i)("EOID"), .Rows(i)("EID"), intID, CDec(CDbl(ValueOrFallback(.Rows(i)("RevisePrice"), .Rows(i)("ConvertPrice"))).ToString("N4")), intType, CDec(CDbl(.Rows(i)("ConvertPrice")).ToString("N4")))
                     Next
                 End If
             End With
@@ -1102,7 +1102,7 @@ Module clsReviseBtnFunction
                             strMaxSQL = "INSERT INTO ShareRevisionWarrant(OrdShareID, WarrantSubCatID, WarrantFrom, WarrantTo, WarrantMktPrice, WarrantExecPrice, RevisionType)" & _
                                        "Values(?, ?, ?, ?, ?, ?, ?)"
 
-                            ExecuteParameterized(cmdUpdateCommand, strMaxSQL, intID, .Rows(i)("SubID"), CInt(RatioOrOne(.Rows(i)("Rfrom"))), CInt(RatioOrOne(.Rows(i)("Rto"))), CDec(.Rows(i)("RatioMP")), CDec(.Rows(i)("RatioExcercise")), intType)
+                            ExecuteParameterized(cmdUpdateCommand, strMaxSQL, intID, .Rows(i)("SubID"), CInt(RatioOrOne(.Rows(i)("Rfrom"))), CInt(RatioOrOne(.Rows(i)("Rto"))), CDec(RatioOrOne(.Rows(i)("RatioMP"))), CDec(RatioOrOne(.Rows(i)("RatioExcercise"))), intType)
                         Next
                     End If
                 End With
@@ -1129,7 +1129,7 @@ Module clsReviseBtnFunction
                         strMaxSQL = "INSERT INTO OptionPriceRevised(OptionID, OptionExercisePriceID, OrdinaryShareID, RevisedPrice, RevisionType, PreviousConvPrice)" & _
                         "Values(?, ?, ?, ?, ?, ?)"
 
-                        ExecuteParameterized(cmdUpdateCommand, strMaxSQL, .Rows(i)("EOID"), .Rows(i)("EID"), intID, CDec(CDbl(.Rows(i)("RevisePrice")).ToString("N4")), intType, CDec(CDbl(.Rows(i)("ConvertPrice")).ToString("N4")))
+                        ExecuteParameterized(cmdUpdateCommand, strMaxSQL, .Rows(i)("EOID"), .Rows(i)("EID"), intID, CDec(CDbl(ValueOrFallback(.Rows(i)("RevisePrice"), .Rows(i)("ConvertPrice"))).ToString("N4")), intType, CDec(CDbl(.Rows(i)("ConvertPrice")).ToString("N4")))
                     Next
                 End If
             End With
