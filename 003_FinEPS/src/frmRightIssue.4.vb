@@ -82,7 +82,7 @@ Partial Public Class frmRightIssue
             MsgBox(clsErrorMsg.strClsErrorMsgOrdCurrentEntitlement, MsgBoxStyle.Exclamation, EPSLibrary.strErrorMsgTitle)
             Exit Sub
         End If
-        If txtRatioTo.Text = "" OrElse Not IsNumeric(txtRatioTo.Text) Then
+        If txtRatioTo.Text = "" OrElse Not IsNumeric(txtRatioTo.Text) OrElse CInt(txtRatioTo.Text) = 0 Then
             MsgBox(clsErrorMsg.strClsErrorMsgOrdRevEntitlement, MsgBoxStyle.Exclamation, EPSLibrary.strErrorMsgTitle)
             Exit Sub
         End If
@@ -432,7 +432,7 @@ Partial Public Class frmRightIssue
 
     Private Sub btnConv_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnConv.Click
         If cboPrefSub.Text <> "" Then
-            If txtPrefFrom.Text = "" Then
+            If txtPrefFrom.Text = "" OrElse (IsNumeric(txtPrefFrom.Text) AndAlso CInt(txtPrefFrom.Text) = 0) Then
                 MsgBox(clsErrorMsg.strClsErrorMsgOrdCurrentEntitlement, MsgBoxStyle.Exclamation, EPSLibrary.strErrorMsgTitle)
                 Exit Sub
             End If
@@ -468,7 +468,7 @@ Partial Public Class frmRightIssue
     ''' reason.
     ''' </summary>
     Private Sub prefRecalculate(ByVal strFrom As String, ByVal strTo As String, ByVal strSub As String, ByVal blnClearDGV As Boolean)
-        If strFrom = "" Then
+        If strFrom = "" OrElse (IsNumeric(strFrom) AndAlso CInt(strFrom) = 0) Then
             MsgBox(clsErrorMsg.strClsErrorMsgOrdCurrentEntitlement, MsgBoxStyle.Exclamation, EPSLibrary.strErrorMsgTitle)
             Exit Sub
         End If
