@@ -191,7 +191,7 @@ Partial Public Class frmRightIssue
         Dim IND, i, rowcount As Integer
         Dim TemPDataTable As DataTable
         Dim rowa As DataGridViewRow
-        If strFrom = "" Then
+        If strFrom = "" OrElse (IsNumeric(strFrom) AndAlso CInt(strFrom) = 0) Then
             MsgBox(clsErrorMsg.strClsErrorMsgOrdCurrentEntitlement, MsgBoxStyle.Exclamation, strErrorMsgTitle)
         ElseIf strTo = "" Then
             MsgBox(clsErrorMsg.strClsErrorMsgOrdRevEntitlement, MsgBoxStyle.Exclamation, strErrorMsgTitle)
@@ -258,7 +258,7 @@ Partial Public Class frmRightIssue
     End Sub
     Private Sub btnLSLoad_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnLSLoad.Click
         If cboLSSub.Text <> "" Then
-            If txtLSFrom.Text = "" Then
+            If txtLSFrom.Text = "" OrElse (IsNumeric(txtLSFrom.Text) AndAlso CInt(txtLSFrom.Text) = 0) Then
                 MsgBox(clsErrorMsg.strClsErrorMsgOrdCurrentEntitlement, MsgBoxStyle.Exclamation, strErrorMsgTitle) : Exit Sub
             ElseIf txtLSTo.Text = "" Then
                 MsgBox(clsErrorMsg.strClsErrorMsgOrdRevEntitlement, MsgBoxStyle.Exclamation, strErrorMsgTitle) : Exit Sub
