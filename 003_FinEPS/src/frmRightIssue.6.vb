@@ -294,7 +294,7 @@ Partial Public Class frmRightIssue
 
         Dim r As DataRow
 
-        If strFrom = "" Then
+        If strFrom = "" OrElse (IsNumeric(strFrom) AndAlso CInt(strFrom) = 0) Then
             MsgBox(clsErrorMsg.strClsErrorMsgOrdCurrentEntitlement, MsgBoxStyle.Exclamation, strErrorMsgTitle)
             Exit Sub
         End If
