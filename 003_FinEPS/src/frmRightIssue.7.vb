@@ -47,7 +47,7 @@ Partial Public Class frmRightIssue
     Private Sub btnOptBonus_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnOptBonus.Click
         ' With no subsidiary chosen, the click does nothing and shows no message.
         If cboSub.Text <> "" Then
-            If txtOptionFrom.Text = "" Then
+            If txtOptionFrom.Text = "" OrElse (IsNumeric(txtOptionFrom.Text) AndAlso CInt(txtOptionFrom.Text) = 0) Then
                 MsgBox(clsErrorMsg.strClsErrorMsgOrdCurrentEntitlement, MsgBoxStyle.Exclamation, EPSLibrary.strErrorMsgTitle)
             ElseIf txtOptionTo.Text = "" Then
                 MsgBox(clsErrorMsg.strClsErrorMsgOrdRevEntitlement, MsgBoxStyle.Exclamation, EPSLibrary.strErrorMsgTitle)
