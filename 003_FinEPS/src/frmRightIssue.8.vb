@@ -205,7 +205,7 @@ Partial Public Class frmRightIssue
     Private Sub btnWRAllocate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnWRAllocate.Click
 
         If cboWRSub.Text <> "" Then
-            If txtWRFrom.Text = "" Then
+            If txtWRFrom.Text = "" OrElse (IsNumeric(txtWRFrom.Text) AndAlso CInt(txtWRFrom.Text) = 0) Then
                 MsgBox(clsErrorMsg.strClsErrorMsgOrdCurrentEntitlement, MsgBoxStyle.Exclamation, EPSLibrary.strErrorMsgTitle)
             ElseIf txtWarrant.Text = "" Then
                 MsgBox(clsErrorMsg.strClsErrorMsgOrdRevEntitlement, MsgBoxStyle.Exclamation, EPSLibrary.strErrorMsgTitle)
