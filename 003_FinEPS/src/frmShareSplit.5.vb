@@ -126,7 +126,7 @@ Partial Public Class frmShareSplit
         Dim r As DataGridViewRow
         Dim i As Integer
 
-        If strFrom = "" Then
+        If strFrom = "" OrElse (IsNumeric(strFrom) AndAlso CInt(strFrom) = 0) Then
             MsgBox(clsErrorMsg.strClsErrorMsgOrdCurrentEntitlement, MsgBoxStyle.Exclamation, EPSLibrary.strErrorMsgTitle)
         ElseIf strTo = "" Then
             MsgBox(clsErrorMsg.strClsErrorMsgOrdRevEntitlement, MsgBoxStyle.Exclamation, EPSLibrary.strErrorMsgTitle)
@@ -222,7 +222,7 @@ Partial Public Class frmShareSplit
     Private Sub btnLSLoad_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnLSLoad.Click
         ' With no subsidiary chosen, Load does nothing.
         If Not cboLSSub.Text = "" Then
-            If txtLSFrom.Text = "" Then
+            If txtLSFrom.Text = "" OrElse (IsNumeric(txtLSFrom.Text) AndAlso CInt(txtLSFrom.Text) = 0) Then
                 MsgBox(clsErrorMsg.strClsErrorMsgOrdCurrentEntitlement, MsgBoxStyle.Exclamation, EPSLibrary.strErrorMsgTitle)
             ElseIf txtLSTo.Text = "" Then
                 MsgBox(clsErrorMsg.strClsErrorMsgOrdRevEntitlement, MsgBoxStyle.Exclamation, EPSLibrary.strErrorMsgTitle)
