@@ -169,7 +169,7 @@ Partial Public Class frmShareSplit
 
         Dim OptionDataGridRowIndex As Integer
 
-        If strFrom = "" Then
+        If strFrom = "" OrElse (IsNumeric(strFrom) AndAlso CInt(strFrom) = 0) Then
 
             MsgBox(clsErrorMsg.strClsErrorMsgOrdCurrentEntitlement, MsgBoxStyle.Exclamation, strErrorMsgTitle)
 
@@ -464,7 +464,7 @@ Partial Public Class frmShareSplit
     ''' </summary>
     Private Sub btnOptBonus_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOptBonus.Click
         If Not cboSub.Text = "" Then
-            If txtOptionFrom.Text = "" Then
+            If txtOptionFrom.Text = "" OrElse (IsNumeric(txtOptionFrom.Text) AndAlso CInt(txtOptionFrom.Text) = 0) Then
 
                 MsgBox(clsErrorMsg.strClsErrorMsgOrdCurrentEntitlement, MsgBoxStyle.Exclamation, strErrorMsgTitle)
 
