@@ -517,7 +517,7 @@ Partial Public Class frmShareSplit
 
     Private Sub btnWRAllocate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnWRAllocate.Click
         If Not cboWRSub.Text = "" Then
-            If txtWRFrom.Text = "" Then
+            If txtWRFrom.Text = "" OrElse (IsNumeric(txtWRFrom.Text) AndAlso CInt(txtWRFrom.Text) = 0) Then
                 MsgBox(clsErrorMsg.strClsErrorMsgOrdCurrentEntitlement, MsgBoxStyle.Exclamation, strErrorMsgTitle)
             ElseIf txtWarrant.Text = "" Then
                 MsgBox(clsErrorMsg.strClsErrorMsgOrdRevEntitlement, MsgBoxStyle.Exclamation, strErrorMsgTitle)
