@@ -78,6 +78,30 @@ Public Class ShareIssueReportTests
     End Sub
 
     <Fact>
+    Public Sub SplitOfNoExistingShareAndRightsAtNoPriceAreRefused()
+        Dim frm As frmShareSplit = Opened(Of frmShareSplit)()
+        frm.btnNew.PerformClick()
+        frm.dpIssueDate.Text = "01 Jul 2024"
+        frm.btnNext.PerformClick()
+        frm.txtRatioFrom.Text = "0"
+        frm.txtRatioTo.Text = "2"
+        Assert.Equal({clsErrorMsg.strClsErrorMsgOrdExistOrd}, Messages(Sub() frm.btnLoad.PerformClick()))
+        Assert.Equal(0, frm.dgvShareSplit.Rows.Count)
+
+        Dim frmRight As frmRightIssue = Opened(Of frmRightIssue)()
+        frmRight.btnNew.PerformClick()
+        frmRight.dpIssueDate.Text = "01 Jul 2024"
+        frmRight.btnNext.PerformClick()
+        frmRight.txtRatioFrom.Text = "1"
+        frmRight.txtRatioTo.Text = "4"
+        frmRight.btnLoad.PerformClick()
+        frmRight.txtCumRight.Text = "1.00"
+        frmRight.txtIssuePrice.Text = "0"
+        Assert.Equal({clsYesNo.strClsYesNoShareIssue, clsErrorMsg.strClsErrorMsgOrdSPriceZero}, Messages(Sub() frmRight.btnSave.PerformClick()))
+        Assert.Equal(0, frmRight.dgvRight.Rows.Count)
+    End Sub
+
+    <Fact>
     Public Sub BuyBackLowersTheSharesFromItsDate()
         Dim frm As shareBuyBackFrm = Opened(Of shareBuyBackFrm)()
         frm.btnNew.PerformClick()
