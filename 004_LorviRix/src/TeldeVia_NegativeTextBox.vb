@@ -87,7 +87,7 @@ Public Class TeldeVia_NegativeTextBox
     Private Sub TeldeVia_NegativeTextBox_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles MyBase.KeyPress
         'KeyPress of Numeric Text Box
         Try
-            If e.KeyChar <> ChrW(Keys.Back) Then
+            If e.KeyChar <> ChrW(Keys.Back) AndAlso Not Char.IsControl(e.KeyChar) Then
                 If Not strDataType Is Nothing Then
                     If strDataType.ToLower = "decimal" Then
                         If e.KeyChar = "." And Text.IndexOf(".") > 0 Then
@@ -205,13 +205,14 @@ Public Class TeldeVia_NegativeTextBox
 
             End If
         Catch ex As Exception
-            ' Any conversion that fails while typing resets the box to "0".
-            Text = "0"
+            ' Any conversion that fails while typing rejects the key and leaves the text as it is.
+            e.Handled = True
         End Try
     End Sub
 
     Private Sub TeldeVia_NegativeTextBox_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseDown
         If e.Button = MouseButtons.Right Then
+            If TypeOf Me.ContextMenu Is TeldeVia_ContextMenu Then Me.ContextMenu.Dispose()
             Dim objContextMenu As New TeldeVia_ContextMenu
             ' Late-bound assignment. It needs Option Strict Off.
             sender.contextmenu = objContextMenu
