@@ -220,6 +220,7 @@ Public Class TeldeVia_DateSelector
 
         If e.Button = Windows.Forms.MouseButtons.Right Then
 
+            If TypeOf txtYear.ContextMenu Is TeldeVia_ContextMenu Then txtYear.ContextMenu.Dispose()
             Dim ctlMenu As New TeldeVia_ContextMenu()
 
             sender.contextmenu = ctlMenu
