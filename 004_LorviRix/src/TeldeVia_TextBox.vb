@@ -126,6 +126,7 @@ Public Class TeldeVia_TextBox
             If e.KeyChar <> ChrW(Keys.Back) Then
                 If Not strDataType Is Nothing Then
                     If strDataType.ToLower = "decimal" Then
+                        If Char.IsControl(e.KeyChar) Then Return
                         If e.KeyChar = "." AndAlso Text.IndexOf(".") > 0 Then
                             e.Handled = True
                             Return
@@ -237,6 +238,7 @@ Public Class TeldeVia_TextBox
     Private Sub TeldeVia_TextBox_MouseDown(ByVal sender As Object, _
                                     ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseDown
         If e.Button = MouseButtons.Right Then
+            If TypeOf Me.ContextMenu Is LorviRix.TeldeVia_ContextMenu Then Me.ContextMenu.Dispose()
             Dim m As New LorviRix.TeldeVia_ContextMenu
             ' The assignment is late-bound through Object, and a new menu is built per right
             ' click.
