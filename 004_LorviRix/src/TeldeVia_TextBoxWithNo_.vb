@@ -150,6 +150,7 @@ Public Class TeldeVia_TextboxWithNo_
     Private Sub TeldeVia_TextboxWithNo__MouseDown(ByVal sender As Object, _
                                     ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseDown
         If e.Button = MouseButtons.Right Then
+            If TypeOf Me.ContextMenu Is LorviRix.TeldeVia_ContextMenu Then Me.ContextMenu.Dispose()
             Dim m As New LorviRix.TeldeVia_ContextMenu
             ' The assignment is late-bound through Object, and a new menu is built per right
             ' click.
