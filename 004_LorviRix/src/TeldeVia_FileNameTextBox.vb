@@ -53,7 +53,7 @@ Public Class TeldeVia_FileNameTextbox
 
     Private Sub TeldeVia_FileNameTextbox_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles MyBase.KeyPress
         'KeyPress of Numeric Text Box
-        If e.KeyChar = ChrW(Keys.Back) Then
+        If Char.IsControl(e.KeyChar) Then
             'do nothing
         Else
             If Not strDataType Is Nothing Then
@@ -108,7 +108,7 @@ Public Class TeldeVia_FileNameTextbox
                 If strDataType.ToLower = "integer" Then
                     ' Integers get group separators, e.g. "1234567" becomes "1,234,567" where
                     ' comma groups thousands.
-                    Text = CInt(Text).ToString("N0")
+                    Text = CDbl(Text).ToString("N0")
                 ElseIf strDataType.ToLower = "decimal" Then
                     ' Formats with DecimalPoint places. For example, 2 gives "N2", which turns
                     ' 1234.5 into "1,234.50".
@@ -118,8 +118,7 @@ Public Class TeldeVia_FileNameTextbox
                 End If
             End If
         Catch ex As Exception
-            ' Text that fails to convert, including an integer beyond Integer range, is replaced
-            ' by "0".
+            ' Text that fails to convert is replaced by "0".
             Text = "0"
         End Try
         Me.BackColor = Color.White
