@@ -113,12 +113,12 @@ Public Class TeldeVia_PasswordTextBox
                             Me.TextLength - (Text.IndexOf(".") + 1) >= Me.intDecimalPoint Then
                             e.Handled = True
                         End If
-                    Else
+                    ElseIf Not Char.IsControl(e.KeyChar) Then
                         e.Handled = True
                     End If
                     '-------For INTEGER DataType
                 ElseIf strDataType.ToLower = "integer" _
-                    AndAlso (Not Char.IsDigit(e.KeyChar)) Then
+                    AndAlso (Not Char.IsDigit(e.KeyChar)) AndAlso Not Char.IsControl(e.KeyChar) Then
                     e.Handled = True
                 ElseIf strDataType.ToLower = "string" _
                     AndAlso (Not Char.IsLetterOrDigit(e.KeyChar)) Then
@@ -133,11 +133,11 @@ Public Class TeldeVia_PasswordTextBox
               ByVal e As System.EventArgs) Handles MyBase.LostFocus
         ' '---Use try catch block to avoid error in the conversion
         Try
-            ' A failed or out-of-range conversion lands in the Catch and leaves "0". Formats
+            ' A failed conversion lands in the Catch and leaves "0". Formats
             ' follow the current culture, e.g. "3.5" with DecimalPoint 2 shows "3.50".
             If Me.Text <> "" AndAlso Not strDataType Is Nothing Then
                 If strDataType.ToLower = "integer" Then
-                    Me.Text = CInt(Me.Text).ToString("N0")
+                    Me.Text = CDbl(Me.Text).ToString("N0")
                 ElseIf strDataType.ToLower = "decimal" Then
                     Me.Text = CDbl(Me.Text).ToString("N" & intDecimalPoint)
                 End If
