@@ -78,9 +78,9 @@ Public Class TeldeVia_PasswordWithNoSTTextBox
         Try
             If Me.Text <> "" AndAlso Not strDataType Is Nothing Then
                 If strDataType.ToLower = "integer" Then
-                    ' CInt fails beyond the Int32 range and the Catch then sets "0". N0 adds group
+                    ' CDbl formats values beyond the Int32 range too. N0 adds group
                     ' separators for the current culture.
-                    Me.Text = CInt(Me.Text).ToString("N0")
+                    Me.Text = CDbl(Me.Text).ToString("N0")
                 ElseIf strDataType.ToLower = "decimal" Then
                     ' For example, DecimalPoint 2 turns "3.5" into "3.50".
                     Me.Text = CDbl(Me.Text).ToString("N" & intDecimalPoint)
@@ -105,8 +105,8 @@ Public Class TeldeVia_PasswordWithNoSTTextBox
     Private Sub TeldeVia_PasswordWithNoSTTextBox_KeyPress(ByVal sender As Object, _
            ByVal e As KeyPressEventArgs) Handles MyBase.KeyPress
 
-        '---catches Backspace key
-        If e.KeyChar <> ChrW(Keys.Back) Then
+        '---catches Backspace and other control keys (such as clipboard shortcuts)
+        If e.KeyChar <> ChrW(Keys.Back) AndAlso Not Char.IsControl(e.KeyChar) Then
             '----------------------------------------------------------------------------------
             '------for DECIMAL DataType
             '-----if DataType is specified as "DECIMAL", then only accept valid numeric values
