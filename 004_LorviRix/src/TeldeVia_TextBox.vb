@@ -51,11 +51,11 @@ Public Class TeldeVia_TextBox
 
 #Region "Properties"
     ''' <summary>
-    ''' The field starts as Nothing despite the DefaultValue, so no key is filtered or capped until
+    ''' The field starts as Nothing, so no key is filtered or capped until
     ''' it is set.
     ''' </summary>
     <System.ComponentModel.Category("FMerge_Property")> _
-    <System.ComponentModel.DefaultValue("String")> _
+    <System.ComponentModel.DefaultValue(CType(Nothing, String))> _
     Public Property DataType() As String
         Get
             Return strDataType
