@@ -38,10 +38,10 @@ Public Class TeldeVia_PasswordWithNoSTTextBox
 #Region "Properties"
 
     ''' <summary>
-    ''' The field starts as Nothing despite the attribute, which lets every key through. Case is
+    ''' The field starts as Nothing, which lets every key through. Case is
     ''' ignored, and unknown values filter nothing.
     ''' </summary>
-    <System.ComponentModel.DefaultValue("String")> _
+    <System.ComponentModel.DefaultValue(CType(Nothing, String))> _
     Public Property DataType() As String
         Get
             Return strDataType
