@@ -38,10 +38,10 @@ Public Class TeldeVia_PasswordTextBox
 #Region "Properties"
 
     ''' <summary>
-    ''' The attribute only guides the designer: the field starts as Nothing, which lets every key
+    ''' The field starts as Nothing, which lets every key
     ''' through. Case is ignored, and values other than decimal, integer or string filter nothing.
     ''' </summary>
-    <System.ComponentModel.DefaultValue("String")> _
+    <System.ComponentModel.DefaultValue(CType(Nothing, String))> _
     Public Property DataType() As String
         Get
             Return strDataType
