@@ -23,7 +23,7 @@ Public Class TeldeVia_NegativeTextBox
         intMaxLength = 10
     End Sub
 
-    <DefaultValue("String")> _
+    <DefaultValue(CType(Nothing, String))> _
     <Category("FMerge_Property")> _
     Public Property DataType() As String
         Get
