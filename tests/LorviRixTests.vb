@@ -27,6 +27,17 @@ Public Class LorviRixTests
     End Sub
 
     <Fact>
+    Public Sub NumericBoxesKeepWhatTheUserEntered()
+        Dim txtInteger As New TSi_TextBox With {.DataType = "Integer", .Text = "12a"}
+        Type(txtInteger, "3")
+        Assert.Equal("12a", txtInteger.Text)
+
+        Dim txtWithNo As New TSi_TextboxWithNo_ With {.DataType = "Integer", .Text = "3000000000"}
+        GetType(Control).GetMethod("OnLostFocus", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(txtWithNo, {EventArgs.Empty})
+        Assert.Equal(3000000000.0.ToString("N0"), txtWithNo.Text)
+    End Sub
+
+    <Fact>
     Public Sub NegativeBoxTakesOneMinusAtTheStartOnly()
         Dim txt As New TeldeVia_NegativeTextBox With {.DataType = "Integer"}
         Type(txt, "1-2")
@@ -34,6 +45,13 @@ Public Class LorviRixTests
         txt.SelectionStart = 0
         Type(txt, "--")
         Assert.Equal("-12", txt.Text)
+    End Sub
+
+    <Fact>
+    Public Sub NegativeDecimalBoxTakesADigitAfterMinusAndPoint()
+        Dim txt As New TeldeVia_NegativeTextBox With {.DataType = "Decimal", .DecimalPoint = 2}
+        Type(txt, "-.5")
+        Assert.Equal("-.5", txt.Text)
     End Sub
 
     <Fact>
@@ -46,6 +64,21 @@ Public Class LorviRixTests
         Assert.Equal("29 Feb 2024", txtDate.Text)
         Type(txtDate, "--")
         Assert.Equal("27 Feb 2024", txtDate.Text)
+    End Sub
+
+    <Fact>
+    Public Sub DateSelectorMovesToATypedYear()
+        Using frm As New TeldeVia_DateSelector()
+            Dim mthDayPicker As MonthCalendar = CType(frm.Controls.Find("mthDayPicker", True)(0), MonthCalendar)
+            Dim txtYear As TextBox = CType(frm.Controls.Find("txtYear", True)(0), TextBox)
+            mthDayPicker.SelectionStart = #2/29/2024#
+            txtYear.Text = ""
+            Type(txtYear, vbCr)
+            Assert.Equal(#2/29/2024#, mthDayPicker.SelectionStart)
+            txtYear.Text = ""
+            Type(txtYear, "2025" & vbCr)
+            Assert.Equal(#2/28/2025#, mthDayPicker.SelectionStart)
+        End Using
     End Sub
 
 End Class
