@@ -375,12 +375,12 @@ Partial Public Class frmBonusIssue
     ''' recalculated. Either way, the button that was used is disabled.
     ''' </summary>
     Private Sub ordBtnCalculation(ByVal blnReCal As Boolean)
-        ' Only empty ratio boxes are rejected here. A is checked before B, so only the first
-        ' missing value is reported.
+        ' Empty ratio boxes and a B of 0 are rejected here. A is checked before B, so only the
+        ' first missing value is reported.
         If Me.txtRatioFrom.Text = "" Then
             MsgBox(clsErrorMsg.strClsErrorMsgOrdBonus, MsgBoxStyle.Exclamation, EPSLibrary.strErrorMsgTitle)
 
-        ElseIf Me.txtRatioTo.Text = "" Then
+        ElseIf Me.txtRatioTo.Text = "" OrElse CInt(Me.txtRatioTo.Text) = 0 Then
             MsgBox(clsErrorMsg.strClsErrorMsgOrdExistOrd, MsgBoxStyle.Exclamation, EPSLibrary.strErrorMsgTitle)
         Else
             If blnReCal Then
@@ -479,6 +479,10 @@ Partial Public Class frmBonusIssue
     End Sub
 
     Private Sub selectPrefBonus()
+        If IsNumeric(Me.txtPrefFrom.Text) AndAlso CInt(Me.txtPrefFrom.Text) = 0 Then
+            MsgBox(clsErrorMsg.strClsErrorMsgOrdCurrentEntitlement, MsgBoxStyle.Exclamation, EPSLibrary.strErrorMsgTitle)
+            Exit Sub
+        End If
         Dim rowd As Short
         Dim rowt As Integer
         Dim rArray As Short = 0
