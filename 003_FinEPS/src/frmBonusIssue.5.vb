@@ -18,7 +18,7 @@ Partial Public Class frmBonusIssue
         Dim dr As DataGridViewRow
 
         'Checking
-        If strFrom = "" Then
+        If strFrom = "" OrElse CInt(strFrom) = 0 Then
             MsgBox(clsErrorMsg.strClsErrorMsgOrdCurrentEntitlement, MsgBoxStyle.Exclamation, strErrorMsgTitle)
             Exit Sub
 
@@ -228,6 +228,10 @@ Partial Public Class frmBonusIssue
     End Sub
 
     Private Sub SelectOptionBonus()
+        If IsNumeric(txtOptionFrom.Text) AndAlso CInt(txtOptionFrom.Text) = 0 Then
+            MsgBox(clsErrorMsg.strClsErrorMsgOrdCurrentEntitlement, MsgBoxStyle.Exclamation, strErrorMsgTitle)
+            Exit Sub
+        End If
         'Change Option Temp Table Value
         Dim intPosition, intRow As Int16
 
