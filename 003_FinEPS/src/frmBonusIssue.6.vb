@@ -40,7 +40,7 @@ Partial Public Class frmBonusIssue
         Dim GridOptionPriceRows As DataGridViewRow
 
         '/////////////Bonus Recalculation Code///Bonus recal. accourding to new revised bonus entitlements
-        If strFrom = "" Then
+        If strFrom = "" OrElse CInt(strFrom) = 0 Then
             MsgBox(clsErrorMsg.strClsErrorMsgOrdCurrentEntitlement, MsgBoxStyle.Exclamation, EPSLibrary.strErrorMsgTitle)
             Exit Sub
         ElseIf strTo = "" Then
@@ -366,6 +366,10 @@ Partial Public Class frmBonusIssue
 
     End Sub
     Private Overloads Sub SelectWarrantBonus()
+        If IsNumeric(txtWRFrom.Text) AndAlso CInt(txtWRFrom.Text) = 0 Then
+            MsgBox(clsErrorMsg.strClsErrorMsgOrdCurrentEntitlement, MsgBoxStyle.Exclamation, EPSLibrary.strErrorMsgTitle)
+            Exit Sub
+        End If
 
         Dim intCount As Short
         Dim intPosition As Short
