@@ -87,13 +87,13 @@ Partial Public Class frmBonusIssue
         WRRecalculate(txtWRFrom.Text, txtWarrant.Text, txtWRExerPrice.Text, txtERAdjust.Text, cboWRSub.Text, False)
     End Sub
     ''' <summary>
-    ''' Checks run in order: the four entries must be non-blank, then A must not exceed B. CInt
-    ''' throws on text that is not numeric.
+    ''' Checks run in order: the four entries must be non-blank and A not 0, then A must not exceed
+    ''' B. CInt throws on text that is not numeric.
     ''' </summary>
     Private Sub WRRecalculate(ByVal strFrom As String, ByVal strTo As String, ByVal strExerPrice As String, ByVal strMrkPrice As String, ByVal strSub As String, ByVal blnClearDGV As Boolean)
         Dim shtColIndex As Integer
         Dim FindRowIndex As Integer
-        If strFrom = "" Then
+        If strFrom = "" OrElse CInt(strFrom) = 0 Then
             MsgBox(clsErrorMsg.strClsErrorMsgOrdCurrentEntitlement, MsgBoxStyle.Exclamation, strErrorMsgTitle)
         ElseIf strTo = "" Then
             MsgBox(clsErrorMsg.strClsErrorMsgOrdRevEntitlement, MsgBoxStyle.Exclamation, strErrorMsgTitle)
