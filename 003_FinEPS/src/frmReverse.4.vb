@@ -234,7 +234,7 @@ Partial Public Class frmReverse
         If cboPrefSub.Text <> "" Then
             If txtPrefFrom.Text = "" Then
                 MsgBox(clsErrorMsg.strClsErrorMsgOrdRevEntitlement, MsgBoxStyle.Exclamation, EPSLibrary.strErrorMsgTitle)
-            ElseIf txtPrefTo.Text = "" Then
+            ElseIf txtPrefTo.Text = "" OrElse CInt(txtPrefTo.Text) = 0 Then
                 MsgBox(clsErrorMsg.strClsErrorMsgOrdCurrentEntitlement, MsgBoxStyle.Exclamation, EPSLibrary.strErrorMsgTitle)
             ElseIf CInt(txtPrefFrom.Text) > CInt(txtPrefTo.Text) Then
                 MsgBox(clsErrorMsg.strClsErrorMsgOrdCurrentMoreThanRev, MsgBoxStyle.Exclamation, EPSLibrary.strErrorMsgTitle)
@@ -267,7 +267,7 @@ Partial Public Class frmReverse
 
         If strFrom = "" Then
             MsgBox(clsErrorMsg.strClsErrorMsgOrdRevEntitlement, MsgBoxStyle.Exclamation, EPSLibrary.strErrorMsgTitle)
-        ElseIf strTo = "" Then
+        ElseIf strTo = "" OrElse CInt(strTo) = 0 Then
             MsgBox(clsErrorMsg.strClsErrorMsgOrdCurrentEntitlement, MsgBoxStyle.Exclamation, EPSLibrary.strErrorMsgTitle)
         ElseIf CInt(strFrom) > CInt(strTo) Then
             MsgBox(clsErrorMsg.strClsErrorMsgOrdCurrentMoreThanRev, MsgBoxStyle.Exclamation, EPSLibrary.strErrorMsgTitle)
