@@ -152,7 +152,7 @@ Partial Public Class frmReverse
         End If
 
         '' -------------------TO EMPTY----------------
-        If strTo = "" Then
+        If strTo = "" OrElse CInt(strTo) = 0 Then
             MsgBox(clsErrorMsg.strClsErrorMsgOrdCurrentEntitlement, MsgBoxStyle.Exclamation, strErrorMsgTitle)
             Exit Sub
         End If
@@ -271,7 +271,7 @@ Partial Public Class frmReverse
         End If
 
         '' -------------------TO EMPTY----------------
-        If txtLSTo.Text = "" Then
+        If txtLSTo.Text = "" OrElse CInt(txtLSTo.Text) = 0 Then
             MsgBox(clsErrorMsg.strClsErrorMsgOrdCurrentEntitlement, MsgBoxStyle.Exclamation, strErrorMsgTitle)
             Exit Sub
         End If
