@@ -158,7 +158,7 @@ Partial Public Class frmReverse
         'validation
         If strFrom = "" Then
             MsgBox(clsErrorMsg.strClsErrorMsgOrdRevEntitlement, MsgBoxStyle.Exclamation, strErrorMsgTitle)
-        ElseIf strTo = "" Then
+        ElseIf strTo = "" OrElse CInt(strTo) = 0 Then
             MsgBox(clsErrorMsg.strClsErrorMsgOrdCurrentEntitlement, MsgBoxStyle.Exclamation, strErrorMsgTitle)
         ElseIf strExerPrice = "" Then
             MsgBox(clsErrorMsg.strClsErrorMsgOrdAdExerPrice, MsgBoxStyle.Exclamation, strErrorMsgTitle)
@@ -437,7 +437,7 @@ Partial Public Class frmReverse
             'CC validation
             If Me.txtOptionFrom.Text = "" Then
                 MsgBox(clsErrorMsg.strClsErrorMsgOrdRevEntitlement, MsgBoxStyle.Exclamation, strErrorMsgTitle)
-            ElseIf Me.txtOptionTo.Text = "" Then
+            ElseIf Me.txtOptionTo.Text = "" OrElse CInt(Me.txtOptionTo.Text) = 0 Then
                 MsgBox(clsErrorMsg.strClsErrorMsgOrdCurrentEntitlement, MsgBoxStyle.Exclamation, strErrorMsgTitle)
             ElseIf Me.txtOPAdjExer.Text = "" Then
                 MsgBox(clsErrorMsg.strClsErrorMsgOrdAdExerPrice, MsgBoxStyle.Exclamation, strErrorMsgTitle)
