@@ -354,7 +354,7 @@ Handles cboWRSub.Enter
             Exit Sub
         End If
 
-        If strTo = "" Then
+        If strTo = "" OrElse CInt(strTo) = 0 Then
             MsgBox(clsErrorMsg.strClsErrorMsgOrdCurrentEntitlement, MsgBoxStyle.Exclamation, strErrorMsgTitle)
             Exit Sub
         End If
@@ -600,7 +600,7 @@ Handles cboWRSub.Enter
         If cboWRSub.Text <> "" Then
             If txtWRFrom.Text = "" Then
                 MsgBox(clsErrorMsg.strClsErrorMsgOrdRevEntitlement, MsgBoxStyle.Exclamation, strErrorMsgTitle)
-            ElseIf txtWarrant.Text = "" Then
+            ElseIf txtWarrant.Text = "" OrElse CInt(txtWarrant.Text) = 0 Then
                 MsgBox(clsErrorMsg.strClsErrorMsgOrdCurrentEntitlement, MsgBoxStyle.Exclamation, strErrorMsgTitle)
             ElseIf txtWRExerPrice.Text = "" Then
                 MsgBox(clsErrorMsg.strClsErrorMsgOrdAdExerPrice, MsgBoxStyle.Exclamation, strErrorMsgTitle)
