@@ -77,6 +77,20 @@ Public Class ShareIssueReportTests
         Assert.Equal("2,000,000", Report()("Weighted average number of ordinary shares outstanding"))
     End Sub
 
+    <Theory>
+    <InlineData("frmBonusIssue", "cmdNew")>
+    <InlineData("frmReverse", "btnNew")>
+    Public Sub RatioOfNoExistingSharesIsRefused(ByVal strScreen As String, ByVal strNew As String)
+        Dim frm As Form = Opened(strScreen)
+        Dim ctl As Func(Of String, Control) = Function(strName) frm.Controls.Find(strName, True)(0)
+        CType(ctl(strNew), Button).PerformClick()
+        ctl("dpIssueDate").Text = "01 Jul 2024"
+        CType(ctl("btnNext"), Button).PerformClick()
+        ctl("txtRatioFrom").Text = "0"
+        ctl("txtRatioTo").Text = "0"
+        Assert.Equal({clsErrorMsg.strClsErrorMsgOrdExistOrd}, Messages(Sub() CType(ctl("btnLoad"), Button).PerformClick()))
+    End Sub
+
     <Fact>
     Public Sub SplitOfNoExistingShareAndRightsAtNoPriceAreRefused()
         Dim frm As frmShareSplit = Opened(Of frmShareSplit)()
