@@ -116,6 +116,25 @@ Public Class ShareIssueReportTests
     End Sub
 
     <Fact>
+    Public Sub BonusIssueRefusesALoanStockEntitlementOfNone()
+        Execute("INSERT INTO SubCategory(ID, Name, Description, MainCategoryID, NewCategory) VALUES(5, 'CLS A', 'CLS A', 3, 0)",
+                "INSERT INTO LoanStock(SubCategoryID, IssueDate, ExpiryDate, FaceValue, LoanStockBalance, Redeemable, Remarks, Interest, TypeOfShareID) VALUES(5, #01 Jan 2024#, #31 Dec 2026#, 100000, 100000, True, '', 5, 11)",
+                "INSERT INTO LoanStockRatio(LoanStockID, ConvStartDate, ConvEndDate, ConvFrom, ConvTo) VALUES(1, #01 Jan 2024#, #31 Dec 2026#, 100, 1)")
+        Dim frm As frmBonusIssue = Opened(Of frmBonusIssue)()
+        frm.cmdNew.PerformClick()
+        frm.dpIssueDate.Text = "01 Jul 2024"
+        frm.btnNext.PerformClick()
+        frm.txtRatioFrom.Text = "1"
+        frm.txtRatioTo.Text = "1"
+        frm.btnLoad.PerformClick()
+        frm.tbcDetail.SelectedTab = frm.LoanStock
+        Assert.Equal("CLS A", frm.cboLSSub.Text)
+        frm.txtLSFrom.Text = "0"
+        frm.txtLSTo.Text = "1"
+        Assert.Equal({clsErrorMsg.strClsErrorMsgOrdCurrentEntitlement}, Messages(Sub() frm.btnLSLoad.PerformClick()))
+    End Sub
+
+    <Fact>
     Public Sub BuyBackLowersTheSharesFromItsDate()
         Dim frm As shareBuyBackFrm = Opened(Of shareBuyBackFrm)()
         frm.btnNew.PerformClick()
