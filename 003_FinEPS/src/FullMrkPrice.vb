@@ -277,7 +277,7 @@ Public Class FullMrkPrice
             MsgBox(clsErrorMsg.strClsErrorMsgOrdSharePrice, MsgBoxStyle.Exclamation, EPSLibrary.strErrorMsgTitle)
             Return False
 
-        ElseIf txtIssuePrice.Text = "0.0" Or txtIssuePrice.Text = "0.00" Or txtIssuePrice.Text = "0.000" Or txtIssuePrice.Text = "0.0000" Then
+        ElseIf CType(txtIssuePrice.Text, Decimal) = 0 Then
             MsgBox(clsErrorMsg.strClsErrorMsgOrdSPriceZero, MsgBoxStyle.Exclamation, EPSLibrary.strErrorMsgTitle)
             Return False
 
