@@ -181,9 +181,9 @@ Public Class Days
             tempDate2 = EndDate
         End If
 
-        filterByDate = "(MonthStart >= #" & tempDate.ToString("MM/dd/yyyy") & "# and MonthEnd <= #" & tempDate2.ToString("MM/dd/yyyy") & "#) " _
-                     & "or (MonthStart <= #" & tempDate.ToString("MM/dd/yyyy") & "# and MonthEnd >= #" & tempDate.ToString("MM/dd/yyyy") & "#) " _
-                     & "or (MonthStart <= #" & tempDate2.ToString("MM/dd/yyyy") & "# and MonthEnd >= #" & tempDate2.ToString("MM/dd/yyyy") & "#)"
+        filterByDate = "(MonthStart >= #" & tempDate.ToString("MM/dd/yyyy", CultureInfo.InvariantCulture) & "# and MonthEnd <= #" & tempDate2.ToString("MM/dd/yyyy", CultureInfo.InvariantCulture) & "#) " _
+                     & "or (MonthStart <= #" & tempDate.ToString("MM/dd/yyyy", CultureInfo.InvariantCulture) & "# and MonthEnd >= #" & tempDate.ToString("MM/dd/yyyy", CultureInfo.InvariantCulture) & "#) " _
+                     & "or (MonthStart <= #" & tempDate2.ToString("MM/dd/yyyy", CultureInfo.InvariantCulture) & "# and MonthEnd >= #" & tempDate2.ToString("MM/dd/yyyy", CultureInfo.InvariantCulture) & "#)"
 
         selectRows = dtYear.Select(filterByDate)
         totalDays = 0
@@ -253,9 +253,9 @@ Public Class Days
                 tempDate2 = maxDate
         End Select
 
-        filterByDate = "(MonthStart >= #" & tempDate.ToString("MM/dd/yyyy") & "# and MonthEnd <= #" & tempDate2.ToString("MM/dd/yyyy") & "#) " _
-                     & "or (MonthStart <= #" & tempDate.ToString("MM/dd/yyyy") & "# and MonthEnd >= #" & tempDate.ToString("MM/dd/yyyy") & "#) " _
-                     & "or (MonthStart <= #" & tempDate2.ToString("MM/dd/yyyy") & "# and MonthEnd >= #" & tempDate2.ToString("MM/dd/yyyy") & "#)"
+        filterByDate = "(MonthStart >= #" & tempDate.ToString("MM/dd/yyyy", CultureInfo.InvariantCulture) & "# and MonthEnd <= #" & tempDate2.ToString("MM/dd/yyyy", CultureInfo.InvariantCulture) & "#) " _
+                     & "or (MonthStart <= #" & tempDate.ToString("MM/dd/yyyy", CultureInfo.InvariantCulture) & "# and MonthEnd >= #" & tempDate.ToString("MM/dd/yyyy", CultureInfo.InvariantCulture) & "#) " _
+                     & "or (MonthStart <= #" & tempDate2.ToString("MM/dd/yyyy", CultureInfo.InvariantCulture) & "# and MonthEnd >= #" & tempDate2.ToString("MM/dd/yyyy", CultureInfo.InvariantCulture) & "#)"
 
         selectRows = dtYear.Select(filterByDate, "monthStart asc")
         ' When no month matches, totalDays is not reset and keeps the value from the previous
