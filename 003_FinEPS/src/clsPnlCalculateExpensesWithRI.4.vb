@@ -404,8 +404,8 @@ Partial Public Class clsPnlCalculateExpensesWithRI
 
 
                                         'find the min issuedate
-                                        If .Rows(0).Item("IssueDate") >= CDate(strYearStartDate) Then
-                                            strMinIssueDate = formatDate(.Rows(0).Item("IssueDate"))
+                                        If .Rows(intMWD).Item("IssueDate") >= CDate(strYearStartDate) Then
+                                            strMinIssueDate = formatDate(.Rows(intMWD).Item("IssueDate"))
                                         Else
                                             strMinIssueDate = formatDate(strYearStartDate)
                                         End If
