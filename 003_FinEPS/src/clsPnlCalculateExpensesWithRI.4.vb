@@ -805,12 +805,11 @@ Partial Public Class clsPnlCalculateExpensesWithRI
                     .Add("TransDate", GetType(Date))
                     .Add("TransType", GetType(String))
                 End With
-                x = dtblConvDividend.Select(strFilterCriteria & " AND TransDate <= #" & strYearEndDate & "#")
+                x = dtblConvDividend.Select(strFilterCriteria & " AND TransDate <= #" & strYearEndDate & "#", "TransId")
 
                 For i = 0 To x.Length - 1
                     ' A new entry starts only when the TransId differs from the previous row's.
-                    ' The rows of one TransId must therefore be adjacent in x; otherwise the same
-                    ' transaction would be summed and added a second time.
+                    ' x is sorted by TransId, so the rows of one TransId are adjacent.
                     If intTransId = 0 Or x(i).Item("TransId") <> intTransId Then
                         intTransId = x(i).Item("TransId")
                         Try
