@@ -802,12 +802,12 @@ Public Class clsPnL
 
                             lvDataColCol = Nothing
 
-                            lvrows = dtblSelectedConvDividend.Select(strFilterStatement & " AND TransDate <= #" & formatDate(lRptParam.CurrentYearEndDate) & "#")
+                            lvrows = dtblSelectedConvDividend.Select(strFilterStatement & " AND TransDate <= #" & formatDate(lRptParam.CurrentYearEndDate) & "#", "TransId")
 
                             For ct2 = 0 To (lvrows.Length - 1)
                                 ' Payments are grouped by TransId when the id differs from the
-                                ' last one seen. Rows of one transaction must be next to each
-                                ' other, or the transaction is listed again.
+                                ' last one seen. The rows are sorted by TransId, so rows of one
+                                ' transaction are next to each other.
                                 If currentSubCatId = 0 Or lvrows(ct2).Item("TransId") <> currentSubCatId Then
                                     currentSubCatId = lvrows(ct2).Item("TransId")
                                     strSubCatId = strFilterStatement & " AND TransDate <= #" & formatDate(lRptParam.CurrentYearEndDate) & "# AND " & "TransId = " & currentSubCatId
@@ -881,7 +881,7 @@ Public Class clsPnL
                                 lvDataColColPR.Add("TransType", GetType(String))
                                 lvDataColColPR = Nothing
 
-                                lvrowsDivPR = dtblSelectedConvDividend.Select(strFilterStatement & " AND TransDate <= #" & formatDate(lRptParam.CorrespondYearEndDate) & "#")
+                                lvrowsDivPR = dtblSelectedConvDividend.Select(strFilterStatement & " AND TransDate <= #" & formatDate(lRptParam.CorrespondYearEndDate) & "#", "TransId")
 
                                 For ct2 = 0 To (lvrowsDivPR.Length - 1)
                                     If intCountSubCatid = 0 Or lvrowsDivPR(ct2).Item("TransId") <> intCountSubCatid Then
@@ -1143,7 +1143,7 @@ Public Class clsPnL
                                 lvDataColCol.Add("TransType", GetType(String))
                                 lvDataColCol = Nothing
 
-                                lvrows = dtblConvDividend.Select(strFilterStatement & " AND TransDate <= #" & formatDate(lRptParam.CurrentYearEndDate) & "#")
+                                lvrows = dtblConvDividend.Select(strFilterStatement & " AND TransDate <= #" & formatDate(lRptParam.CurrentYearEndDate) & "#", "TransId")
 
                                 For ct2 = 0 To (lvrows.Length - 1)
                                     If currentSubCatId = 0 Or lvrows(ct2).Item("TransId") <> currentSubCatId Then
@@ -1220,7 +1220,7 @@ Public Class clsPnL
                                     lvDataColCol.Add("TransType", GetType(String))
                                     lvDataColCol = Nothing
 
-                                    lvrows = dtblConvDividend.Select(strFilterStatement & " AND TransDate <= #" & formatDate(lRptParam.CorrespondYearEndDate) & "#")
+                                    lvrows = dtblConvDividend.Select(strFilterStatement & " AND TransDate <= #" & formatDate(lRptParam.CorrespondYearEndDate) & "#", "TransId")
 
                                     For ct2 = 0 To (lvrows.Length - 1)
                                         If intCountSubCatid = 0 Or lvrows(ct2).Item("TransId") <> intCountSubCatid Then
