@@ -492,7 +492,7 @@ Public Class clsPnL
                         tempCurTo = SelectInt32FromDB("SELECT MAX(Id) FROM PeriodMonth WHERE QuarterId = " & lRptParam.CurrentYearId)
                         templpRe = SelectInt32FromDB("SELECT Min(Id) FROM PeriodMonth WHERE QuarterId = " & lRptParam.CorrespondYearId)
                         tempCouTo = SelectInt32FromDB("SELECT MAX(Id) FROM PeriodMonth WHERE QuarterId = " & lRptParam.CorrespondYearId)
-                        strfilter = "(MonthId BETWEEN " & tempCurfrom & " AND " & tempCurTo & ") OR (MonthId BETWEEN " & templpRe & " AND " & tempCouTo & ")"
+                        strfilter = "((MonthId BETWEEN " & tempCurfrom & " AND " & tempCurTo & ") OR (MonthId BETWEEN " & templpRe & " AND " & tempCouTo & "))"
                     Else
                         Dim tempQ As Integer
                         Dim tempQu As Integer
@@ -601,7 +601,7 @@ Public Class clsPnL
                         tempCurTo = SelectInt32FromDB("SELECT MAX(Id) FROM PeriodMonth WHERE QuarterId = " & lRptParam.CurrentYearId)
                         templpRe = SelectInt32FromDB("SELECT Min(Id) FROM PeriodMonth WHERE QuarterId = " & lRptParam.CorrespondYearId)
                         tempCouTo = SelectInt32FromDB("SELECT MAX(Id) FROM PeriodMonth WHERE QuarterId = " & lRptParam.CorrespondYearId)
-                        strfilter = "(MonthId BETWEEN " & tempCurfrom & " AND " & tempCurTo & ") OR (MonthId BETWEEN " & templpRe & " AND " & tempCouTo & ")"
+                        strfilter = "((MonthId BETWEEN " & tempCurfrom & " AND " & tempCurTo & ") OR (MonthId BETWEEN " & templpRe & " AND " & tempCouTo & "))"
                     Else
                         Dim tempQ As Integer
                         Dim tempQu As Integer
