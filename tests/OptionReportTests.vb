@@ -132,6 +132,27 @@ Public Class OptionReportTests
     End Sub
 
     <Fact>
+    Public Sub EpsReportCountsEachExerciseAndNoSharesForOptionsAtTheMarketPrice()
+        ' A second exercise like the first of FY2024, 1,000,000 ordinary shares from 1 Jan 2023, a profit of 1,000 a
+        ' month, and FY2023's market price at the options' exercise price of 1.50.
+        Exercise(#5/15/2024#, 2000)
+        Dim lstSQL As New List(Of String) From {
+            "INSERT INTO OrdShare(IssueDate, NoOfShares, IssuePrice, SubCategoryID, TypeOfShareID, PaymentMethod) VALUES(#01 Jan 2023#, 1000000, 1, 1, 1, 1)",
+            "INSERT INTO PaymentMethod(ShareID, PaymentDate, PaymentAmount) VALUES(1, #01 Jan 2023#, 1000000)",
+            "UPDATE MarketPriceDaily SET MarketPrice = 1.5 WHERE TradingDay = True AND PriceDate < #01 Jan 2024#"}
+        For intMonth As Integer = 1 To 24
+            lstSQL.Add("INSERT INTO OperationProfitOrLoss(YearId, QuarterId, MonthId, ProfitCon, ProfitDcon, Total) VALUES(" & (intMonth + 11) \ 12 & ", 0, " & intMonth & ", 1000, 0, 1000)")
+        Next
+        Execute(lstSQL.ToArray())
+        Dim frm As RptParam = Opened(Of RptParam)()
+        Dim lstRows = Displayed(frm, frm.rptVwMain, frm.btnDisplayReport, frm.CbYear, "ds_dtEPS").Rows.Cast(Of DataRow).ToList()
+
+        ' FY2024 weighs both exercises of 2,000 by 231 of its 366 days; FY2023's options add no shares.
+        Assert.Equal("1,005,524", CStr(lstRows.First(Function(dr) CStr(dr("colReportDesc")) = "Weighted average number of ordinary shares outstanding")("colCYrBas")))
+        Assert.Equal("1,001,899", CStr(lstRows.First(Function(dr) CStr(dr("colReportDesc")) = "Weighted average number of ordinary shares for Diluted EPS")("colCYrDil")))
+    End Sub
+
+    <Fact>
     Public Sub PeriodWithoutItsMarketPricesIsRefused()
         Using conn As New OleDbConnection(New constr().ConnectDB())
             conn.Open()
