@@ -46,7 +46,8 @@ Public Class DatabaseTests
         End Get
     End Property
 
-    Private Sub NewCompany(ByVal strPassword As String)
+    ''' <summary>The New company wizard filled in and finished; returns the messages.</summary>
+    Private Function NewCompanyFinished(ByVal strPassword As String) As List(Of String)
         FinEPS.My.MyProject.Forms.frmEPSmain.btnNew.PerformClick()
         Dim frm As frmNewCompany = FinEPS.My.MyProject.Forms.frmNewCompany
         frm.btnPn1Next.PerformClick()
@@ -55,7 +56,11 @@ Public Class DatabaseTests
         frm.txtPath.Text = start.strFolder
         frm.txtPassword.Text = strPassword
         frm.txtRecomfirm.Text = strPassword
-        Assert.Empty(Messages(Sub() frm.btnFinish.PerformClick()))
+        Return Messages(Sub() frm.btnFinish.PerformClick())
+    End Function
+
+    Private Sub NewCompany(ByVal strPassword As String)
+        Assert.Empty(NewCompanyFinished(strPassword))
     End Sub
 
     ''' <summary>The screen of a menu item, as mdlMenu.ShowForm opens it under frmMDI.</summary>
@@ -155,6 +160,17 @@ Public Class DatabaseTests
     End Sub
 
     <Fact>
+    Public Sub NewCompanyIsRefusedWhereAFileOfItsAbbreviationLies()
+        Dim strFile As String = Path.Combine(start.strFolder, strAbbr & ".mdb")
+        File.WriteAllText(strFile, "another file")
+
+        Assert.Equal({clsErrorMsg.strClsErrorMsgSSameAbbr}, NewCompanyFinished("secret"))
+
+        Assert.Empty(CompanyList())
+        Assert.Equal("another file", File.ReadAllText(strFile))
+    End Sub
+
+    <Fact>
     Public Sub SideMenuButtonsKeepACaptionColourMonoCanDraw()
         NewCompany("secret")
         Dim tabMenu As TabControl = FinEPS.My.MyProject.Forms.frmMenu.TabMenu
@@ -197,6 +213,28 @@ Public Class DatabaseTests
         End With
         Assert.True(mdi.Visible)
         Assert.True(EPSLibrary.confirmUser("secret", "admin"))
+    End Sub
+
+    <Fact>
+    Public Sub OpenCompanyWhoseFileIsGoneRestoresItsBackupAndOpensTheRestoredFile()
+        NewCompany("secret")
+        mdi.Hide()
+        Dim strFile As String = strApplicationPath
+        ' A backup as frmBackUp names it, in place of the company file.
+        Dim strBackup As String = start.strFolder & "\" & strAbbr & "_20261214_2100.bak"
+        File.Move(strFile, strBackup)
+
+        Dim frmSel As New frmSelect
+        frmSel.Show()
+        Dim intRow As Integer = frmSel.dgvSelect.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("Abbr").Value) = strAbbr).Index
+        frmSel.dgvSelect.CurrentCell = frmSel.dgvSelect.Rows(intRow).Cells("CompanyName")
+        Assert.Equal({clsErrorMsg.strClsErrorMsgOriNotFound}, Messages(Sub() GetType(frmSelect).GetMethod("dgvSelect_CellClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frmSel, {frmSel.dgvSelect, New DataGridViewCellEventArgs(1, intRow)})))
+        Assert.Empty(Chosen(frmSel.OpenFileDialog, strBackup, Sub() frmSel.btnBrowse.PerformClick()))
+        frmSel.btnOk.PerformClick()
+
+        Assert.True(FinEPS.My.MyProject.Forms.frmSplashLogin.Visible)
+        Assert.True(File.Exists(strFile))
+        Assert.Equal(strFile, strApplicationPath)
     End Sub
 
     <Fact>

@@ -77,6 +77,63 @@ Public Class ShareIssueReportTests
         Assert.Equal("2,000,000", Report()("Weighted average number of ordinary shares outstanding"))
     End Sub
 
+    <Theory>
+    <InlineData("frmBonusIssue", "cmdNew")>
+    <InlineData("frmReverse", "btnNew")>
+    Public Sub RatioOfNoExistingSharesIsRefused(ByVal strScreen As String, ByVal strNew As String)
+        Dim frm As Form = Opened(strScreen)
+        Dim ctl As Func(Of String, Control) = Function(strName) frm.Controls.Find(strName, True)(0)
+        CType(ctl(strNew), Button).PerformClick()
+        ctl("dpIssueDate").Text = "01 Jul 2024"
+        CType(ctl("btnNext"), Button).PerformClick()
+        ctl("txtRatioFrom").Text = "0"
+        ctl("txtRatioTo").Text = "0"
+        Assert.Equal({clsErrorMsg.strClsErrorMsgOrdExistOrd}, Messages(Sub() CType(ctl("btnLoad"), Button).PerformClick()))
+    End Sub
+
+    <Fact>
+    Public Sub SplitOfNoExistingShareAndRightsAtNoPriceAreRefused()
+        Dim frm As frmShareSplit = Opened(Of frmShareSplit)()
+        frm.btnNew.PerformClick()
+        frm.dpIssueDate.Text = "01 Jul 2024"
+        frm.btnNext.PerformClick()
+        frm.txtRatioFrom.Text = "0"
+        frm.txtRatioTo.Text = "2"
+        Assert.Equal({clsErrorMsg.strClsErrorMsgOrdExistOrd}, Messages(Sub() frm.btnLoad.PerformClick()))
+        Assert.Equal(0, frm.dgvShareSplit.Rows.Count)
+
+        Dim frmRight As frmRightIssue = Opened(Of frmRightIssue)()
+        frmRight.btnNew.PerformClick()
+        frmRight.dpIssueDate.Text = "01 Jul 2024"
+        frmRight.btnNext.PerformClick()
+        frmRight.txtRatioFrom.Text = "1"
+        frmRight.txtRatioTo.Text = "4"
+        frmRight.btnLoad.PerformClick()
+        frmRight.txtCumRight.Text = "1.00"
+        frmRight.txtIssuePrice.Text = "0"
+        Assert.Equal({clsYesNo.strClsYesNoShareIssue, clsErrorMsg.strClsErrorMsgOrdSPriceZero}, Messages(Sub() frmRight.btnSave.PerformClick()))
+        Assert.Equal(0, frmRight.dgvRight.Rows.Count)
+    End Sub
+
+    <Fact>
+    Public Sub BonusIssueRefusesALoanStockEntitlementOfNone()
+        Execute("INSERT INTO SubCategory(ID, Name, Description, MainCategoryID, NewCategory) VALUES(5, 'CLS A', 'CLS A', 3, 0)",
+                "INSERT INTO LoanStock(SubCategoryID, IssueDate, ExpiryDate, FaceValue, LoanStockBalance, Redeemable, Remarks, Interest, TypeOfShareID) VALUES(5, #01 Jan 2024#, #31 Dec 2026#, 100000, 100000, True, '', 5, 11)",
+                "INSERT INTO LoanStockRatio(LoanStockID, ConvStartDate, ConvEndDate, ConvFrom, ConvTo) VALUES(1, #01 Jan 2024#, #31 Dec 2026#, 100, 1)")
+        Dim frm As frmBonusIssue = Opened(Of frmBonusIssue)()
+        frm.cmdNew.PerformClick()
+        frm.dpIssueDate.Text = "01 Jul 2024"
+        frm.btnNext.PerformClick()
+        frm.txtRatioFrom.Text = "1"
+        frm.txtRatioTo.Text = "1"
+        frm.btnLoad.PerformClick()
+        frm.tbcDetail.SelectedTab = frm.LoanStock
+        Assert.Equal("CLS A", frm.cboLSSub.Text)
+        frm.txtLSFrom.Text = "0"
+        frm.txtLSTo.Text = "1"
+        Assert.Equal({clsErrorMsg.strClsErrorMsgOrdCurrentEntitlement}, Messages(Sub() frm.btnLSLoad.PerformClick()))
+    End Sub
+
     <Fact>
     Public Sub BuyBackLowersTheSharesFromItsDate()
         Dim frm As shareBuyBackFrm = Opened(Of shareBuyBackFrm)()

@@ -361,9 +361,9 @@ Partial Public Class PrefFullMarketPriceFrm
                     Catch ex As OleDb.OleDbException
                         MsgBox(ex.ToString, MsgBoxStyle.Critical, EPSLibrary.strErrorMsgTitle)
                         ITransaction.Rollback()
-                        ' Rethrown after the rollback, so the grid refresh below is skipped on
+                        ' Leaves after the rollback, so the grid refresh below is skipped on
                         ' failure.
-                        Throw
+                        Exit Sub
                     Finally
                         ' Runs after both commit and rollback.
                         objConn.Close()
@@ -453,9 +453,8 @@ Partial Public Class PrefFullMarketPriceFrm
         If cboRed.SelectedIndex = 2 Then
             Try
                 Dim mydate As Date
-                ' The string is converted to a Date with the current culture's parsing. Any
-                ' failure in this block is swallowed by the Catch below.
-                mydate = "31 Dec 2999"
+                ' Any failure in this block is swallowed by the Catch below.
+                mydate = New Date(2999, 12, 31)
                 dtpExpiry.Value = mydate
                 dtpExpiry.Enabled = False
                 intRowIndex = htbl.Count / 6

@@ -239,9 +239,9 @@ Partial Public Class clsPnlCalculateExpensesWithRI
                         strMinIssueDate = formatDate(x(i - 1).Item("IssueDate"))
 
                         If DateAdd("d", -1, x(i).Item("IssueDate")) >= CDate(strYearEndDate) Then
-                            strMaxIssueDate = formatDate(DateAdd("d", -1, x(i).Item("IssueDate")))
-                        Else
                             strMaxIssueDate = formatDate(DateAdd("d", 0, x(i).Item("IssueDate")))
+                        Else
+                            strMaxIssueDate = formatDate(DateAdd("d", -1, x(i).Item("IssueDate")))
                         End If
 
                         ' A repeated issue date adds nothing to CRNetPnLConDil; the zero line only
@@ -251,7 +251,7 @@ Partial Public Class clsPnlCalculateExpensesWithRI
                                 objDataTable.AddDtReportRow(dtblMWD.Rows(0).Item("SubCatName") & " loan stock " & "interest (net of tax)", "", clsReportLibrary.formatInteger(0), "", "", _
                                                                                                                 "LS|" & dtblMWD.Rows(0).Item("ShareId") & "|" & dtblMWD.Rows(0).Item("ShareId"), "True", strMinIssueDate, strMaxIssueDate, "", "", "", "")
                             Else
-                                objDataTable.AddDtReportRow(dtblMWD.Rows(0).Item("SubCatName") & " loan stock ", "interest (net of tax)", "", "", clsReportLibrary.formatInteger(0), _
+                                objDataTable.AddDtReportRow(dtblMWD.Rows(0).Item("SubCatName") & " loan stock " & "interest (net of tax)", "", "", "", clsReportLibrary.formatInteger(0), _
                                                                                                                 "LS|" & dtblMWD.Rows(0).Item("ShareId") & "|" & dtblMWD.Rows(0).Item("ShareId"), "True", strMinIssueDate, strMaxIssueDate, "", "", "", "")
                             End If
                         Else
@@ -259,8 +259,8 @@ Partial Public Class clsPnlCalculateExpensesWithRI
                                 objDataTable.AddDtReportRow(dtblMWD.Rows(0).Item("SubCatName") & " amortasation of " & "discount (net of tax)", "", clsReportLibrary.formatInteger(0), "", "", "LS|" & dtblMWD.Rows(0).Item("ShareId") & "|" & dtblMWD.Rows(0).Item("ShareId"), _
                                                             "True", strMinIssueDate, strMaxIssueDate, "", "", "", "")
                             Else
-                                objDataTable.AddDtReportRow(dtblMWD.Rows(0).Item("SubCatName") & "amortasation of discount (net of tax)", "", "", clsReportLibrary.formatInteger(0), "LS|" & dtblMWD.Rows(0).Item("ShareId") & "|" & dtblMWD.Rows(0).Item("ShareId"),
-                                                            "True", strMinIssueDate, strMaxIssueDate, "", "", "", "", "")
+                                objDataTable.AddDtReportRow(dtblMWD.Rows(0).Item("SubCatName") & "amortasation of discount (net of tax)", "", "", "", clsReportLibrary.formatInteger(0), "LS|" & dtblMWD.Rows(0).Item("ShareId") & "|" & dtblMWD.Rows(0).Item("ShareId"),
+                                                            "True", strMinIssueDate, strMaxIssueDate, "", "", "", "")
                             End If
                         End If
                     End If
@@ -404,8 +404,8 @@ Partial Public Class clsPnlCalculateExpensesWithRI
 
 
                                         'find the min issuedate
-                                        If .Rows(0).Item("IssueDate") >= CDate(strYearStartDate) Then
-                                            strMinIssueDate = formatDate(.Rows(0).Item("IssueDate"))
+                                        If .Rows(intMWD).Item("IssueDate") >= CDate(strYearStartDate) Then
+                                            strMinIssueDate = formatDate(.Rows(intMWD).Item("IssueDate"))
                                         Else
                                             strMinIssueDate = formatDate(strYearStartDate)
                                         End If
@@ -425,7 +425,7 @@ Partial Public Class clsPnlCalculateExpensesWithRI
                                                     objDataTable.AddDtReportRow("Interest (net of tax) for conversion of " & dtblDividend.Rows(intRowIndex).Item("SubCatName") & " loan stock that converted on " & formatDate(.Rows(intMWD).Item("TransDate")), "", clsReportLibrary.formatInteger(dclCompInterestExpenses), "", "", _
                                                                                                                                                          "LS|" & dtblDividend.Rows(intRowIndex).Item("ShareId") & "|" & intTransId, "True", strMinIssueDate, strMaxIssueDate, "", "", "", "")
                                                 Else
-                                                    objDataTable.AddDtReportRow("Interests (net of tax) for conversion of " & dtblDividend.Rows(intRowIndex).Item("SubCatName") & " loan stock that converted on " & formatDate(.Rows(0).Item("TransDate")), "", "", "", clsReportLibrary.formatInteger(dclCompInterestExpenses), _
+                                                    objDataTable.AddDtReportRow("Interests (net of tax) for conversion of " & dtblDividend.Rows(intRowIndex).Item("SubCatName") & " loan stock that converted on " & formatDate(.Rows(intMWD).Item("TransDate")), "", "", "", clsReportLibrary.formatInteger(dclCompInterestExpenses), _
                                                                                                                                                          "LS|" & dtblDividend.Rows(intRowIndex).Item("ShareId") & "|" & intTransId, "True", strMinIssueDate, strMaxIssueDate, "", "", "", "")
                                                 End If
 
@@ -434,7 +434,7 @@ Partial Public Class clsPnlCalculateExpensesWithRI
                                                     objDataTable.AddDtReportRow("Interest (net of tax) for redemption of " & dtblDividend.Rows(intRowIndex).Item("SubCatName") & " loan stock that redeemed on " & formatDate(.Rows(intMWD).Item("TransDate")), "", clsReportLibrary.formatInteger(dclCompInterestExpenses), "", "", _
                                                                                                                                                          "LS|" & dtblDividend.Rows(intRowIndex).Item("ShareId") & "|" & intTransId, "True", strMinIssueDate, strMaxIssueDate, "", "", "", "")
                                                 Else
-                                                    objDataTable.AddDtReportRow("Interests (net of tax) for redemption of " & dtblDividend.Rows(intRowIndex).Item("SubCatName") & " loan stock that redeemed on " & formatDate(.Rows(0).Item("TransDate")), "", "", "", clsReportLibrary.formatInteger(dclCompInterestExpenses), _
+                                                    objDataTable.AddDtReportRow("Interests (net of tax) for redemption of " & dtblDividend.Rows(intRowIndex).Item("SubCatName") & " loan stock that redeemed on " & formatDate(.Rows(intMWD).Item("TransDate")), "", "", "", clsReportLibrary.formatInteger(dclCompInterestExpenses), _
                                                                                                                                                          "LS|" & dtblDividend.Rows(intRowIndex).Item("ShareId") & "|" & intTransId, "True", strMinIssueDate, strMaxIssueDate, "", "", "", "")
                                                 End If
                                             End If
@@ -442,18 +442,18 @@ Partial Public Class clsPnlCalculateExpensesWithRI
                                         Else
                                             If .Rows(intMWD).Item("TransType") = "Conversion" Then
                                                 If intYear = 1 Then
-                                                    objDataTable.AddDtReportRow("Amortasation of discount (net of tax) for conversion of " & dtblDividend.Rows(intRowIndex).Item("SubCatName") & " loan stock that converted on " & formatDate(.Rows(0).Item("TransDate")), "", clsReportLibrary.formatInteger(dclCompInterestExpenses), "", "", _
+                                                    objDataTable.AddDtReportRow("Amortasation of discount (net of tax) for conversion of " & dtblDividend.Rows(intRowIndex).Item("SubCatName") & " loan stock that converted on " & formatDate(.Rows(intMWD).Item("TransDate")), "", clsReportLibrary.formatInteger(dclCompInterestExpenses), "", "", _
                                                                                                                                                      "LS|" & dtblDividend.Rows(intRowIndex).Item("ShareId") & "|" & intTransId, "True", strMinIssueDate, strMaxIssueDate, "", "", "", "")
                                                 Else
-                                                    objDataTable.AddDtReportRow("Amortasation of discount (net of tax) for conversion of " & dtblDividend.Rows(intRowIndex).Item("SubCatName") & " loan stock " & "that converted on " & formatDate(.Rows(0).Item("TransDate")), "", "", "", clsReportLibrary.formatInteger(dclCompInterestExpenses), _
+                                                    objDataTable.AddDtReportRow("Amortasation of discount (net of tax) for conversion of " & dtblDividend.Rows(intRowIndex).Item("SubCatName") & " loan stock " & "that converted on " & formatDate(.Rows(intMWD).Item("TransDate")), "", "", "", clsReportLibrary.formatInteger(dclCompInterestExpenses), _
                                                                                                                                                      "LS|" & dtblDividend.Rows(intRowIndex).Item("ShareId") & "|" & intTransId, "True", strMinIssueDate, strMaxIssueDate, "", "", "", "")
                                                 End If
                                             Else
                                                 If intYear = 1 Then
-                                                    objDataTable.AddDtReportRow("Amortasation of discount (net of tax) for redemption of " & dtblDividend.Rows(intRowIndex).Item("SubCatName") & " loan stock that redeemed on " & formatDate(.Rows(0).Item("TransDate")), "", clsReportLibrary.formatInteger(dclCompInterestExpenses), "", "", _
+                                                    objDataTable.AddDtReportRow("Amortasation of discount (net of tax) for redemption of " & dtblDividend.Rows(intRowIndex).Item("SubCatName") & " loan stock that redeemed on " & formatDate(.Rows(intMWD).Item("TransDate")), "", clsReportLibrary.formatInteger(dclCompInterestExpenses), "", "", _
                                                                                                                                                      "LS|" & dtblDividend.Rows(intRowIndex).Item("ShareId") & "|" & intTransId, "True", strMinIssueDate, strMaxIssueDate, "", "", "", "")
                                                 Else
-                                                    objDataTable.AddDtReportRow("Amortasation of discount (net of tax) for redemption of " & dtblDividend.Rows(intRowIndex).Item("SubCatName") & " loan stock " & "that redeemed on " & formatDate(.Rows(0).Item("TransDate")), "", "", "", clsReportLibrary.formatInteger(dclCompInterestExpenses), _
+                                                    objDataTable.AddDtReportRow("Amortasation of discount (net of tax) for redemption of " & dtblDividend.Rows(intRowIndex).Item("SubCatName") & " loan stock " & "that redeemed on " & formatDate(.Rows(intMWD).Item("TransDate")), "", "", "", clsReportLibrary.formatInteger(dclCompInterestExpenses), _
                                                                                                                                                      "LS|" & dtblDividend.Rows(intRowIndex).Item("ShareId") & "|" & intTransId, "True", strMinIssueDate, strMaxIssueDate, "", "", "", "")
                                                 End If
                                             End If
@@ -483,7 +483,7 @@ Partial Public Class clsPnlCalculateExpensesWithRI
                                                             objDataTable.AddDtReportRow("Interest (net of tax) for conversion of " & dtblDividend.Rows(intRowIndex).Item("SubCatName") & " loan stock that converted on " & formatDate(.Rows(intMWD).Item("TransDate")), "", clsReportLibrary.formatInteger(dclCompInterestExpenses), "", "", _
                                                                                                                                                                             "LS|" & dtblDividend.Rows(intRowIndex).Item("ShareId") & "|" & intTransId, "True", strMinIssueDate, strMaxIssueDate, "", "", "", "")
                                                         Else
-                                                            objDataTable.AddDtReportRow("Interests (net of tax) for conversion of " & dtblDividend.Rows(intRowIndex).Item("SubCatName") & " loan stock that converted on " & formatDate(.Rows(0).Item("TransDate")), "", "", "", clsReportLibrary.formatInteger(0), _
+                                                            objDataTable.AddDtReportRow("Interests (net of tax) for conversion of " & dtblDividend.Rows(intRowIndex).Item("SubCatName") & " loan stock that converted on " & formatDate(.Rows(intMWD).Item("TransDate")), "", "", "", clsReportLibrary.formatInteger(0), _
                                                                                                                                                                             "LS|" & dtblDividend.Rows(intRowIndex).Item("ShareId") & "|" & intTransId, "True", strMinIssueDate, strMaxIssueDate, "", "", "", "")
 
                                                         End If
@@ -492,7 +492,7 @@ Partial Public Class clsPnlCalculateExpensesWithRI
                                                             objDataTable.AddDtReportRow("Interest (net of tax) for redemption of " & dtblDividend.Rows(intRowIndex).Item("SubCatName") & " loan stock that redeemed on " & formatDate(.Rows(intMWD).Item("TransDate")), "", clsReportLibrary.formatInteger(dclCompInterestExpenses), "", "", _
                                                                                                                                                                             "LS|" & dtblDividend.Rows(intRowIndex).Item("ShareId") & "|" & intTransId, "True", strMinIssueDate, strMaxIssueDate, "", "", "", "")
                                                         Else
-                                                            objDataTable.AddDtReportRow("Interests (net of tax) for redemption of " & dtblDividend.Rows(intRowIndex).Item("SubCatName") & " loan stock that redeemed on " & formatDate(.Rows(0).Item("TransDate")), "", "", "", clsReportLibrary.formatInteger(0), _
+                                                            objDataTable.AddDtReportRow("Interests (net of tax) for redemption of " & dtblDividend.Rows(intRowIndex).Item("SubCatName") & " loan stock that redeemed on " & formatDate(.Rows(intMWD).Item("TransDate")), "", "", "", clsReportLibrary.formatInteger(0), _
                                                                                                                                                                             "LS|" & dtblDividend.Rows(intRowIndex).Item("ShareId") & "|" & intTransId, "True", strMinIssueDate, strMaxIssueDate, "", "", "", "")
 
                                                         End If
@@ -503,7 +503,7 @@ Partial Public Class clsPnlCalculateExpensesWithRI
                                                             objDataTable.AddDtReportRow("Amortasation of discount (net of tax) for conversion of " & dtblDividend.Rows(intRowIndex).Item("SubCatName") & " loan stock that converted on " & formatDate(.Rows(intMWD).Item("TransDate")), "", clsReportLibrary.formatInteger(dclCompInterestExpenses), "", "", _
                                                                                                                                                                         "LS|" & dtblDividend.Rows(intRowIndex).Item("ShareId") & "|" & intTransId, "True", strMinIssueDate, strMaxIssueDate, "", "", "", "")
                                                         Else
-                                                            objDataTable.AddDtReportRow("Amortasation of discount (net of tax) for conversion of " & dtblDividend.Rows(intRowIndex).Item("SubCatName") & " loan stock " & "that converted on " & formatDate(.Rows(0).Item("TransDate")), "", "", "", clsReportLibrary.formatInteger(0), _
+                                                            objDataTable.AddDtReportRow("Amortasation of discount (net of tax) for conversion of " & dtblDividend.Rows(intRowIndex).Item("SubCatName") & " loan stock " & "that converted on " & formatDate(.Rows(intMWD).Item("TransDate")), "", "", "", clsReportLibrary.formatInteger(0), _
                                                                                                                                                                         "LS|" & dtblDividend.Rows(intRowIndex).Item("ShareId") & "|" & intTransId, "True", strMinIssueDate, strMaxIssueDate, "", "", "", "")
 
                                                         End If
@@ -512,7 +512,7 @@ Partial Public Class clsPnlCalculateExpensesWithRI
                                                             objDataTable.AddDtReportRow("Amortasation of discount (net of tax) for redemption of " & dtblDividend.Rows(intRowIndex).Item("SubCatName") & " loan stock that redeemed on " & formatDate(.Rows(intMWD).Item("TransDate")), "", clsReportLibrary.formatInteger(dclCompInterestExpenses), "", "", _
                                                                                                                                                                         "LS|" & dtblDividend.Rows(intRowIndex).Item("ShareId") & "|" & intTransId, "True", strMinIssueDate, strMaxIssueDate, "", "", "", "")
                                                         Else
-                                                            objDataTable.AddDtReportRow("Amortasation of discount (net of tax) for redemption of " & dtblDividend.Rows(intRowIndex).Item("SubCatName") & " loan stock " & "that redeemed on " & formatDate(.Rows(0).Item("TransDate")), "", "", "", clsReportLibrary.formatInteger(0), _
+                                                            objDataTable.AddDtReportRow("Amortasation of discount (net of tax) for redemption of " & dtblDividend.Rows(intRowIndex).Item("SubCatName") & " loan stock " & "that redeemed on " & formatDate(.Rows(intMWD).Item("TransDate")), "", "", "", clsReportLibrary.formatInteger(0), _
                                                                                                                                                                         "LS|" & dtblDividend.Rows(intRowIndex).Item("ShareId") & "|" & intTransId, "True", strMinIssueDate, strMaxIssueDate, "", "", "", "")
                                                         End If
                                                     End If
@@ -580,7 +580,7 @@ Partial Public Class clsPnlCalculateExpensesWithRI
                                                                 objDataTable.AddDtReportRow("Interest (net of tax) for conversion of " & dtblDividend.Rows(intRowIndex).Item("SubCatName") & " loan stock that converted on " & formatDate(.Rows(intMWD).Item("TransDate")), "", clsReportLibrary.formatInteger(dclCompInterestExpenses), "", "", _
                                                                                                                                                                             "LS|" & dtblDividend.Rows(intRowIndex).Item("ShareId") & "|" & intTransId, "True", strMinIssueDate, strMaxIssueDate, "", "", "", "")
                                                             Else
-                                                                objDataTable.AddDtReportRow("Interests (net of tax) for conversion of " & dtblDividend.Rows(intRowIndex).Item("SubCatName") & " loan stock that converted on " & formatDate(.Rows(0).Item("TransDate")), "", "", "", clsReportLibrary.formatInteger(dclCompInterestExpenses), _
+                                                                objDataTable.AddDtReportRow("Interests (net of tax) for conversion of " & dtblDividend.Rows(intRowIndex).Item("SubCatName") & " loan stock that converted on " & formatDate(.Rows(intMWD).Item("TransDate")), "", "", "", clsReportLibrary.formatInteger(dclCompInterestExpenses), _
                                                                                                                                                                             "LS|" & dtblDividend.Rows(intRowIndex).Item("ShareId") & "|" & intTransId, "True", strMinIssueDate, strMaxIssueDate, "", "", "", "")
                                                             End If
                                                         Else
@@ -588,7 +588,7 @@ Partial Public Class clsPnlCalculateExpensesWithRI
                                                                 objDataTable.AddDtReportRow("Interest (net of tax) for redemption of " & dtblDividend.Rows(intRowIndex).Item("SubCatName") & " loan stock that redeemed on " & formatDate(.Rows(intMWD).Item("TransDate")), "", clsReportLibrary.formatInteger(dclCompInterestExpenses), "", "", _
                                                                                                                                                                             "LS|" & dtblDividend.Rows(intRowIndex).Item("ShareId") & "|" & intTransId, "True", strMinIssueDate, strMaxIssueDate, "", "", "", "")
                                                             Else
-                                                                objDataTable.AddDtReportRow("Interests (net of tax) for redemption of " & dtblDividend.Rows(intRowIndex).Item("SubCatName") & " loan stock that redeemed on " & formatDate(.Rows(0).Item("TransDate")), "", "", "", clsReportLibrary.formatInteger(dclCompInterestExpenses), _
+                                                                objDataTable.AddDtReportRow("Interests (net of tax) for redemption of " & dtblDividend.Rows(intRowIndex).Item("SubCatName") & " loan stock that redeemed on " & formatDate(.Rows(intMWD).Item("TransDate")), "", "", "", clsReportLibrary.formatInteger(dclCompInterestExpenses), _
                                                                                                                                                                             "LS|" & dtblDividend.Rows(intRowIndex).Item("ShareId") & "|" & intTransId, "True", strMinIssueDate, strMaxIssueDate, "", "", "", "")
                                                             End If
                                                         End If
@@ -598,7 +598,7 @@ Partial Public Class clsPnlCalculateExpensesWithRI
                                                                 objDataTable.AddDtReportRow("Amortasation of discount (net of tax) for conversion of " & dtblDividend.Rows(intRowIndex).Item("SubCatName") & " loan stock that converted on " & formatDate(.Rows(intMWD).Item("TransDate")), "", clsReportLibrary.formatInteger(dclCompInterestExpenses), "", "", _
                                                                                                                                                                         "LS|" & dtblDividend.Rows(intRowIndex).Item("ShareId") & "|" & intTransId, "True", strMinIssueDate, strMaxIssueDate, "", "", "", "")
                                                             Else
-                                                                objDataTable.AddDtReportRow("Amortasation of discount (net of tax) for conversion of " & dtblDividend.Rows(intRowIndex).Item("SubCatName") & " loan stock " & "that converted on " & formatDate(.Rows(0).Item("TransDate")), "", "", "", clsReportLibrary.formatInteger(dclCompInterestExpenses), _
+                                                                objDataTable.AddDtReportRow("Amortasation of discount (net of tax) for conversion of " & dtblDividend.Rows(intRowIndex).Item("SubCatName") & " loan stock " & "that converted on " & formatDate(.Rows(intMWD).Item("TransDate")), "", "", "", clsReportLibrary.formatInteger(dclCompInterestExpenses), _
                                                                                                                                                                         "LS|" & dtblDividend.Rows(intRowIndex).Item("ShareId") & "|" & intTransId, "True", strMinIssueDate, strMaxIssueDate, "", "", "", "")
                                                             End If
                                                         Else
@@ -606,7 +606,7 @@ Partial Public Class clsPnlCalculateExpensesWithRI
                                                                 objDataTable.AddDtReportRow("Amortasation of discount (net of tax) for redemption of " & dtblDividend.Rows(intRowIndex).Item("SubCatName") & " loan stock that redeemed on " & formatDate(.Rows(intMWD).Item("TransDate")), "", clsReportLibrary.formatInteger(dclCompInterestExpenses), "", "", _
                                                                                                                                                                         "LS|" & dtblDividend.Rows(intRowIndex).Item("ShareId") & "|" & intTransId, "True", strMinIssueDate, strMaxIssueDate, "", "", "", "")
                                                             Else
-                                                                objDataTable.AddDtReportRow("Amortasation of discount (net of tax) for redemption of " & dtblDividend.Rows(intRowIndex).Item("SubCatName") & " loan stock " & "that redeemed on " & formatDate(.Rows(0).Item("TransDate")), "", "", "", clsReportLibrary.formatInteger(dclCompInterestExpenses), _
+                                                                objDataTable.AddDtReportRow("Amortasation of discount (net of tax) for redemption of " & dtblDividend.Rows(intRowIndex).Item("SubCatName") & " loan stock " & "that redeemed on " & formatDate(.Rows(intMWD).Item("TransDate")), "", "", "", clsReportLibrary.formatInteger(dclCompInterestExpenses), _
                                                                                                                                                                         "LS|" & dtblDividend.Rows(intRowIndex).Item("ShareId") & "|" & intTransId, "True", strMinIssueDate, strMaxIssueDate, "", "", "", "")
                                                             End If
                                                         End If
@@ -655,7 +655,7 @@ Partial Public Class clsPnlCalculateExpensesWithRI
                                                         objDataTable.AddDtReportRow("Interest (net of tax) for conversion of " & dtblDividend.Rows(intRowIndex).Item("SubCatName") & " loan stock that converted on " & formatDate(.Rows(intMWD).Item("TransDate")), "", clsReportLibrary.formatInteger(dclCompInterestExpenses), "", "", _
                                                                                                                                                                         "LS|" & dtblDividend.Rows(intRowIndex).Item("ShareId") & "|" & intTransId, "False", strMinIssueDate, strMinEndDate, "", "", "", "")
                                                     Else
-                                                        objDataTable.AddDtReportRow("Interests (net of tax) for conversion of " & dtblDividend.Rows(intRowIndex).Item("SubCatName") & " loan stock that converted on " & formatDate(.Rows(0).Item("TransDate")), "", "", "", clsReportLibrary.formatInteger(dclCompInterestExpenses), _
+                                                        objDataTable.AddDtReportRow("Interests (net of tax) for conversion of " & dtblDividend.Rows(intRowIndex).Item("SubCatName") & " loan stock that converted on " & formatDate(.Rows(intMWD).Item("TransDate")), "", "", "", clsReportLibrary.formatInteger(dclCompInterestExpenses), _
                                                                                                                                                                         "LS|" & dtblDividend.Rows(intRowIndex).Item("ShareId") & "|" & intTransId, "False", strMinIssueDate, strMinEndDate, "", "", "", "")
 
                                                     End If
@@ -664,7 +664,7 @@ Partial Public Class clsPnlCalculateExpensesWithRI
                                                         objDataTable.AddDtReportRow("Interest (net of tax) for redemption of " & dtblDividend.Rows(intRowIndex).Item("SubCatName") & " loan stock that redeemed on " & formatDate(.Rows(intMWD).Item("TransDate")), "", clsReportLibrary.formatInteger(dclCompInterestExpenses), "", "", _
                                                                                                                                                                         "LS|" & dtblDividend.Rows(intRowIndex).Item("ShareId") & "|" & intTransId, "False", strMinIssueDate, strMinEndDate, "", "", "", "")
                                                     Else
-                                                        objDataTable.AddDtReportRow("Interests (net of tax) for redemption of " & dtblDividend.Rows(intRowIndex).Item("SubCatName") & " loan stock that redeemed on " & formatDate(.Rows(0).Item("TransDate")), "", "", "", clsReportLibrary.formatInteger(dclCompInterestExpenses), _
+                                                        objDataTable.AddDtReportRow("Interests (net of tax) for redemption of " & dtblDividend.Rows(intRowIndex).Item("SubCatName") & " loan stock that redeemed on " & formatDate(.Rows(intMWD).Item("TransDate")), "", "", "", clsReportLibrary.formatInteger(dclCompInterestExpenses), _
                                                                                                                                                                         "LS|" & dtblDividend.Rows(intRowIndex).Item("ShareId") & "|" & intTransId, "False", strMinIssueDate, strMinEndDate, "", "", "", "")
                                                     End If
                                                 End If
@@ -674,7 +674,7 @@ Partial Public Class clsPnlCalculateExpensesWithRI
                                                         objDataTable.AddDtReportRow("Amortasation of discount (net of tax) for conversion of " & dtblDividend.Rows(intRowIndex).Item("SubCatName") & " loan stock that converted on " & formatDate(.Rows(intMWD).Item("TransDate")), "", clsReportLibrary.formatInteger(dclCompInterestExpenses), "", "", _
                                                                                                                                                                     "LS|" & dtblDividend.Rows(intRowIndex).Item("ShareId") & "|" & intTransId, "False", strMinIssueDate, strMinEndDate, "", "", "", "")
                                                     Else
-                                                        objDataTable.AddDtReportRow("Amortasation of discount (net of tax) for conversion of " & dtblDividend.Rows(intRowIndex).Item("SubCatName") & " loan stock " & "that converted on " & formatDate(.Rows(0).Item("TransDate")), "", "", "", clsReportLibrary.formatInteger(dclCompInterestExpenses), _
+                                                        objDataTable.AddDtReportRow("Amortasation of discount (net of tax) for conversion of " & dtblDividend.Rows(intRowIndex).Item("SubCatName") & " loan stock " & "that converted on " & formatDate(.Rows(intMWD).Item("TransDate")), "", "", "", clsReportLibrary.formatInteger(dclCompInterestExpenses), _
                                                                                                                                                                     "LS|" & dtblDividend.Rows(intRowIndex).Item("ShareId") & "|" & intTransId, "False", strMinIssueDate, strMinEndDate, "", "", "", "")
                                                     End If
                                                 Else
@@ -682,7 +682,7 @@ Partial Public Class clsPnlCalculateExpensesWithRI
                                                         objDataTable.AddDtReportRow("Amortasation of discount (net of tax) for redemption of " & dtblDividend.Rows(intRowIndex).Item("SubCatName") & " loan stock that redeemed on " & formatDate(.Rows(intMWD).Item("TransDate")), "", clsReportLibrary.formatInteger(dclCompInterestExpenses), "", "", _
                                                                                                                                                                     "LS|" & dtblDividend.Rows(intRowIndex).Item("ShareId") & "|" & intTransId, "False", strMinIssueDate, strMinEndDate, "", "", "", "")
                                                     Else
-                                                        objDataTable.AddDtReportRow("Amortasation of discount (net of tax) for redemption of " & dtblDividend.Rows(intRowIndex).Item("SubCatName") & " loan stock " & "that redeemed on " & formatDate(.Rows(0).Item("TransDate")), "", "", "", clsReportLibrary.formatInteger(dclCompInterestExpenses), _
+                                                        objDataTable.AddDtReportRow("Amortasation of discount (net of tax) for redemption of " & dtblDividend.Rows(intRowIndex).Item("SubCatName") & " loan stock " & "that redeemed on " & formatDate(.Rows(intMWD).Item("TransDate")), "", "", "", clsReportLibrary.formatInteger(dclCompInterestExpenses), _
                                                                                                                                                                     "LS|" & dtblDividend.Rows(intRowIndex).Item("ShareId") & "|" & intTransId, "False", strMinIssueDate, strMinEndDate, "", "", "", "")
                                                     End If
                                                 End If
@@ -712,7 +712,7 @@ Partial Public Class clsPnlCalculateExpensesWithRI
                                             objDataTable.AddDtReportRow("Interest (net of tax) for conversion of " & dtblDividend.Rows(intRowIndex).Item("SubCatName") & " loan stock " & "that converted on " & formatDate(.Rows(intMWD).Item("TransDate")), "", clsReportLibrary.formatInteger(dclCompInterestExpenses), "", "", _
                                                                                                                                                                     "LS|" & dtblDividend.Rows(intRowIndex).Item("ShareId") & "|" & intTransId, "False", "", "", "", "", "", "")
                                         Else
-                                            objDataTable.AddDtReportRow("Interests (net of tax) for conversion of " & dtblDividend.Rows(intRowIndex).Item("SubCatName") & " loan stock " & "that converted on " & formatDate(.Rows(0).Item("TransDate")), "", "", "", clsReportLibrary.formatInteger(dclCompInterestExpenses), _
+                                            objDataTable.AddDtReportRow("Interests (net of tax) for conversion of " & dtblDividend.Rows(intRowIndex).Item("SubCatName") & " loan stock " & "that converted on " & formatDate(.Rows(intMWD).Item("TransDate")), "", "", "", clsReportLibrary.formatInteger(dclCompInterestExpenses), _
                                                                                                                                                                     "LS|" & dtblDividend.Rows(intRowIndex).Item("ShareId") & "|" & intTransId, "False", "", "", "", "", "", "")
                                         End If
                                     Else
@@ -720,7 +720,7 @@ Partial Public Class clsPnlCalculateExpensesWithRI
                                             objDataTable.AddDtReportRow("Interest (net of tax) for redemption of " & dtblDividend.Rows(intRowIndex).Item("SubCatName") & " loan stock " & "that redeemed on " & formatDate(.Rows(intMWD).Item("TransDate")), "", clsReportLibrary.formatInteger(dclCompInterestExpenses), "", "", _
                                                                                                                                                                     "LS|" & dtblDividend.Rows(intRowIndex).Item("ShareId") & "|" & intTransId, "False", "", "", "", "", "", "")
                                         Else
-                                            objDataTable.AddDtReportRow("Interests (net of tax) for redemption of " & dtblDividend.Rows(intRowIndex).Item("SubCatName") & " loan stock " & "that redeemed on " & formatDate(.Rows(0).Item("TransDate")), "", "", "", clsReportLibrary.formatInteger(dclCompInterestExpenses), _
+                                            objDataTable.AddDtReportRow("Interests (net of tax) for redemption of " & dtblDividend.Rows(intRowIndex).Item("SubCatName") & " loan stock " & "that redeemed on " & formatDate(.Rows(intMWD).Item("TransDate")), "", "", "", clsReportLibrary.formatInteger(dclCompInterestExpenses), _
                                                                                                                                                                     "LS|" & dtblDividend.Rows(intRowIndex).Item("ShareId") & "|" & intTransId, "False", "", "", "", "", "", "")
                                         End If
                                     End If
@@ -730,7 +730,7 @@ Partial Public Class clsPnlCalculateExpensesWithRI
                                             objDataTable.AddDtReportRow("Amortasation of discount (net of tax) for conversion of " & dtblDividend.Rows(intRowIndex).Item("SubCatName") & " loan stock " & "that converted on " & formatDate(.Rows(intMWD).Item("TransDate")), "", clsReportLibrary.formatInteger(dclCompInterestExpenses), "", "", _
                                                                                                                                                                 "LS|" & dtblDividend.Rows(intRowIndex).Item("ShareId") & "|" & intTransId, "False", "", "", "", "", "", "")
                                         Else
-                                            objDataTable.AddDtReportRow("Amortasation of discount (net of tax) for conversion of " & dtblDividend.Rows(intRowIndex).Item("SubCatName") & " loan stock " & "that converted on " & formatDate(.Rows(0).Item("TransDate")), "", "", "", clsReportLibrary.formatInteger(dclCompInterestExpenses), _
+                                            objDataTable.AddDtReportRow("Amortasation of discount (net of tax) for conversion of " & dtblDividend.Rows(intRowIndex).Item("SubCatName") & " loan stock " & "that converted on " & formatDate(.Rows(intMWD).Item("TransDate")), "", "", "", clsReportLibrary.formatInteger(dclCompInterestExpenses), _
                                                                                                                                                                     "LS|" & dtblDividend.Rows(intRowIndex).Item("ShareId") & "|" & intTransId, "False", "", "", "", "", "", "")
                                         End If
                                     Else
@@ -738,7 +738,7 @@ Partial Public Class clsPnlCalculateExpensesWithRI
                                             objDataTable.AddDtReportRow("Amortasation of discount (net of tax) for redemption of " & dtblDividend.Rows(intRowIndex).Item("SubCatName") & " loan stock " & "that redeemed on " & formatDate(.Rows(intMWD).Item("TransDate")), "", clsReportLibrary.formatInteger(dclCompInterestExpenses), "", "", _
                                                                                                                                                                     "LS|" & dtblDividend.Rows(intRowIndex).Item("ShareId") & "|" & intTransId, "False", "", "", "", "", "", "")
                                         Else
-                                            objDataTable.AddDtReportRow("Amortasation of discount (net of tax) for redemption of " & dtblDividend.Rows(intRowIndex).Item("SubCatName") & " loan stock " & "that redeemed on " & formatDate(.Rows(0).Item("TransDate")), "", "", "", clsReportLibrary.formatInteger(dclCompInterestExpenses), _
+                                            objDataTable.AddDtReportRow("Amortasation of discount (net of tax) for redemption of " & dtblDividend.Rows(intRowIndex).Item("SubCatName") & " loan stock " & "that redeemed on " & formatDate(.Rows(intMWD).Item("TransDate")), "", "", "", clsReportLibrary.formatInteger(dclCompInterestExpenses), _
                                                                                                                                                                     "LS|" & dtblDividend.Rows(intRowIndex).Item("ShareId") & "|" & intTransId, "False", "", "", "", "", "", "")
                                         End If
                                     End If
@@ -805,12 +805,11 @@ Partial Public Class clsPnlCalculateExpensesWithRI
                     .Add("TransDate", GetType(Date))
                     .Add("TransType", GetType(String))
                 End With
-                x = dtblConvDividend.Select(strFilterCriteria & " AND TransDate <= #" & strYearEndDate & "#")
+                x = dtblConvDividend.Select(strFilterCriteria & " AND TransDate <= #" & strYearEndDate & "#", "TransId")
 
                 For i = 0 To x.Length - 1
                     ' A new entry starts only when the TransId differs from the previous row's.
-                    ' The rows of one TransId must therefore be adjacent in x; otherwise the same
-                    ' transaction would be summed and added a second time.
+                    ' x is sorted by TransId, so the rows of one TransId are adjacent.
                     If intTransId = 0 Or x(i).Item("TransId") <> intTransId Then
                         intTransId = x(i).Item("TransId")
                         Try

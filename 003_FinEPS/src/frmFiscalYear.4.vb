@@ -226,6 +226,7 @@ Partial Public Class frmFiscalYear
             ' Tag goes back to its starting mark before the dialog is closed.
             .Tag = 1
             .Close()
+            .Dispose()
 
         End With
     End Sub
@@ -424,6 +425,7 @@ Partial Public Class frmFiscalYear
                     dgvTempMonth.DataSource = dtFiscalMonth
 
                     .Close()
+                    .Dispose()
 
                 End With
             End If

@@ -112,6 +112,7 @@ Public Class frmSelect
                 ' The backup is copied over the registered path, replacing any file there, and the
                 ' registered path is left unchanged.
                 Dim sNewFile As String = dgvSelect.CurrentRow.Cells("path").Value
+                strApplicationPath = sNewFile
 
                 If File.Exists(txtPath2.Text) Then
                     File.Copy(txtPath2.Text, sNewFile, True)
@@ -202,9 +203,8 @@ Public Class frmSelect
         command.Parameters.AddWithValue("@path", strPath)
         command.Parameters.AddWithValue("@ID", dgvSelect.CurrentRow.Cells("ID").Value)
 
-        ' Open is outside the Try, so a failed open skips the message and Close.
-        command.Connection.Open()
         Try
+            command.Connection.Open()
             command.ExecuteNonQuery()
         Catch ex As OleDbException
             MsgBox(ex.ToString, MsgBoxStyle.Critical, strErrorMsgTitle)
@@ -221,8 +221,8 @@ Public Class frmSelect
             Dim command As New OleDbCommand(strQuery, New OleDbConnection(dbSys_conn.ConnectEPSSysDB))
             command.Parameters.AddWithValue("@ID", dgvSelect.CurrentRow.Cells("ID").Value)
 
-            command.Connection.Open()
             Try
+                command.Connection.Open()
                 command.ExecuteNonQuery()
                 lblPath2.Visible = False
                 txtPath2.Visible = False

@@ -107,7 +107,7 @@ Partial Public Class frmShareSplit
 
                 ' Only a null ratio is computed, so a value already stored or typed into the
                 ' editable column 11 survives Display. For example, 1.5 * (3 / 2) gives 2.250000.
-                If dgvWRBonus.Rows(keyrows).Cells(11).Value Is DBNull.Value Then
+                If dgvWRBonus.Rows(keyrows).Cells(11).Value Is DBNull.Value AndAlso IsNumeric(txtWarrant.Text) AndAlso IsNumeric(txtWRFrom.Text) Then
                     ratio = dgvWRBonus.Rows(keyrows).Cells(9).Value * (CInt(txtWarrant.Text) / CInt(txtWRFrom.Text))
                     dgvWRBonus.Rows(keyrows).Cells(11).Value = ratio.ToString("N6")
                 End If
@@ -317,6 +317,11 @@ Partial Public Class frmShareSplit
             Exit Sub
         End If
 
+        If CInt(strFrom) = 0 Then
+            MsgBox(clsErrorMsg.strClsErrorMsgOrdCurrentEntitlement, MsgBoxStyle.Exclamation, EPSLibrary.strErrorMsgTitle)
+            Exit Sub
+        End If
+
         ' The revised count B must not be smaller than the current count A. CInt rounds decimal
         ' entries before the comparison.
         If CInt(strFrom) > CInt(strTo) Then
@@ -512,7 +517,7 @@ Partial Public Class frmShareSplit
 
     Private Sub btnWRAllocate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnWRAllocate.Click
         If Not cboWRSub.Text = "" Then
-            If txtWRFrom.Text = "" Then
+            If txtWRFrom.Text = "" OrElse (IsNumeric(txtWRFrom.Text) AndAlso CInt(txtWRFrom.Text) = 0) Then
                 MsgBox(clsErrorMsg.strClsErrorMsgOrdCurrentEntitlement, MsgBoxStyle.Exclamation, strErrorMsgTitle)
             ElseIf txtWarrant.Text = "" Then
                 MsgBox(clsErrorMsg.strClsErrorMsgOrdRevEntitlement, MsgBoxStyle.Exclamation, strErrorMsgTitle)

@@ -51,11 +51,11 @@ Public Class TeldeVia_TextBox
 
 #Region "Properties"
     ''' <summary>
-    ''' The field starts as Nothing despite the DefaultValue, so no key is filtered or capped until
+    ''' The field starts as Nothing, so no key is filtered or capped until
     ''' it is set.
     ''' </summary>
     <System.ComponentModel.Category("FMerge_Property")> _
-    <System.ComponentModel.DefaultValue("String")> _
+    <System.ComponentModel.DefaultValue(CType(Nothing, String))> _
     Public Property DataType() As String
         Get
             Return strDataType
@@ -120,13 +120,13 @@ Public Class TeldeVia_TextBox
 
     '------Private Sub to validate all key-press until MAX-LENGTH reached.
     Private Sub TeldeVia_TextBox_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles MyBase.KeyPress
-        ' Any conversion failure below resets the text to "0" for numeric types and to ""
-        ' otherwise.
+        ' Any conversion failure below rejects the key and leaves the text as it is.
         Try
 
             If e.KeyChar <> ChrW(Keys.Back) Then
                 If Not strDataType Is Nothing Then
                     If strDataType.ToLower = "decimal" Then
+                        If Char.IsControl(e.KeyChar) Then Return
                         If e.KeyChar = "." AndAlso Text.IndexOf(".") > 0 Then
                             e.Handled = True
                             Return
@@ -194,6 +194,7 @@ Public Class TeldeVia_TextBox
 
                         '-------For INTEGER DataType
                     ElseIf strDataType.ToLower = "integer" Then
+                        If Char.IsControl(e.KeyChar) Then Return
                         If Not Char.IsDigit(e.KeyChar) Then
                             e.Handled = True
                         End If
@@ -217,11 +218,7 @@ Public Class TeldeVia_TextBox
 
 
         Catch ex As Exception
-            If strDataType.ToLower = "integer" Or strDataType.ToLower = "decimal" Then
-                Me.Text = "0"
-            Else
-                Me.Text = ""
-            End If
+            e.Handled = True
 
         End Try
     End Sub
@@ -241,6 +238,7 @@ Public Class TeldeVia_TextBox
     Private Sub TeldeVia_TextBox_MouseDown(ByVal sender As Object, _
                                     ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseDown
         If e.Button = MouseButtons.Right Then
+            If TypeOf Me.ContextMenu Is LorviRix.TeldeVia_ContextMenu Then Me.ContextMenu.Dispose()
             Dim m As New LorviRix.TeldeVia_ContextMenu
             ' The assignment is late-bound through Object, and a new menu is built per right
             ' click.
