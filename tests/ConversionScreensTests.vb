@@ -2,7 +2,7 @@ Imports FinEPS
 Imports SolleZo
 
 ''' <summary>
-''' The Conversion menu's preference share and loan stock screens (issue 14): frmPrefShareConversion,
+''' The Conversion menu's preference share and loan stock screens: frmPrefShareConversion,
 ''' PrefShareRedemption, frmLoanStockConversion and LoanStockRedemption, opened as mdlMenu.ShowForm
 ''' opens them, on the company of Company with an ordinary share issue, a redeemable convertible
 ''' preference share (1,000 shares, 2 into 1) and a redeemable loan stock (100,000, 100 into 1), with a

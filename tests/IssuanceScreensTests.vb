@@ -2,8 +2,8 @@ Imports FinEPS
 Imports SolleZo
 
 ''' <summary>
-''' The Issuance menu's screens of issue 13: frmOption, frmWarrant and NonPrefFullMarketPriceFrm, and of
-''' issue 23: PrefFullMarketPriceFrm and IssueConvLSFrm, opened as mdlMenu.ShowForm opens them, on the
+''' The Issuance menu's screens: frmOption, frmWarrant, NonPrefFullMarketPriceFrm, PrefFullMarketPriceFrm
+''' and IssueConvLSFrm, opened as mdlMenu.ShowForm opens them, on the
 ''' company of Company with the first full-market-price issue the issue screens require and one
 ''' subcategory of each kind.
 ''' </summary>

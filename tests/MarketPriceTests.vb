@@ -3,7 +3,7 @@ Imports FinEPS
 Imports SolleZo
 
 ''' <summary>
-''' The market price screens (issue 17): frmDaily, frmDailyRange and frmListingDaily, opened by
+''' The market price screens: frmDaily, frmDailyRange and frmListingDaily, opened by
 ''' mdlMenu.ShowForm on the company of Company.
 ''' </summary>
 <Collection("FinEPS company")>

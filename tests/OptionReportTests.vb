@@ -4,7 +4,7 @@ Imports FinEPS
 Imports SolleZo
 
 ''' <summary>
-''' The option/warrant reports (issue 18): frmRptExercise and frmRptMovement, opened as mdlMenu.ShowForm
+''' The option/warrant reports: frmRptExercise and frmRptMovement, opened as mdlMenu.ShowForm
 ''' opens them, on the company of Company with the financial years 2023 and 2024, a daily market price
 ''' for each of their days, and an option of 10,000 issued on 1 Mar 2023 (through clsIssueOptionWarrant)
 ''' and exercised 3,000 in May 2023 and 2,000 in May 2024.

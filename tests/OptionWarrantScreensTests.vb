@@ -2,7 +2,7 @@ Imports FinEPS
 Imports SolleZo
 
 ''' <summary>
-''' The Conversion menu's option and warrant screens (issue 15): frmOptionConv, frmWarrantConv,
+''' The Conversion menu's option and warrant screens: frmOptionConv, frmWarrantConv,
 ''' frmOptionRedemption and frmWarrantLapse, opened as mdlMenu.ShowForm opens them, on the company of
 ''' Company with an option and a warrant issued through clsIssueOptionWarrant.
 ''' </summary>

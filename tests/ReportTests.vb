@@ -4,7 +4,7 @@ Imports SolleZo
 Imports Microsoft.Reporting.WinForms
 
 ''' <summary>
-''' The report screens (issue 8): RptParam and frmOtherListingRpt opened from the menu, their Display
+''' The report screens: RptParam and frmOtherListingRpt opened from the menu, their Display
 ''' and what the viewer is given, on the company of Company with 1,000,000 ordinary shares at full
 ''' market price and a profit of 1,000 a month.
 ''' </summary>

@@ -3,7 +3,7 @@ Imports SolleZo
 Imports System.Data.OleDb
 
 ''' <summary>
-''' The share-issue screens and the EPS report (issue 11): each event saved through its screen, then
+''' The share-issue screens and the EPS report: each event saved through its screen, then
 ''' the report run from RptParam as a user runs it, on the company of Company with 1,000,000 ordinary
 ''' shares issued at full market price on its first day and a profit of 12,000 for the year.
 ''' </summary>

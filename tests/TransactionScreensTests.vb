@@ -2,7 +2,7 @@ Imports FinEPS
 Imports SolleZo
 
 ''' <summary>
-''' The Transaction menu's entry screens (issue 16): frmDividend, ProfitSetupFrm and AdjustmentsFrm,
+''' The Transaction menu's entry screens: frmDividend, ProfitSetupFrm and AdjustmentsFrm,
 ''' opened as mdlMenu.ShowForm opens them, on the company of Company with one preference share.
 ''' </summary>
 <Collection("FinEPS company")>
