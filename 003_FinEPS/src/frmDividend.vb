@@ -5,7 +5,7 @@ Imports System.Data.OleDb
 ''' each fiscal month of a year (DivPaymentPSMonthly); for a loan stock, its interest
 ''' (DivPaymentLSMonthly) and bond discount (DivPaymentDisLSMonthly). The rows of one subcategory
 ''' and year hang on one DivPaymentMain row. Each month row carries the amount outstanding at the
-''' month's start (getStartDateValue), as FrmFiscalYear.6 carries it into new months.
+''' month's start (getStartDateValue), as frmFiscalYear.LatestYearSave carries it into new months.
 ''' </summary>
 Public Class frmDividend
 
