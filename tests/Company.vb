@@ -19,9 +19,9 @@ Public MustInherit Class Company
     Private ReadOnly lstForms As New List(Of Form)
 
     Public Sub New()
-        ' The template beside FinEPS.exe, built with it (tests/bin/<Configuration>/net48 and 003_FinEPS/src/bin/<Configuration>/net48).
+        ' The template beside FinEPS.exe, built with it (tests/bin/<Configuration>/net48 and FinEPS/src/bin/<Configuration>/net48).
         Dim strBin As String = AppDomain.CurrentDomain.BaseDirectory.TrimEnd(Path.DirectorySeparatorChar)
-        Dim strTemplate As String = Path.Combine(strBin, "..", "..", "..", "..", "003_FinEPS", "src", "bin", Path.GetFileName(Path.GetDirectoryName(strBin)), "net48", "eps2.mdb")
+        Dim strTemplate As String = Path.Combine(strBin, "..", "..", "..", "..", "FinEPS", "src", "bin", Path.GetFileName(Path.GetDirectoryName(strBin)), "net48", "eps2.mdb")
         Directory.CreateDirectory(strFolder)
         strApplicationPath = Path.Combine(strFolder, "TST.mdb")
         File.Copy(strTemplate, strApplicationPath)

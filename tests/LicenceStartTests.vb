@@ -16,9 +16,9 @@ Public Class LicenceStartTests
     Private ReadOnly strFinEPS As String
 
     Public Sub New()
-        ' The databases built beside FinEPS.exe (003_FinEPS/src/bin/<Configuration>/net48): EPSsys.mdb with no company.
+        ' The databases built beside FinEPS.exe (FinEPS/src/bin/<Configuration>/net48): EPSsys.mdb with no company.
         Dim strBin As String = AppDomain.CurrentDomain.BaseDirectory.TrimEnd(Path.DirectorySeparatorChar)
-        strFinEPS = Path.Combine(strBin, "..", "..", "..", "..", "003_FinEPS", "src", "bin", Path.GetFileName(Path.GetDirectoryName(strBin)), "net48")
+        strFinEPS = Path.Combine(strBin, "..", "..", "..", "..", "FinEPS", "src", "bin", Path.GetFileName(Path.GetDirectoryName(strBin)), "net48")
         File.Copy(Path.Combine(strFinEPS, "EPSsys.mdb"), Path.Combine(start.strFolder, "EPSsys.mdb"))
     End Sub
 

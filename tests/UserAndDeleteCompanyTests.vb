@@ -19,9 +19,9 @@ Public Class UserAndDeleteCompanyTests
 
     Public Sub New()
         ' The databases are made by FinEPS's build in its own output folder (tests\bin\<Config>\net48
-        ' beside 003_FinEPS\src\bin\<Config>\net48).
+        ' beside FinEPS\src\bin\<Config>\net48).
         Dim dirOut As New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
-        Dim strFinEPSOut As String = Path.Combine(dirOut.Parent.Parent.Parent.Parent.FullName, "003_FinEPS", "src", "bin", dirOut.Parent.Name, dirOut.Name)
+        Dim strFinEPSOut As String = Path.Combine(dirOut.Parent.Parent.Parent.Parent.FullName, "FinEPS", "src", "bin", dirOut.Parent.Name, dirOut.Name)
         For Each strFile As String In {"EPSsys.mdb", "eps2.mdb"}
             File.Copy(Path.Combine(strFinEPSOut, strFile), Path.Combine(start.strFolder, strFile))
         Next
