@@ -396,11 +396,11 @@ Partial Public Class frmReverse
         Call clsRevisedDataGridView.revisedOrdDataGridCellEndEditAndCellValidated(dgvReverseSplit, "Reverse", e)
     End Sub
 
-    Private Sub dgvShareSplit_CellValidating(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellValidatingEventArgs) Handles dgvReverseSplit.CellValidating
+    Private Sub dgvReverseSplit_CellValidating(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellValidatingEventArgs) Handles dgvReverseSplit.CellValidating
         Call clsRevisedDataGridView.revisedOrdDataGridCellValidating(dgvReverseSplit, "Reverse", e)
     End Sub
 
-    Private Sub dgvShareSplit_DataBindingComplete(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewBindingCompleteEventArgs) Handles dgvReverseSplit.DataBindingComplete
+    Private Sub dgvReverseSplit_DataBindingComplete(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewBindingCompleteEventArgs) Handles dgvReverseSplit.DataBindingComplete
         With dgvReverseSplit
             ' These columns are hidden but stay in the bound table, so code that reads them by
             ' name still works.

@@ -40,11 +40,11 @@ Partial Public Class frmRightIssue
         clsRevisedDataGridView.revisedOrdDataGridCellEndEditAndCellValidated(dgvRightIssue, "RightIssue", e)
     End Sub
 
-    Private Sub dgvShareSplit_CellValidating(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellValidatingEventArgs) Handles dgvRightIssue.CellValidating
+    Private Sub dgvRightIssue_CellValidating(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellValidatingEventArgs) Handles dgvRightIssue.CellValidating
         clsRevisedDataGridView.revisedOrdDataGridCellValidating(dgvRightIssue, "RightIssue", e)
     End Sub
 
-    Private Sub dgvShareSplit_DataBindingComplete(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewBindingCompleteEventArgs) Handles dgvRightIssue.DataBindingComplete
+    Private Sub dgvRightIssue_DataBindingComplete(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewBindingCompleteEventArgs) Handles dgvRightIssue.DataBindingComplete
         With dgvRightIssue
             ' These identifier and source columns stay bound but are hidden from the user.
             .Columns("ID").Visible = False
