@@ -37,7 +37,7 @@ Public Class FullMrkPrice
     Private Sub dtpDate_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles dtpDate.ValueChanged
         dtpPayment.Text = dtpDate.Value
     End Sub
-    Private Sub fullmarketfrm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub FullMrkPrice_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim strMainSQL As String
 
         ' Only sub categories of main category 1 are listed. The selected ID is saved as
@@ -376,7 +376,7 @@ Public Class FullMrkPrice
     End Sub
 
     'Delete --------------------------------------------------------------------------------
-    Private Sub btnDelate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDelete.Click
+    Private Sub btnDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDelete.Click
         Dim strDeleteSQL As String
         Dim CmdDelete As OleDbCommand
         Dim ConDeleteChild As OleDbConnection
