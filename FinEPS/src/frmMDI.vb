@@ -73,7 +73,7 @@ Public Class frmMDI
     Private Sub CascadeToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CascadeToolStripMenuItem.Click
         Me.LayoutMdi(MdiLayout.Cascade)
     End Sub
-    Private Sub TileVerticleToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TileVerticalToolStripMenuItem.Click
+    Private Sub TileVerticalToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TileVerticalToolStripMenuItem.Click
         Me.LayoutMdi(MdiLayout.TileVertical)
     End Sub
     Private Sub TileHorizontalToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TileHorizontalToolStripMenuItem.Click
@@ -183,7 +183,7 @@ Public Class frmMDI
         showForm("IssueConvLSFrm")
     End Sub
 
-    Private Sub IssueOfConvertibleLoanStockToolStripMenuItem5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles IssueOfConvertibleOptionToolStripMenuItem5.Click
+    Private Sub IssueOfConvertibleOptionToolStripMenuItem5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles IssueOfConvertibleOptionToolStripMenuItem5.Click
         showForm("frmOption")
     End Sub
     Private Sub IssueOfConvertibleWarrantToolStripMenuItem2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles IssueOfConvertibleWarrantToolStripMenuItem2.Click
