@@ -64,7 +64,7 @@ Public Class frmExerciseLoading
     End Sub
 #End Region
 #Region "Load"
-    Private Sub frmMovementLoading_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Shown
+    Private Sub frmExerciseLoading_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Shown
         
         ' Must be set before the thread starts, because the timer treats any other text, including
         ' the initial empty one, as finished and closes the form.
