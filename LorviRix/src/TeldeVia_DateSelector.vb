@@ -56,7 +56,7 @@ Public Class TeldeVia_DateSelector
 
     End Sub
 
-    Private Sub TeldeVia_DatePicker_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Me.KeyPress
+    Private Sub TeldeVia_DateSelector_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Me.KeyPress
 
         ' Every key is consumed here; only + and - have an effect.
         e.Handled = True

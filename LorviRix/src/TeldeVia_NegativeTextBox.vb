@@ -52,11 +52,11 @@ Public Class TeldeVia_NegativeTextBox
         End Set
     End Property
 
-    Private Sub TeldeVia_NagativeTextBox_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.GotFocus
+    Private Sub TeldeVia_NegativeTextBox_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.GotFocus
         Me.BackColor = Color.FromArgb(251, 215, 193)
     End Sub
 
-    Private Sub TeldeVia_NagativeTextBox_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.LostFocus
+    Private Sub TeldeVia_NegativeTextBox_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.LostFocus
         Try
             If Not Text = "" AndAlso Not strDataType Is Nothing Then
                 ' A lone minus is left as typed instead of being converted.

@@ -67,12 +67,12 @@ Public Class TeldeVia_PasswordWithNoSTTextBox
 
 #Region "Member Functions"
 
-    Private Sub TeldeVia_PasswordTextBox_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.GotFocus
+    Private Sub TeldeVia_PasswordWithNoSTTextBox_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.GotFocus
         Me.BackColor = Color.FromArgb(251, 215, 193)
 
     End Sub
 
-    Private Sub TeldeVia_PasswordTextBox_LostFocus(ByVal sender As Object, _
+    Private Sub TeldeVia_PasswordWithNoSTTextBox_LostFocus(ByVal sender As Object, _
               ByVal e As System.EventArgs) Handles MyBase.LostFocus
         ' '---Use try catch block to avoid error in the conversion
         Try
@@ -92,7 +92,7 @@ Public Class TeldeVia_PasswordWithNoSTTextBox
         Me.BackColor = Color.White
     End Sub
 
-    Private Sub TeldeVia_PasswordTextBox_KeyDown(ByVal sender As Object, _
+    Private Sub TeldeVia_PasswordWithNoSTTextBox_KeyDown(ByVal sender As Object, _
                                     ByVal e As KeyEventArgs) Handles MyBase.KeyDown
         '---catches Enter key
         If e.KeyCode = Keys.Enter Then
