@@ -146,12 +146,12 @@ Public Class clsAvergareMarketPrice
         End If
         If strCoStartDate = "" Then
             dtReviseData = getReviseData(intID, dr(0).Item("TransType"), strCrStartDate, strCrReportDate)
-            dtTemp = builMarketPriceDataTable(strCrStartDate, strCrEndDate, intID, dtReviseData, strType)
+            dtTemp = buildMarketPriceDataTable(strCrStartDate, strCrEndDate, intID, dtReviseData, strType)
         Else
             ' The revision window starts at the comparative start date, so revisions issued in the
             ' comparative period also adjust prices. It still ends at the current report date.
             dtReviseData = getReviseData(intID, dr(0).Item("TransType"), strCoStartDate, strCrReportDate)
-            dtTemp = builMarketPriceDataTable(strCrStartDate, strCrEndDate, intID, dtReviseData, strType, strCoStartDate, strCoEndDate)
+            dtTemp = buildMarketPriceDataTable(strCrStartDate, strCrEndDate, intID, dtReviseData, strType, strCoStartDate, strCoEndDate)
         End If
 
         Return dtTemp
@@ -186,7 +186,7 @@ Public Class clsAvergareMarketPrice
     ''' two revisions with factors 0.9 and 0.95 gives 2.00 * 0.9 * 0.95 = 1.71; a close after both
     ''' stays 2.00.
     ''' </summary>
-    Private Function builMarketPriceDataTable(ByVal strCrStartDate As String, ByVal strCrEndDate As String, ByVal intID As Integer, ByVal objReviseDataTable As DataTable, ByVal strType As String, _
+    Private Function buildMarketPriceDataTable(ByVal strCrStartDate As String, ByVal strCrEndDate As String, ByVal intID As Integer, ByVal objReviseDataTable As DataTable, ByVal strType As String, _
                                       Optional ByVal strCoStartDate As String = "", Optional ByVal strCoEndDate As String = "") As DataTable
         'create a datatable to store the data for each option of datatable
         Dim intMaxRow As Integer = objReviseDataTable.Rows.Count

@@ -194,11 +194,11 @@ Module clsOtherListingRptConversion
             Case 5
                 ' The titles end with a space because they are joined directly to "for period
                 ' ended". Lapse titles are joined to "Report for period ended" instead.
-                theReportDatatable = prepareOptioWarrantnConvReport("Option to Ordinary Share Conversion ", objEndDate, "Options", objDataTable)
+                theReportDatatable = prepareOptionWarrantConvReport("Option to Ordinary Share Conversion ", objEndDate, "Options", objDataTable)
             Case 6
                 theReportDatatable = prepareOptionLapseReport("Option Lapse ", objEndDate, "Options", objDataTable)
             Case 7
-                theReportDatatable = prepareOptioWarrantnConvReport("Warrant to Ordinary Share Conversion ", objEndDate, "Warrants", objDataTable)
+                theReportDatatable = prepareOptionWarrantConvReport("Warrant to Ordinary Share Conversion ", objEndDate, "Warrants", objDataTable)
             Case 8
                 theReportDatatable = prepareOptionLapseReport("Warrant Lapse ", objEndDate, "Warrants", objDataTable)
         End Select
@@ -503,7 +503,7 @@ Module clsOtherListingRptConversion
     ''' <summary>
     ''' One report row per query row. objColumnName only fills the fourth header.
     ''' </summary>
-    Private Function prepareOptioWarrantnConvReport(ByVal objTitle As String, ByVal objEndDate As String, ByVal objColumnName As String, ByVal objDataTable As DataTable) As DataTable
+    Private Function prepareOptionWarrantConvReport(ByVal objTitle As String, ByVal objEndDate As String, ByVal objColumnName As String, ByVal objDataTable As DataTable) As DataTable
         Dim theDataTable As DataTable
         Dim i As Integer
         Dim objMethodComputation As String = ""

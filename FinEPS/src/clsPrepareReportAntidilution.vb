@@ -156,26 +156,26 @@ Module clsPrepareReportAntidilution
             Select Case IntTransType
                 ' Cases 6 and 18 and cases 10 and 12 build the same text.
                 Case 6, 18
-                    strWord = AntiDililutionReportTransWord("NonOptionTrans", dr, i, intRICount, intRISplit)
+                    strWord = AntiDilutionReportTransWord("NonOptionTrans", dr, i, intRICount, intRISplit)
                 Case 10, 12
-                    strWord = AntiDililutionReportTransWord("NonOptionTrans", dr, i, intRICount, intRISplit)
+                    strWord = AntiDilutionReportTransWord("NonOptionTrans", dr, i, intRICount, intRISplit)
                 Case 9, 11
                     ' When intRICount is 0 or intRISplit is 1, the plain text is used and the
                     ' period columns are ignored. Otherwise two empty strings in PeriodStart and
                     ' PeriodEnd still give the plain text, and anything else adds the bracketed
                     ' period.
                     If intRICount = 0 Then
-                        strWord = AntiDililutionReportWord("AssummedConversion", dr(i)("Balance"), dr(i)("ShareCategory"),
+                        strWord = AntiDilutionReportWord("AssummedConversion", dr(i)("Balance"), dr(i)("ShareCategory"),
                                                            clsLibrary.formatDate(dr(i)("ShareIssueDate")))
                     ElseIf intRISplit = 1 Then
-                        strWord = AntiDililutionReportWord("AssummedConversion", dr(i)("Balance"), dr(i)("ShareCategory"),
+                        strWord = AntiDilutionReportWord("AssummedConversion", dr(i)("Balance"), dr(i)("ShareCategory"),
                                                            clsLibrary.formatDate(dr(i)("ShareIssueDate")))
                     Else
                         If dr(i)("PeriodStart") = "" And dr(i)("PeriodEnd") = "" Then
-                            strWord = AntiDililutionReportWord("AssummedConversion", dr(i)("Balance"), dr(i)("ShareCategory"),
+                            strWord = AntiDilutionReportWord("AssummedConversion", dr(i)("Balance"), dr(i)("ShareCategory"),
                                                            clsLibrary.formatDate(dr(i)("ShareIssueDate")))
                         Else
-                            strWord = AntiDililutionReportWord("AssummedConversionRunTimeAddRow", dr(i)("Balance"), dr(i)("ShareCategory"),
+                            strWord = AntiDilutionReportWord("AssummedConversionRunTimeAddRow", dr(i)("Balance"), dr(i)("ShareCategory"),
                                                                                              clsLibrary.formatDate(dr(i)("ShareIssueDate")), _
                                                                                 "", dr(i)("PeriodStart"), dr(i)("PeriodEnd"))
 
@@ -185,7 +185,7 @@ Module clsPrepareReportAntidilution
 
                 Case 13, 14
                     'option
-                    strWord = AntiDililutionReportTransWord("OptionTrans", dr, i, intRICount, intRISplit)
+                    strWord = AntiDilutionReportTransWord("OptionTrans", dr, i, intRICount, intRISplit)
                 ' Types 15 and 16 build text with no transaction date, and they warn on a zero
                 ' MarketPrice.
                 Case 15, 16
@@ -195,37 +195,37 @@ Module clsPrepareReportAntidilution
                         ' divides by it here, since the formula is only text.
                         If dr(i)("MarketPrice") = 0.0 Then
                             strWord = "(Warning no market price detected) " & _
-                              AntiDililutionReportWord("AssummedConversion", dr(i)("Balance"), dr(i)("ShareCategory"), clsLibrary.formatDate(dr(i)("ShareIssueDate")))
+                              AntiDilutionReportWord("AssummedConversion", dr(i)("Balance"), dr(i)("ShareCategory"), clsLibrary.formatDate(dr(i)("ShareIssueDate")))
                         Else
-                            strWord = AntiDililutionReportWord("AssummedConversion", dr(i)("Balance"), dr(i)("ShareCategory"),
+                            strWord = AntiDilutionReportWord("AssummedConversion", dr(i)("Balance"), dr(i)("ShareCategory"),
                                                               clsLibrary.formatDate(dr(i)("ShareIssueDate")))
                         End If
                     ElseIf intRISplit = 1 Then
                         If dr(i)("MarketPrice") = 0.0 Then
                             strWord = "(Warning no market price detected) " & _
-                              AntiDililutionReportWord("AssummedConversion", dr(i)("Balance"), dr(i)("ShareCategory"), clsLibrary.formatDate(dr(i)("ShareIssueDate")))
+                              AntiDilutionReportWord("AssummedConversion", dr(i)("Balance"), dr(i)("ShareCategory"), clsLibrary.formatDate(dr(i)("ShareIssueDate")))
                         Else
-                            strWord = AntiDililutionReportWord("AssummedConversion", dr(i)("Balance"), dr(i)("ShareCategory"),
+                            strWord = AntiDilutionReportWord("AssummedConversion", dr(i)("Balance"), dr(i)("ShareCategory"),
                                                               clsLibrary.formatDate(dr(i)("ShareIssueDate")))
                         End If
                     Else
                         If dr(i)("PeriodStart") = "" And dr(i)("PeriodEnd") = "" Then
                             If dr(i)("MarketPrice") = 0.0 Then
                                 strWord = "(Warning no market price detected) " & _
-                                      AntiDililutionReportWord("AssummedConversion", dr(i)("Balance"), dr(i)("ShareCategory"), clsLibrary.formatDate(dr(i)("ShareIssueDate")))
+                                      AntiDilutionReportWord("AssummedConversion", dr(i)("Balance"), dr(i)("ShareCategory"), clsLibrary.formatDate(dr(i)("ShareIssueDate")))
                             Else
-                                strWord = AntiDililutionReportWord("AssummedConversion", dr(i)("Balance"), dr(i)("ShareCategory"),
+                                strWord = AntiDilutionReportWord("AssummedConversion", dr(i)("Balance"), dr(i)("ShareCategory"),
                                                                 clsLibrary.formatDate(dr(i)("ShareIssueDate")))
                             End If
 
                         Else
                             If dr(i)("MarketPrice") = 0.0 Then
                                 strWord = "(Warning no market price detected) " & _
-                                      AntiDililutionReportWord("AssummedConversionRunTimeAddRow", dr(i)("Balance"), dr(i)("ShareCategory"), _
+                                      AntiDilutionReportWord("AssummedConversionRunTimeAddRow", dr(i)("Balance"), dr(i)("ShareCategory"), _
                                                                clsLibrary.formatDate(dr(i)("ShareIssueDate")), "", _
                                                                dr(i)("PeriodStart"), dr(i)("PeriodEnd"))
                             Else
-                                strWord = AntiDililutionReportWord("AssummedConversionRunTimeAddRow", dr(i)("Balance"), dr(i)("ShareCategory"),
+                                strWord = AntiDilutionReportWord("AssummedConversionRunTimeAddRow", dr(i)("Balance"), dr(i)("ShareCategory"),
                                                                                              clsLibrary.formatDate(dr(i)("ShareIssueDate")), _
                                                                                 "", dr(i)("PeriodStart"), dr(i)("PeriodEnd"))
                             End If
@@ -235,7 +235,7 @@ Module clsPrepareReportAntidilution
 
                 Case 20, 21
                     'option
-                    strWord = AntiDililutionReportTransWord("OptionTrans", dr, i, intRICount, intRISplit)
+                    strWord = AntiDilutionReportTransWord("OptionTrans", dr, i, intRICount, intRISplit)
             End Select
 
             '''''''''''''''''''Formula Report
@@ -410,7 +410,7 @@ Module clsPrepareReportAntidilution
     ''' used only by the preconversion texts, and the period strings only by the RunTimeAddRow
     ''' texts.
     ''' </summary>
-    Private Function AntiDililutionReportWord(ByVal strType As String, ByVal intBalance As Long, _
+    Private Function AntiDilutionReportWord(ByVal strType As String, ByVal intBalance As Long, _
                                               ByVal strSubCat As String, ByVal strDate As String, _
                                               Optional ByVal strTransDate As String = "", _
                                               Optional ByVal strPeriodStart As String = "", _
@@ -453,20 +453,20 @@ Module clsPrepareReportAntidilution
     ''' formatDate. Otherwise ActualTransDate is used as stored. For OptionTrans a zero MarketPrice
     ''' adds the warning prefix, and an unknown strType returns an empty string.
     ''' </summary>
-    Private Function AntiDililutionReportTransWord(ByVal strType As String, ByVal dr() As DataRow, ByVal intRowIndex As Integer, ByVal intRICount As Integer, ByVal intRISplit As Int16) As String
+    Private Function AntiDilutionReportTransWord(ByVal strType As String, ByVal dr() As DataRow, ByVal intRowIndex As Integer, ByVal intRICount As Integer, ByVal intRISplit As Int16) As String
         Dim strWordReport As String = ""
 
         Select Case strType
             Case "NonOptionTrans"
                 If intRICount = 0 Then
-                    strWordReport = AntiDililutionReportWord("preconversion", dr(intRowIndex)("Balance"), dr(intRowIndex)("ShareCategory"), clsLibrary.formatDate(dr(intRowIndex)("ShareIssueDate")), clsLibrary.formatDate(dr(intRowIndex)("TransDate")))
+                    strWordReport = AntiDilutionReportWord("preconversion", dr(intRowIndex)("Balance"), dr(intRowIndex)("ShareCategory"), clsLibrary.formatDate(dr(intRowIndex)("ShareIssueDate")), clsLibrary.formatDate(dr(intRowIndex)("TransDate")))
                 ElseIf intRISplit = 1 Then
-                    strWordReport = AntiDililutionReportWord("preconversion", dr(intRowIndex)("Balance"), dr(intRowIndex)("ShareCategory"), clsLibrary.formatDate(dr(intRowIndex)("ShareIssueDate")), clsLibrary.formatDate(dr(intRowIndex)("TransDate")))
+                    strWordReport = AntiDilutionReportWord("preconversion", dr(intRowIndex)("Balance"), dr(intRowIndex)("ShareCategory"), clsLibrary.formatDate(dr(intRowIndex)("ShareIssueDate")), clsLibrary.formatDate(dr(intRowIndex)("TransDate")))
                 Else
                     If dr(intRowIndex)("PeriodStart") = "" And dr(intRowIndex)("PeriodEnd") = "" Then
-                        strWordReport = AntiDililutionReportWord("preconversion", dr(intRowIndex)("Balance"), dr(intRowIndex)("ShareCategory"), clsLibrary.formatDate(dr(intRowIndex)("ShareIssueDate")), dr(intRowIndex)("ActualTransDate"))
+                        strWordReport = AntiDilutionReportWord("preconversion", dr(intRowIndex)("Balance"), dr(intRowIndex)("ShareCategory"), clsLibrary.formatDate(dr(intRowIndex)("ShareIssueDate")), dr(intRowIndex)("ActualTransDate"))
                     Else
-                        strWordReport = AntiDililutionReportWord("preconversionRunTimeAddRow", dr(intRowIndex)("Balance"), dr(intRowIndex)("ShareCategory"), _
+                        strWordReport = AntiDilutionReportWord("preconversionRunTimeAddRow", dr(intRowIndex)("Balance"), dr(intRowIndex)("ShareCategory"), _
                                                                  clsLibrary.formatDate(dr(intRowIndex)("ShareIssueDate")), _
                                                                  dr(intRowIndex)("ActualTransDate"), dr(intRowIndex)("PeriodStart"), dr(intRowIndex)("PeriodEnd"))
                     End If
@@ -477,36 +477,36 @@ Module clsPrepareReportAntidilution
                 If intRICount = 0 Then
                     If dr(intRowIndex)("MarketPrice") = 0.0 Then
                         strWordReport = "(Warning no market price detected) " & _
-                                        AntiDililutionReportWord("preconversion", dr(intRowIndex)("Balance"), dr(intRowIndex)("ShareCategory"), clsLibrary.formatDate(dr(intRowIndex)("ShareIssueDate")), clsLibrary.formatDate(dr(intRowIndex)("TransDate")))
+                                        AntiDilutionReportWord("preconversion", dr(intRowIndex)("Balance"), dr(intRowIndex)("ShareCategory"), clsLibrary.formatDate(dr(intRowIndex)("ShareIssueDate")), clsLibrary.formatDate(dr(intRowIndex)("TransDate")))
                     Else
-                        strWordReport = AntiDililutionReportWord("preconversion", dr(intRowIndex)("Balance"), dr(intRowIndex)("ShareCategory"), clsLibrary.formatDate(dr(intRowIndex)("ShareIssueDate")), clsLibrary.formatDate(dr(intRowIndex)("TransDate")))
+                        strWordReport = AntiDilutionReportWord("preconversion", dr(intRowIndex)("Balance"), dr(intRowIndex)("ShareCategory"), clsLibrary.formatDate(dr(intRowIndex)("ShareIssueDate")), clsLibrary.formatDate(dr(intRowIndex)("TransDate")))
                     End If
 
                 ElseIf intRISplit = 1 Then
                     If dr(intRowIndex)("MarketPrice") = 0.0 Then
                         strWordReport = "(Warning no market price detected) " & _
-                                        AntiDililutionReportWord("preconversion", dr(intRowIndex)("Balance"), dr(intRowIndex)("ShareCategory"), clsLibrary.formatDate(dr(intRowIndex)("ShareIssueDate")), clsLibrary.formatDate(dr(intRowIndex)("TransDate")))
+                                        AntiDilutionReportWord("preconversion", dr(intRowIndex)("Balance"), dr(intRowIndex)("ShareCategory"), clsLibrary.formatDate(dr(intRowIndex)("ShareIssueDate")), clsLibrary.formatDate(dr(intRowIndex)("TransDate")))
                     Else
-                        strWordReport = AntiDililutionReportWord("preconversion", dr(intRowIndex)("Balance"), dr(intRowIndex)("ShareCategory"), clsLibrary.formatDate(dr(intRowIndex)("ShareIssueDate")), clsLibrary.formatDate(dr(intRowIndex)("TransDate")))
+                        strWordReport = AntiDilutionReportWord("preconversion", dr(intRowIndex)("Balance"), dr(intRowIndex)("ShareCategory"), clsLibrary.formatDate(dr(intRowIndex)("ShareIssueDate")), clsLibrary.formatDate(dr(intRowIndex)("TransDate")))
                     End If
 
                 Else
                     If dr(intRowIndex)("PeriodStart") = "" And dr(intRowIndex)("PeriodEnd") = "" Then
                         If dr(intRowIndex)("MarketPrice") = 0.0 Then
                             strWordReport = "(Warning no market price detected) " & _
-                                                AntiDililutionReportWord("preconversion", dr(intRowIndex)("Balance"), dr(intRowIndex)("ShareCategory"), clsLibrary.formatDate(dr(intRowIndex)("ShareIssueDate")), dr(intRowIndex)("ActualTransDate"))
+                                                AntiDilutionReportWord("preconversion", dr(intRowIndex)("Balance"), dr(intRowIndex)("ShareCategory"), clsLibrary.formatDate(dr(intRowIndex)("ShareIssueDate")), dr(intRowIndex)("ActualTransDate"))
                         Else
-                            strWordReport = AntiDililutionReportWord("preconversion", dr(intRowIndex)("Balance"), dr(intRowIndex)("ShareCategory"), clsLibrary.formatDate(dr(intRowIndex)("ShareIssueDate")), dr(intRowIndex)("ActualTransDate"))
+                            strWordReport = AntiDilutionReportWord("preconversion", dr(intRowIndex)("Balance"), dr(intRowIndex)("ShareCategory"), clsLibrary.formatDate(dr(intRowIndex)("ShareIssueDate")), dr(intRowIndex)("ActualTransDate"))
                         End If
 
                     Else
                         If dr(intRowIndex)("MarketPrice") = 0.0 Then
                             strWordReport = "(Warning no market price detected) " & _
-                                                AntiDililutionReportWord("preconversionRunTimeAddRow", dr(intRowIndex)("Balance"), dr(intRowIndex)("ShareCategory"), _
+                                                AntiDilutionReportWord("preconversionRunTimeAddRow", dr(intRowIndex)("Balance"), dr(intRowIndex)("ShareCategory"), _
                                                                          clsLibrary.formatDate(dr(intRowIndex)("ShareIssueDate")), _
                                                                          dr(intRowIndex)("ActualTransDate"), dr(intRowIndex)("PeriodStart"), dr(intRowIndex)("PeriodEnd"))
                         Else
-                            strWordReport = AntiDililutionReportWord("preconversionRunTimeAddRow", dr(intRowIndex)("Balance"), dr(intRowIndex)("ShareCategory"), _
+                            strWordReport = AntiDilutionReportWord("preconversionRunTimeAddRow", dr(intRowIndex)("Balance"), dr(intRowIndex)("ShareCategory"), _
                                                                          clsLibrary.formatDate(dr(intRowIndex)("ShareIssueDate")), _
                                                                          dr(intRowIndex)("ActualTransDate"), dr(intRowIndex)("PeriodStart"), dr(intRowIndex)("PeriodEnd"))
                         End If

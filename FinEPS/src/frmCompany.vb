@@ -29,10 +29,10 @@ Public Class frmCompany
     ''' </summary>
     Private Sub frmCompany_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         loadEPSDb()
-        loabEPSSysDb()
+        loadEPSSysDb()
     End Sub
 
-    Private Sub loabEPSSysDb()
+    Private Sub loadEPSSysDb()
         Dim strSql As String
         strSql = "SELECT ID, CompanyName, Abbr, Path FROM tblMain"
         dtblEpsSys = clsLibrary.dtblSysMain(strSql)

@@ -16,7 +16,7 @@ Public Class frmEPSRestore
     Private Sub frmEPSRestore_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim strFindSys As String = "SELECT * FROM tblMain"
         ' Registered companies are read once at load, so entries added later are not seen by
-        ' getFileExits.
+        ' getFileExists.
         dtblEPSSys = clsLibrary.dtblSysMain(strFindSys)
     End Sub
 
@@ -78,7 +78,7 @@ Public Class frmEPSRestore
 
             End If
             ' A company is refused when either its abbreviation or its name is already registered.
-            If getFileExits(strCutFile, strChecking(1)) = True Then
+            If getFileExists(strCutFile, strChecking(1)) = True Then
                 MsgBox(clsErrorMsg.strClsErrorMsgNotAllow, MsgBoxStyle.Exclamation, EPSLibrary.strErrorMsgTitle)
                 Exit Sub
             End If
@@ -143,7 +143,7 @@ Public Class frmEPSRestore
         End If
 
     End Sub
-    Private Function getFileExits(ByVal strAbbr As String, ByVal strName As String) As Boolean
+    Private Function getFileExists(ByVal strAbbr As String, ByVal strName As String) As Boolean
         If strName.Contains("'") = True Then
             ' Single quotes are doubled so the values cannot end the quoted literals in the
             ' DataTable.Select filter.
