@@ -323,7 +323,7 @@ Public Class clsExercisePerpareReport
         Dim dt1 As DataTable
         Dim intAddNew As Short
         Dim tDr() As DataRow
-        Dim intExerNoOfConverrible, intExerOrdinaryShares As Long
+        Dim intExerNoOfConvertible, intExerOrdinaryShares As Long
 
         ' Prepare object for Built Table Class
         objBuildDataTable = New clsBuildDataTable
@@ -452,7 +452,7 @@ Public Class clsExercisePerpareReport
                                 End If
                             Next
                             intExerOrdinaryShares = 0
-                            intExerNoOfConverrible = 0
+                            intExerNoOfConvertible = 0
                             ' Totals are read back from theDataTable rather than summed from
                             ' dt1. Every report row whose colExtra7 equals the period index is
                             ' added up, so the tag passed to AddDtReportRow has to land in
@@ -464,10 +464,10 @@ Public Class clsExercisePerpareReport
                                 ' The counts are read from the report rows, not from dt1, so
                                 ' they go through CDbl before being added into the Long
                                 ' totals. A cell that does not convert throws here.
-                                intExerNoOfConverrible = intExerNoOfConverrible + CDbl(tDr(intCount)("colExtra2"))
+                                intExerNoOfConvertible = intExerNoOfConvertible + CDbl(tDr(intCount)("colExtra2"))
                                 intExerOrdinaryShares = intExerOrdinaryShares + CDbl(tDr(intCount)("colExtra3"))
                             Next
-                            .AddDtReportRow("", "", "", "", "", "", formatInteger(intExerNoOfConverrible), formatInteger(intExerOrdinaryShares), "", "", "", "", "Total")
+                            .AddDtReportRow("", "", "", "", "", "", formatInteger(intExerNoOfConvertible), formatInteger(intExerOrdinaryShares), "", "", "", "", "Total")
                         Else
                             ' A period with no exercises still gets a line showing its market
                             ' price range, with dashes and zeros, plus a zero total. These
@@ -569,14 +569,14 @@ Public Class clsExercisePerpareReport
                                 End If
                             Next
                             intExerOrdinaryShares = 0
-                            intExerNoOfConverrible = 0
+                            intExerNoOfConvertible = 0
                             ' Summed from dt1, this year's rows: the current year's section above carries the
                             ' same period tags in colExtra7.
                             For intCount = 0 To dt1.Rows.Count - 1
-                                intExerNoOfConverrible = intExerNoOfConverrible + dt1.Rows(intCount)("NoOfCovOption")
+                                intExerNoOfConvertible = intExerNoOfConvertible + dt1.Rows(intCount)("NoOfCovOption")
                                 intExerOrdinaryShares = intExerOrdinaryShares + dt1.Rows(intCount)("NoOfOrdShares")
                             Next
-                            .AddDtReportRow("", "", "", "", "", "", formatInteger(intExerNoOfConverrible), formatInteger(intExerOrdinaryShares), "", "", "", "", "Total")
+                            .AddDtReportRow("", "", "", "", "", "", formatInteger(intExerNoOfConvertible), formatInteger(intExerOrdinaryShares), "", "", "", "", "Total")
                         Else
                             .AddDtReportRow(formatDate(dr(intDr)("StartDate")) & " - " & formatDate(dr(intDr)("EndDate")), formatDecimal(dr(intDr)("LowestMrkPrice"), 4) & " - " & formatDecimal(dr(intDr)("HighestMrkPrice"), 4), " - ", " - ", "0", " - ", "0", "0", "", "", "", "", "")
                             .AddDtReportRow("", "", "", "", "", "", "0", "0", "", "", "", "", "Total")

@@ -290,7 +290,7 @@ Public Class clsFullMarketPrice
         Dim decDaysRatio As Decimal                 'Days ratio in a year
 
         Dim strCalString As String
-        Dim strRoughFormulatString As String
+        Dim strRoughFormulaString As String
         Dim strRoughSTCalString As String
         Dim dTransDate As Date
         Dim strLoan As String
@@ -313,7 +313,7 @@ Public Class clsFullMarketPrice
         dRVTotalAmtBeBRS = 0.0
 
         strCalString = ""
-        strRoughFormulatString = ""
+        strRoughFormulaString = ""
         strRoughSTCalString = ""
         strCurDesc = ""
         includeRev = False
@@ -376,7 +376,7 @@ Public Class clsFullMarketPrice
                             intTotalDays = 0
                             intTotalExDays = 0
                             strCalString = ""
-                            strRoughFormulatString = ""
+                            strRoughFormulaString = ""
 
                             ' Despite the names, decCumRightAmt receives the ex-rights price and
                             ' decExRightAmt the cum-rights price. The argument is an Object, so
@@ -465,7 +465,7 @@ Public Class clsFullMarketPrice
                                 ' Example: BRSAmt 10,000 at 146/365 gives 4,000.
                                 decBRSTAmt = formatInteger(rBRS.Item("BRSAmt")) * decDaysRatio
 
-                                strRoughFormulatString = formatInteger(rBRS.Item("BRSAmt")) & " * " & intTotalDays & "/" & intTotalExDays
+                                strRoughFormulaString = formatInteger(rBRS.Item("BRSAmt")) & " * " & intTotalDays & "/" & intTotalExDays
 
                             End If
 
@@ -478,7 +478,7 @@ Public Class clsFullMarketPrice
 
                             ' Write total Rights Issued into Data Table
                             strDescription = "Right issued to " & formatInteger(rBRS.Item("AmtB4BRS")) & " " & rBRS.Item("OrdIsuTypeDesc") & " issued on " & formatDate(rBRS.Item("OrdIsuDate"))
-                            objDataTable.AddDtReportRow(strDescription, strCalString, formatInteger(decBRSAmt), strRoughFormulatString, formatInteger(decBRSTAmt), "", "Cals")
+                            objDataTable.AddDtReportRow(strDescription, strCalString, formatInteger(decBRSAmt), strRoughFormulaString, formatInteger(decBRSTAmt), "", "Cals")
 
                             dTotalAmtBeBRS = dTotalAmtBeBRS + decBRSTAmt
                         Next
@@ -515,7 +515,7 @@ Public Class clsFullMarketPrice
                             intTotalDays = 0
                             intTotalExDays = 0
                             strCalString = ""
-                            strRoughFormulatString = ""
+                            strRoughFormulaString = ""
 
                             decCumRightAmt = FilterExRightPrice(rBRS.Item("BRSOrdShareID"))
                             decExRightAmt = FilterCumRightPrice(rBRS.Item("BRSOrdShareID"))
@@ -584,7 +584,7 @@ Public Class clsFullMarketPrice
 
                                     decBRSTAmt = formatInteger(rBRS.Item("BRSAmt")) * decDaysRatio
 
-                                    strRoughFormulatString = formatInteger(rBRS.Item("BRSAmt")) & " * " & intTotalDays & "/" & intTotalExDays
+                                    strRoughFormulaString = formatInteger(rBRS.Item("BRSAmt")) & " * " & intTotalDays & "/" & intTotalExDays
 
                                 End If
                             End If
@@ -598,7 +598,7 @@ Public Class clsFullMarketPrice
 
                             ' Write total Rights Issued into Data Table
                             strDescription = "Right issued to " & formatInteger(rBRS.Item("AmtB4BRS")) & " " & rBRS.Item("OrdIsuTypeDesc") & " issued on " & formatDate(rBRS.Item("OrdIsuDate"))
-                            objDataTable.AddDtReportRow(strDescription, strCalString, formatInteger(decBRSAmt), strRoughFormulatString, formatInteger(decBRSTAmt), "", "Cals")
+                            objDataTable.AddDtReportRow(strDescription, strCalString, formatInteger(decBRSAmt), strRoughFormulaString, formatInteger(decBRSTAmt), "", "Cals")
 
                             dRVTotalAmtBeBRS = dRVTotalAmtBeBRS + decBRSTAmt
 

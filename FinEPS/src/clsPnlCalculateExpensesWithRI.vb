@@ -47,7 +47,7 @@ Partial Public Class clsPnlCalculateExpensesWithRI
         objDataTable.BuildDataTable()
 
         Dim dtblPrefShare As DataTable = loadExpenses("PrefShareDiv")
-        Dim dtblConvertOrReddem As DataTable = LoadExpensesWhenConvOrRedeem("PrefShareDiv")
+        Dim dtblConvertOrRedeem As DataTable = LoadExpensesWhenConvOrRedeem("PrefShareDiv")
         Dim rowsFound() As DataRow
 
         If dtblPrefShare.Rows.Count > 0 Then
@@ -65,7 +65,7 @@ Partial Public Class clsPnlCalculateExpensesWithRI
                         ' A one-year report covers the corresponding-year start through the
                         ' current-year end in a single pass, flagged 1.
                         If lRptParam.YearsInReport = 1 Then
-                            Dim arrResults() As String = calculateDivExpensesSub(i, dtblPrefShare, dtblRevisedTable, dtblConvertOrReddem, objDataTable, formatDate(lRptParam.CorrespondYearStartDate), formatDate(lRptParam.CurrentYearEndDate), 1)
+                            Dim arrResults() As String = calculateDivExpensesSub(i, dtblPrefShare, dtblRevisedTable, dtblConvertOrRedeem, objDataTable, formatDate(lRptParam.CorrespondYearStartDate), formatDate(lRptParam.CurrentYearEndDate), 1)
                             iCurrentSubCID = CInt(arrResults(0))
                             iCurrentYearID = CInt(arrResults(1))
                         Else
@@ -80,17 +80,17 @@ Partial Public Class clsPnlCalculateExpensesWithRI
                                 ' calculated over the current year (flag 1). Otherwise it is
                                 ' treated as comparative (flag 2).
                                 If rowsFound.Length > 0 Then
-                                    Dim arrResults() As String = calculateDivExpensesSub(i, dtblPrefShare, dtblRevisedTable, dtblConvertOrReddem, objDataTable, formatDate(lRptParam.CurrentYearStartDate), formatDate(lRptParam.CurrentYearEndDate), 1)
+                                    Dim arrResults() As String = calculateDivExpensesSub(i, dtblPrefShare, dtblRevisedTable, dtblConvertOrRedeem, objDataTable, formatDate(lRptParam.CurrentYearStartDate), formatDate(lRptParam.CurrentYearEndDate), 1)
                                     iCurrentSubCID = CInt(arrResults(0))
                                     iCurrentYearID = CInt(arrResults(1))
                                 Else
-                                    Dim arrResults() As String = calculateDivExpensesSub(i, dtblPrefShare, dtblRevisedTable, dtblConvertOrReddem, objDataTable, formatDate(lRptParam.CorrespondYearStartDate), formatDate(lRptParam.CorrespondYearEndDate), 2)
+                                    Dim arrResults() As String = calculateDivExpensesSub(i, dtblPrefShare, dtblRevisedTable, dtblConvertOrRedeem, objDataTable, formatDate(lRptParam.CorrespondYearStartDate), formatDate(lRptParam.CorrespondYearEndDate), 2)
                                     iCurrentSubCID = CInt(arrResults(0))
                                     iCurrentYearID = CInt(arrResults(1))
                                 End If
                             ElseIf dtblPrefShare.Rows(i).Item("SubCatId") = iCurrentSubCID And dtblPrefShare.Rows(i).Item("YearId") <> iCurrentYearID Then
                                 ' this condition is meant for year 4 within a 3-year span where sub-cat-id remains the same
-                                Dim arrResults() As String = calculateDivExpensesSub(i, dtblPrefShare, dtblRevisedTable, dtblConvertOrReddem, objDataTable, formatDate(lRptParam.CorrespondYearStartDate), formatDate(lRptParam.CorrespondYearEndDate), 2)
+                                Dim arrResults() As String = calculateDivExpensesSub(i, dtblPrefShare, dtblRevisedTable, dtblConvertOrRedeem, objDataTable, formatDate(lRptParam.CorrespondYearStartDate), formatDate(lRptParam.CorrespondYearEndDate), 2)
                                 iCurrentSubCID = CInt(arrResults(0))
                                 iCurrentYearID = CInt(arrResults(1))
                             End If

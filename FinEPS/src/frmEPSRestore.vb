@@ -33,7 +33,7 @@ Public Class frmEPSRestore
 
         If OpenFileDialog.ShowDialog() = Windows.Forms.DialogResult.OK Then
             Dim strBranches As String = OpenFileDialog.FileName
-            Dim strChieldPath As String = ""
+            Dim strChildPath As String = ""
             Dim SourceArray As String() = Split(Trim(strBranches), Path.DirectorySeparatorChar)
             Dim intIndex As Int16 = SourceArray.Length
             Dim intCount As Int16
@@ -52,7 +52,7 @@ Public Class frmEPSRestore
             ' writable.
             strOrg += "EPS Checking EPS Columns New Folder 100"
 
-            strChieldPath = strOrg
+            strChildPath = strOrg
             System.IO.Directory.CreateDirectory(strOrg)
             strOrg = strOrg + "\" + strCutFile + ".mdb"
             Try
@@ -68,7 +68,7 @@ Public Class frmEPSRestore
                 ' The copy must be deleted first, because Directory.Delete without recursion fails on
                 ' a folder that is not empty.
                 System.IO.File.Delete(strOrg)
-                System.IO.Directory.Delete(strChieldPath)
+                System.IO.Directory.Delete(strChildPath)
             End Try
             ' checkEPSRestore returns two empty strings when the Systems table has no rows, so an
             ' empty backup is also rejected here.

@@ -297,7 +297,7 @@ Partial Public Class frmFiscalYear
     ''' </summary>
     Private Sub btnNext_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNext.Click
         Dim strFromDB As String
-        Dim dtRowQueater, dtRowMonth As DataRow
+        Dim dtRowQuarter, dtRowMonth As DataRow
 
         ' Both paths require btnValidation(0) to pass first.
         If btnValidation(0) = False Then Exit Sub
@@ -389,16 +389,16 @@ Partial Public Class frmFiscalYear
 
                         dtblOneQuarter = .dtblQuarter
                         For shtOneQuarterCounter = 0 To dtblOneQuarter.Rows.Count - 1
-                            dtRowQueater = dtFiscalQuater.NewRow
-                            dtRowQueater("QID") = dtblOneQuarter.Rows(shtOneQuarterCounter)("QID")
-                            dtRowQueater("QOriID") = dtblOneQuarter.Rows(shtOneQuarterCounter)("QOriID")
-                            dtRowQueater("QDesc") = dtblOneQuarter.Rows(shtOneQuarterCounter)("QDesc")
-                            dtRowQueater("QYID") = dtblOneQuarter.Rows(shtOneQuarterCounter)("QYID")
-                            dtRowQueater("QStartDate") = dtblOneQuarter.Rows(shtOneQuarterCounter)("QStartDate")
-                            dtRowQueater("QEndDate") = dtblOneQuarter.Rows(shtOneQuarterCounter)("QEndDate")
-                            dtRowQueater("QDays") = dtblOneQuarter.Rows(shtOneQuarterCounter)("QDays")
-                            dtRowQueater("QReportDate") = dtblOneQuarter.Rows(shtOneQuarterCounter)("QReportDate")
-                            dtFiscalQuater.Rows.Add(dtRowQueater)
+                            dtRowQuarter = dtFiscalQuater.NewRow
+                            dtRowQuarter("QID") = dtblOneQuarter.Rows(shtOneQuarterCounter)("QID")
+                            dtRowQuarter("QOriID") = dtblOneQuarter.Rows(shtOneQuarterCounter)("QOriID")
+                            dtRowQuarter("QDesc") = dtblOneQuarter.Rows(shtOneQuarterCounter)("QDesc")
+                            dtRowQuarter("QYID") = dtblOneQuarter.Rows(shtOneQuarterCounter)("QYID")
+                            dtRowQuarter("QStartDate") = dtblOneQuarter.Rows(shtOneQuarterCounter)("QStartDate")
+                            dtRowQuarter("QEndDate") = dtblOneQuarter.Rows(shtOneQuarterCounter)("QEndDate")
+                            dtRowQuarter("QDays") = dtblOneQuarter.Rows(shtOneQuarterCounter)("QDays")
+                            dtRowQuarter("QReportDate") = dtblOneQuarter.Rows(shtOneQuarterCounter)("QReportDate")
+                            dtFiscalQuater.Rows.Add(dtRowQuarter)
                         Next
                         dtblOneQuarter = Nothing
 

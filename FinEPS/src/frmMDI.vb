@@ -50,7 +50,7 @@ Public Class frmMDI
     Dim blnConvWr As Boolean
     Dim blnWrLapse As Boolean
     Dim blnWrConversion As Boolean
-    Dim blnPayDivident As Boolean
+    Dim blnPayDividend As Boolean
     Dim blnProfit As Boolean
     Dim blnAdjustment As Boolean
     Dim blnMarketPrice As Boolean
@@ -528,7 +528,7 @@ Public Class frmMDI
 
                     Case "PayDiv"
                         PayDividendScheduleToolStripMenuItem.Enabled = False
-                        blnPayDivident = False
+                        blnPayDividend = False
 
                     Case "ProLossDataEntry"
                         ProfitAndLossDataEntryToolStripMenuItem.Enabled = False
@@ -750,7 +750,7 @@ Public Class frmMDI
 
                     Case "PayDiv"
                         PayDividendScheduleToolStripMenuItem.Enabled = True
-                        blnPayDivident = True
+                        blnPayDividend = True
 
                     Case "ProLossDataEntry"
                         ProfitAndLossDataEntryToolStripMenuItem.Enabled = True
@@ -935,7 +935,7 @@ Public Class frmMDI
         blnWrLapse = False
 
         PayDividendScheduleToolStripMenuItem.Enabled = False
-        blnPayDivident = False
+        blnPayDividend = False
 
         ProfitAndLossDataEntryToolStripMenuItem.Enabled = False
         blnProfit = False
@@ -1099,7 +1099,7 @@ Public Class frmMDI
 
         ' The single MrkPrice flag covers both the daily and the date-range market price entries
         ' beneath this menu.
-        If blnPayDivident = False And blnProfit = False And blnAdjustment = False And blnMarketPrice = False Then
+        If blnPayDividend = False And blnProfit = False And blnAdjustment = False And blnMarketPrice = False Then
             TransactionToolStripMenuItem.Enabled = False
 
         Else

@@ -95,10 +95,10 @@ Public Class frmSelect
             Dim sindex As Short = strPath.Length
             Dim str As String = strPath(sindex - 1)
             Dim strfile() As String = Split(Trim(str), ".")
-            Dim lengh As Short = strfile.Length
+            Dim length As Short = strfile.Length
             Dim strEx As String = ""
 
-            If strfile(lengh - 1) = "mdb" Then
+            If strfile(length - 1) = "mdb" Then
                 ' The registered path for this company is replaced with the chosen .mdb.
                 updateEPSsysPath(txtPath2.Text)
                 With frmSplashLogin
@@ -108,7 +108,7 @@ Public Class frmSelect
                 ' Set before Close so FormClosing does not show the main form.
                 blnOkCont = True
                 Me.Close()
-            ElseIf strfile(lengh - 1) = "bak" Then
+            ElseIf strfile(length - 1) = "bak" Then
                 ' The backup is copied over the registered path, replacing any file there, and the
                 ' registered path is left unchanged.
                 Dim sNewFile As String = dgvSelect.CurrentRow.Cells("path").Value
@@ -157,9 +157,9 @@ Public Class frmSelect
             Dim sindex As Short = strPath.Length
             Dim strstr As String = strPath(sindex - 1)
             Dim strfile() As String = Split(Trim(strstr), ".")
-            Dim lengh As Short = strfile.Length
+            Dim length As Short = strfile.Length
 
-            If strfile(lengh - 1) = "mdb" Then
+            If strfile(length - 1) = "mdb" Then
 
                 ' An .mdb file is accepted only when its name before the first "." equals the
                 ' row's abbreviation, e.g. "ABC.mdb" for "ABC".
@@ -174,7 +174,7 @@ Public Class frmSelect
                     txtPath2.Text = txtPath2.Text
                 End If
 
-            ElseIf strfile(lengh - 1) = "bak" Then
+            ElseIf strfile(length - 1) = "bak" Then
                 ' A backup is matched on the part before the first "_", e.g. "ABC_01.bak" for
                 ' "ABC".
                 Dim strBakFile() As String = Split(Trim(strfile(0)), "_")

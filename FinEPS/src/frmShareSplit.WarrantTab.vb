@@ -76,9 +76,9 @@ Partial Public Class frmShareSplit
         If dgvWRBonus.Rows.Count > 0 Then
 
 
-            Dim myCurrecyManager1 As CurrencyManager = DirectCast(BindingContext(dgvWRBonus.DataSource), CurrencyManager)
+            Dim myCurrencyManager1 As CurrencyManager = DirectCast(BindingContext(dgvWRBonus.DataSource), CurrencyManager)
             Dim rowIndex1 As Integer
-            Dim rowCount1 As Integer = myCurrecyManager1.Count - 1
+            Dim rowCount1 As Integer = myCurrencyManager1.Count - 1
             For rowIndex1 = 0 To rowCount1
                 Dim currentRow1 As DataGridViewRow = dgvWRBonus.Rows(rowIndex1)
                 ' A grant shows only if it belongs to the selected subsidiary (column 3) and its
@@ -89,7 +89,7 @@ Partial Public Class frmShareSplit
                 Else
                     ' Hiding the row that is the currency manager's current row throws while
                     ' binding is active, so binding is suspended before any row is hidden.
-                    myCurrecyManager1.SuspendBinding()
+                    myCurrencyManager1.SuspendBinding()
                     currentRow1.Visible = False
                 End If
             Next
@@ -141,15 +141,15 @@ Partial Public Class frmShareSplit
 
         If dgvWrExcerPrice.Rows.Count > 0 Then
 
-            Dim myCurrecyManager As CurrencyManager = DirectCast(BindingContext(dgvWrExcerPrice.DataSource), CurrencyManager)
+            Dim myCurrencyManager As CurrencyManager = DirectCast(BindingContext(dgvWrExcerPrice.DataSource), CurrencyManager)
             Dim rowIndex As Integer
-            Dim rowCount As Integer = myCurrecyManager.Count - 1
+            Dim rowCount As Integer = myCurrencyManager.Count - 1
             For rowIndex = 0 To rowCount
                 Dim currentRow As DataGridViewRow = dgvWrExcerPrice.Rows(rowIndex)
                 If CBool(currentRow.Cells(3).Value = cboWRSub.Text And currentRow.Cells(4).Value <= CDate(dpIssueDate.Text)) Then
                     currentRow.Visible = True
                 Else
-                    myCurrecyManager.SuspendBinding()
+                    myCurrencyManager.SuspendBinding()
                     currentRow.Visible = False
                 End If
             Next
@@ -372,15 +372,15 @@ Partial Public Class frmShareSplit
 
 
         If dgvWRBonus.Rows.Count > 0 Then
-            Dim myCurrecyManager1 As CurrencyManager = DirectCast(BindingContext(dgvWRBonus.DataSource), CurrencyManager)
+            Dim myCurrencyManager1 As CurrencyManager = DirectCast(BindingContext(dgvWRBonus.DataSource), CurrencyManager)
             Dim rowIndex1 As Integer
-            Dim rowCount1 As Integer = myCurrecyManager1.Count - 1
+            Dim rowCount1 As Integer = myCurrencyManager1.Count - 1
             For rowIndex1 = 0 To rowCount1
                 Dim currentRow1 As DataGridViewRow = dgvWRBonus.Rows(rowIndex1)
                 If CBool(currentRow1.Cells(3).Value = strSub And currentRow1.Cells(4).Value <= CDate(dpIssueDate.Text)) Then
                     currentRow1.Visible = True
                 Else
-                    myCurrecyManager1.SuspendBinding()
+                    myCurrencyManager1.SuspendBinding()
                     currentRow1.Visible = False
                 End If
             Next
@@ -419,15 +419,15 @@ Partial Public Class frmShareSplit
         Next
 
         If dgvWrExcerPrice.Rows.Count > 0 Then
-            Dim myCurrecyManager As CurrencyManager = DirectCast(BindingContext(dgvWrExcerPrice.DataSource), CurrencyManager)
+            Dim myCurrencyManager As CurrencyManager = DirectCast(BindingContext(dgvWrExcerPrice.DataSource), CurrencyManager)
             Dim rowIndex As Integer
-            Dim rowCount As Integer = myCurrecyManager.Count - 1
+            Dim rowCount As Integer = myCurrencyManager.Count - 1
             For rowIndex = 0 To rowCount
                 Dim currentRow As DataGridViewRow = dgvWrExcerPrice.Rows(rowIndex)
                 If CBool(currentRow.Cells(3).Value = strSub And currentRow.Cells(4).Value <= CDate(dpIssueDate.Text)) Then
                     currentRow.Visible = True
                 Else
-                    myCurrecyManager.SuspendBinding()
+                    myCurrencyManager.SuspendBinding()
                     currentRow.Visible = False
                 End If
             Next

@@ -810,10 +810,10 @@ Partial Public Class frmUserGroup
     ''' DBNull, as found in unticked new rows, counts as False.
     ''' </summary>
     Private Function ReturnValue(ByVal objDataGrid As System.Windows.Forms.DataGridView, _
-    ByVal intRow As Int16, ByVal strColums As String) As Boolean
-        If objDataGrid.Rows(intRow).Cells(strColums).Value Is System.DBNull.Value Then
+    ByVal intRow As Int16, ByVal strColumn As String) As Boolean
+        If objDataGrid.Rows(intRow).Cells(strColumn).Value Is System.DBNull.Value Then
             Return (False)
-        ElseIf objDataGrid.Rows(intRow).Cells(strColums).Value = False Then
+        ElseIf objDataGrid.Rows(intRow).Cells(strColumn).Value = False Then
             Return (False)
         Else
             Return (True)

@@ -54,7 +54,7 @@ Public Class subCategoryFrm
                     Exit Sub
                 End If
                 Dim strSub As String = txtSub.Text
-                Dim strDecription As String = txtDescription.Text
+                Dim strDescription As String = txtDescription.Text
                 ' New rows get NewCategory = 1. checkDependency refuses to edit or delete any row
                 ' with NewCategory = 0, so only rows added here can be changed later.
                 Dim strInsert As String = "INSERT INTO SubCategory(Name, Description, MainCategoryID, NewCategory)" & _
@@ -63,7 +63,7 @@ Public Class subCategoryFrm
                 Dim connInsertNewSub As New OleDb.OleDbConnection(db_conn.ConnectDB)
                 Dim cmdInsertNewSub As New OleDb.OleDbCommand(strInsert, connInsertNewSub)
                 cmdInsertNewSub.Parameters.AddWithValue("?", strSub)
-                cmdInsertNewSub.Parameters.AddWithValue("?", strDecription)
+                cmdInsertNewSub.Parameters.AddWithValue("?", strDescription)
                 connInsertNewSub.Open()
                 Try
                     cmdInsertNewSub.ExecuteNonQuery()
@@ -111,7 +111,7 @@ Public Class subCategoryFrm
                     End If
                 End If
                 Dim strSub As String = txtSub.Text
-                Dim strDecription As String = txtDescription.Text
+                Dim strDescription As String = txtDescription.Text
 
                 Dim strUpdate As String = "UPDATE SubCategory SET Name = ?, Description = ?, " _
                 & "MainCategoryID = " & cboMain.SelectedValue & _
@@ -119,7 +119,7 @@ Public Class subCategoryFrm
                 Dim connUpdateSensitive As New OleDb.OleDbConnection(db_conn.ConnectDB)
                 Dim cmdUpdateSensitive As New OleDb.OleDbCommand(strUpdate, connUpdateSensitive)
                 cmdUpdateSensitive.Parameters.AddWithValue("?", strSub)
-                cmdUpdateSensitive.Parameters.AddWithValue("?", strDecription)
+                cmdUpdateSensitive.Parameters.AddWithValue("?", strDescription)
                 connUpdateSensitive.Open()
                 Try
                     cmdUpdateSensitive.ExecuteNonQuery()
@@ -324,15 +324,15 @@ Public Class subCategoryFrm
         End If
     End Function
     ''' <summary>
-    ''' intSituatiion 0 selects the edit message, and any other value selects the delete message.
+    ''' intSituation 0 selects the edit message, and any other value selects the delete message.
     ''' </summary>
-    Private Function checkDependency(ByVal intSituatiion As Short) As Boolean
+    Private Function checkDependency(ByVal intSituation As Short) As Boolean
         Dim strSelect As String = "SELECT SubCategory.MainCategoryID " & _
         "FROM SubCategory " & _
         "WHERE SubCategory.NewCategory = 0 AND SubCategory.ID = " & dgvSub.CurrentRow.Cells(0).Value
         Dim dtblSubName As DataTable = dtblMain(strSelect)
         If dtblSubName.Rows.Count > 0 Then
-            If intSituatiion = 0 Then
+            If intSituation = 0 Then
                 MsgBox(clsErrorMsg.strClsErrorMsgSEditSub, MsgBoxStyle.Exclamation, strErrorMsgTitle)
             Else
                 MsgBox(clsErrorMsg.strClsErrorMsgSDeleteSub, MsgBoxStyle.Exclamation, strErrorMsgTitle)

@@ -152,19 +152,19 @@ Public Class TeldeVia_TextBox
                                 ' leading zeros do not count toward the cap.
                                 Dim strText As String = CStr(CDec(Me.Text))
                                 If Text.Contains(".") Then
-                                    Dim strAarray() As String
+                                    Dim strArray() As String
                                     Dim intDecimalCount As Short = 0
-                                    strAarray = Split((Trim(strText)), ".")
+                                    strArray = Split((Trim(strText)), ".")
 
-                                    If strAarray.Length > 1 Then
-                                        intDecimalCount = strAarray(1).Length
+                                    If strArray.Length > 1 Then
+                                        intDecimalCount = strArray(1).Length
 
 
                                     End If
 
                                     ' Both parts must be full. A cap of 10 with DecimalPoint 2
                                     ' blocks once "1234567890.12" is reached.
-                                    If (strAarray(0).Length >= intMaxLength And intDecimalCount >= intDecimalPoint) Then
+                                    If (strArray(0).Length >= intMaxLength And intDecimalCount >= intDecimalPoint) Then
                                         e.Handled = True
                                         Return
                                     End If
