@@ -279,8 +279,8 @@ Public Class clsFullMarketPrice
         Dim objDataTable As New BuildDataTable
 
 
-        Dim decExRightAmt As Decimal
         Dim decCumRightAmt As Decimal
+        Dim decExRightAmt As Decimal
         Dim decBRSAmt As Decimal                    'Notional bonus shares amount
         Dim decBRSTAmt As Decimal
 
@@ -336,9 +336,9 @@ Public Class clsFullMarketPrice
         If theDataRows.Length > 0 Then
             objDataTable.AddDtReportRow("Ex-rights price calculation", "", "", "", "", "", "Title")
             For Each rExRightPrice As DataRow In theDataRows
-                decCumRightAmt = 0
+                decExRightAmt = 0
                 strCurDesc = "Right issued on " & formatDate(rExRightPrice.Item("IssueDate"))
-                decCumRightAmt = rExRightPrice("ExRightPrice")
+                decExRightAmt = rExRightPrice("ExRightPrice")
 
                 ' Display text only. The figure printed beside it is the ExRightPrice computed in
                 ' the LoadExRightPrice query, not a value worked out from this string.
@@ -348,7 +348,7 @@ Public Class clsFullMarketPrice
                 formatInteger(rExRightPrice.Item("OrdShareFrom")) & " + " & _
                 formatInteger(rExRightPrice.Item("OrdShareTo")) & ")"
 
-                objDataTable.AddDtReportRow(strCurDesc, strRoughSTCalString, formatDecimal(decCumRightAmt, 6), "", "", "", "Cals")
+                objDataTable.AddDtReportRow(strCurDesc, strRoughSTCalString, formatDecimal(decExRightAmt, 6), "", "", "", "Cals")
             Next
         End If
 
@@ -369,7 +369,7 @@ Public Class clsFullMarketPrice
                         ' pass to the current report date and enables its calculations.
                         includeRev = True
                         For Each rBRS As DataRow In theDataRows
-                            decCumRightAmt = 0
+                            decExRightAmt = 0
                             decBRSAmt = 0
                             decBRSTAmt = 0
                             decDaysRatio = 0
@@ -378,12 +378,11 @@ Public Class clsFullMarketPrice
                             strCalString = ""
                             strRoughFormulaString = ""
 
-                            ' Despite the names, decCumRightAmt receives the ex-rights price and
-                            ' decExRightAmt the cum-rights price. The argument is an Object, so
-                            ' the FilterExRightPrice overload is chosen at run time from its type.
+                            ' The argument is an Object, so the FilterExRightPrice overload is
+                            ' chosen at run time from its type.
                             ' An ID with no ex-rights row gives 0 for both.
-                            decCumRightAmt = FilterExRightPrice(rBRS.Item("BRSOrdShareID"))
-                            decExRightAmt = FilterCumRightPrice(rBRS.Item("BRSOrdShareID"))
+                            decExRightAmt = FilterExRightPrice(rBRS.Item("BRSOrdShareID"))
+                            decCumRightAmt = FilterCumRightPrice(rBRS.Item("BRSOrdShareID"))
                             ' Issued within current year then we have to do the calculation
                             If rBRS.Item("BRSISUDate") >= lRptParam.CurrentYearStartDate And rBRS.Item("BRSISUDate") <= lRptParam.CurrentYearReportDate Then
                                 ' Only rights issues dated from the current year start up to the
@@ -402,10 +401,10 @@ Public Class clsFullMarketPrice
                                 decDaysRatio = intTotalDays / intTotalExDays
 
                                 'Calculate notional bonus shares for item 1 discovered above
-                                decBRSAmt = formatInteger(rBRS.Item("AmtB4BRS")) * ((decExRightAmt - decCumRightAmt) / decCumRightAmt) * decDaysRatio
+                                decBRSAmt = formatInteger(rBRS.Item("AmtB4BRS")) * ((decCumRightAmt - decExRightAmt) / decExRightAmt) * decDaysRatio
 
-                                strCalString = "(" & formatInteger(rBRS.Item("AmtB4BRS")) & "*((" & formatDecimal(decExRightAmt, 4) & " - " & formatDecimal(decCumRightAmt, 4) & _
-                                ") / " & formatDecimal(decCumRightAmt, 4) & ")) * " & intTotalDays & "/" & intTotalExDays
+                                strCalString = "(" & formatInteger(rBRS.Item("AmtB4BRS")) & "*((" & formatDecimal(decCumRightAmt, 4) & " - " & formatDecimal(decExRightAmt, 4) & _
+                                ") / " & formatDecimal(decExRightAmt, 4) & ")) * " & intTotalDays & "/" & intTotalExDays
 
                                 dt = Nothing
                                 ' Later revisions restate the notional amount. Every bonus, split,
@@ -508,7 +507,7 @@ Public Class clsFullMarketPrice
 
                     If theDataRows.Length > 0 Then
                         For Each rBRS As DataRow In theDataRows
-                            decCumRightAmt = 0
+                            decExRightAmt = 0
                             decBRSAmt = 0
                             decBRSTAmt = 0
                             decDaysRatio = 0
@@ -517,8 +516,8 @@ Public Class clsFullMarketPrice
                             strCalString = ""
                             strRoughFormulaString = ""
 
-                            decCumRightAmt = FilterExRightPrice(rBRS.Item("BRSOrdShareID"))
-                            decExRightAmt = FilterCumRightPrice(rBRS.Item("BRSOrdShareID"))
+                            decExRightAmt = FilterExRightPrice(rBRS.Item("BRSOrdShareID"))
+                            decCumRightAmt = FilterCumRightPrice(rBRS.Item("BRSOrdShareID"))
 
                             ' Without includeRev nothing is calculated for the comparative year.
                             ' Each row is listed with zero amounts.
@@ -536,10 +535,10 @@ Public Class clsFullMarketPrice
                                     decDaysRatio = intTotalDays / intTotalExDays
 
                                     'Calculate notional bonus shares for item 1 discovered above
-                                    decBRSAmt = formatInteger(rBRS.Item("AmtB4BRS")) * ((decExRightAmt - decCumRightAmt) / decCumRightAmt) * decDaysRatio
+                                    decBRSAmt = formatInteger(rBRS.Item("AmtB4BRS")) * ((decCumRightAmt - decExRightAmt) / decExRightAmt) * decDaysRatio
 
-                                    strCalString = "(" & formatInteger(rBRS.Item("AmtB4BRS")) & "*((" & formatDecimal(decExRightAmt, 4) & " - " & formatDecimal(decCumRightAmt, 4) & _
-                                    ") / " & formatDecimal(decCumRightAmt, 4) & ")) * " & intTotalDays & "/" & intTotalExDays
+                                    strCalString = "(" & formatInteger(rBRS.Item("AmtB4BRS")) & "*((" & formatDecimal(decCumRightAmt, 4) & " - " & formatDecimal(decExRightAmt, 4) & _
+                                    ") / " & formatDecimal(decExRightAmt, 4) & ")) * " & intTotalDays & "/" & intTotalExDays
 
                                     dt = Nothing
                                     dt = getPostRightRevisedRatio(rBRS.Item("BRSISUDate"), lRptParam.CurrentYearReportDate)
