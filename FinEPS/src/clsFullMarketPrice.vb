@@ -174,8 +174,8 @@ Public Class clsFullMarketPrice
         CalculateContingentlyIssuance()
         CalCulateP2Ord()
         CalCulateLS2Ord()
-        CalCulateOP2Ord()
         CalCulateWR2Ord()
+        CalCulateOP2Ord()
     End Sub
 
     Private Sub CalCulateFMP()
@@ -895,9 +895,9 @@ Public Class clsFullMarketPrice
     End Sub
 
     ''' <summary>
-    ''' Despite the name, this fills the warrant table (type 16) and the WR2 totals.
+    ''' Fills the warrant table (type 16) and the WR2 totals.
     ''' </summary>
-    Private Sub CalCulateOP2Ord()
+    Private Sub CalCulateWR2Ord()
         Dim objDataTable As New BuildDataTable
         Dim intLoop As Integer
 
@@ -923,9 +923,9 @@ Public Class clsFullMarketPrice
     End Sub
 
     ''' <summary>
-    ''' Despite the name, this processes options (type 15) into dtOP2OrdResult and the OP2 totals.
+    ''' Processes options (type 15) into dtOP2OrdResult and the OP2 totals.
     ''' </summary>
-    Private Sub CalCulateWR2Ord()
+    Private Sub CalCulateOP2Ord()
         Dim objDataTable As New BuildDataTable
         Dim intLoop As Integer
 
