@@ -22,9 +22,9 @@ Public Class frmSplashLogin
 
     Private Sub btnLogin_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnLogin.Click
         'FindInstanceOf this Application Running
-        Dim blnFindInstanceOfApp As Boolean
-        blnFindInstanceOfApp = CheckInstanceOfApp()
-        If blnFindInstanceOfApp = False Then
+        Dim blnOnlyInstanceOfApp As Boolean
+        blnOnlyInstanceOfApp = CheckInstanceOfApp()
+        If blnOnlyInstanceOfApp = False Then
             Exit Sub
         End If
 
