@@ -4,7 +4,7 @@ Public Class BizAcquisitionFrm
     ''' <summary>
     ''' Starts at 0, so Save does nothing until New, the detail tab or a double-click sets a mode.
     ''' </summary>
-    Private gintMode As Integer = 0
+    Private gintMode As Integer = EPSLibrary.FormMode.md_Insert
     Private ITransaction As IDbTransaction
     Private db_conn As New constr 'declare database connection class'
 

@@ -4,7 +4,7 @@ Public Class ContigentlyShare
     ''' <summary>
     ''' 0 means a new issue is being entered and 1 means an existing row is being edited.
     ''' </summary>
-    Dim gintMode As Integer = 0
+    Dim gintMode As Integer = EPSLibrary.FormMode.md_Insert
     Dim read As String
     Dim db_conn As New constr
 
@@ -73,7 +73,7 @@ Public Class ContigentlyShare
 
         ' Clicking while the entry tab is selected switches to new mode and clears the fields.
         If tbcConShare.SelectedIndex = 1 Then
-            gintMode = 0
+            gintMode = EPSLibrary.FormMode.md_Insert
             clearObjects()
         End If
 
@@ -104,7 +104,7 @@ Public Class ContigentlyShare
     End Sub
 
     Private Sub btnNew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNew.Click
-        gintMode = 0
+        gintMode = EPSLibrary.FormMode.md_Insert
         clearObjects()
         tbcConShare.SelectTab("tbcDetail")
     End Sub
@@ -114,7 +114,7 @@ Public Class ContigentlyShare
         If e.RowIndex = -1 Then
 
         Else
-            gintMode = 1
+            gintMode = EPSLibrary.FormMode.md_Update
             Dim dgvrTemp As DataGridViewRow
             dgvrTemp = dgvConShare.CurrentRow
             cbo_sub.Text = dgvrTemp.Cells("Name").Value
@@ -143,7 +143,7 @@ Public Class ContigentlyShare
     Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
         Dim strSQL As String
 
-        If gintMode = 0 Then
+        If gintMode = EPSLibrary.FormMode.md_Insert Then
             If MsgBox(clsYesNo.strClsYesNoShareIssue, MsgBoxStyle.Exclamation + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, strErrorMsgTitle) = MsgBoxResult.Yes Then
                 If CDate(Me.dtpDate.Text) >= dtCutOffDate Then
 
@@ -197,7 +197,7 @@ Public Class ContigentlyShare
                     Exit Sub
                 End If
             End If
-        ElseIf gintMode = 1 Then
+        ElseIf gintMode = EPSLibrary.FormMode.md_Update Then
             If MsgBox(clsYesNo.strClsYesNoChanges, MsgBoxStyle.Exclamation + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, strErrorMsgTitle) = MsgBoxResult.Yes Then
                 ' In edit mode only the expiry date can change, so the cut-off test is made on the
                 ' expiry date rather than the issue date.

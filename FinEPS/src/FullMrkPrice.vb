@@ -3,7 +3,7 @@ Imports System.Data.SqlClient
 Imports FinEPS.EPSLibrary
 
 Public Class FullMrkPrice
-    Dim gintMode As Integer = 0
+    Dim gintMode As Integer = EPSLibrary.FormMode.Add
     Dim ITransaction As IDbTransaction
     Dim IntYearID As Integer = 0
     Dim db_conn As New constr

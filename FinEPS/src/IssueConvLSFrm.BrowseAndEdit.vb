@@ -12,7 +12,7 @@ Partial Public Class IssueConvLSFrm
             If CDate(dtpDate.Text) < CDate(EPSLibrary.strDataLockYear) Then
                 strMsg = ""
                 ' intMode is 0 when adding. The double-click edit path sets it to 1.
-                If intMode = 0 Then
+                If intMode = EPSLibrary.FormMode.md_Insert Then
                     'save
                     strMsg = ClsErrorMsg.strClsErrorMsgDataLockTransaction("save", "issue date")
                 Else
@@ -107,7 +107,7 @@ Partial Public Class IssueConvLSFrm
         ' edited.
         ClearObjects()
         btnAdd.Visible = False
-        intMode = 1
+        intMode = EPSLibrary.FormMode.md_Update
 
         Dim strSql As String
         strSql = "SELECT IssueDate, FaceValue, ExpiryDate, Redeemable, " & _

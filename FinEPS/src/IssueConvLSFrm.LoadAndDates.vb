@@ -21,7 +21,7 @@ Partial Public Class IssueConvLSFrm
             End If
         Next
 
-        If intMode = 1 Then
+        If intMode = EPSLibrary.FormMode.md_Update Then
             strMaxTransDate = clsCommon.checkPSLSMaxTransactionDate("ls", "Conversion", CInt(dgvLoanStock.CurrentRow.Cells("ID").Value))
             strRedempMaxTransDate = clsCommon.checkPSLSMaxTransactionDate("ls", "Redeem", CInt(dgvLoanStock.CurrentRow.Cells("ID").Value))
             ' Compares against the later of the last conversion date and the last redemption date.

@@ -151,7 +151,7 @@ Partial Public Class IssueConvLSFrm
         Dim sDate As Object
 
         intlastindex = htbl.Count / 6
-        If intMode = 0 Then
+        If intMode = EPSLibrary.FormMode.md_Insert Then
             ' A new issue must expire after its issue date; on failure the last row's To date is
             ' left unchanged.
             If dtpDate.Value >= dtpExpiry.Value Then
@@ -161,7 +161,7 @@ Partial Public Class IssueConvLSFrm
                 ' The last period ends on the expiry date.
                 htbl("dtpTo" & intlastindex).value = dtpExpiry.Value
             End If
-        ElseIf intMode = 1 Then
+        ElseIf intMode = EPSLibrary.FormMode.md_Update Then
             strProcessType = "LS"
             ' Mode 1 works on the selected grid row and needs CurrentRow to be set.
             strIDColumnValue = dgvLoanStock.CurrentRow.Cells("ID").Value
@@ -261,7 +261,7 @@ Partial Public Class IssueConvLSFrm
             strErrorMsg = clsErrorMsg.strClsErrorMsgToGreaterFrom(1)
             MsgBox(strErrorMsg, vbExclamation, EPSLibrary.strErrorMsgTitle)
         Else
-            If intMode = 1 Then
+            If intMode = EPSLibrary.FormMode.md_Update Then
                 strProcessType = "LS"
                 strIDColumnValue = dgvLoanStock.CurrentRow.Cells("ID").Value
                 strConvDate = clsCommon.checkPSLSMaxTransactionDate(strProcessType, "Conversion", CInt(strIDColumnValue))

@@ -190,7 +190,7 @@ Partial Public Class IssueConvLSFrm
         SubCategory()
         ' Clicking onto the detail tab always starts a fresh add.
         If tcbLS.SelectedIndex = 1 Then
-            intMode = 0
+            intMode = EPSLibrary.FormMode.md_Insert
             ClearObjects()
         End If
     End Sub
@@ -361,7 +361,7 @@ Partial Public Class IssueConvLSFrm
                     MsgBoxStyle.Exclamation + MsgBoxStyle.YesNo _
                 + MsgBoxStyle.DefaultButton2, strErrorMsgTitle) = _
                 MsgBoxResult.Yes Then
-            If intMode = 0 Then
+            If intMode = EPSLibrary.FormMode.md_Insert Then
                 Dim strRemoveRecord() As String
                 ' The returned array holds the new highest row suffix in (0) and the new last-row
                 ' Y in (1). In edit mode, (2) may hold a value that is kept on stack until
@@ -383,7 +383,7 @@ Partial Public Class IssueConvLSFrm
     Private Sub btnaddnew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnaddnew.Click
         SubCategory()
         ClearObjects()
-        intMode = 0
+        intMode = EPSLibrary.FormMode.md_Insert
         tcbLS.SelectTab("tcbDetail")
     End Sub
 
@@ -433,7 +433,7 @@ Partial Public Class IssueConvLSFrm
     Private Sub txtFacevalue_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtFacevalue.Validated
         ' Only edit mode checks face value changes. Add mode and an unchanged value return at
         ' once.
-        If intMode = 1 Then
+        If intMode = EPSLibrary.FormMode.md_Update Then
             If txtFacevalue.Text <> "" AndAlso CDec(dgvLoanStock.CurrentRow.Cells("FaceValue").Value) <> CDec(txtFacevalue.Text) Then
 
                 Dim dt As DataTable

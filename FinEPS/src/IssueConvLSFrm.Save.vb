@@ -15,7 +15,7 @@ Partial Public Class IssueConvLSFrm
         Dim dtblOrdShare As DataTable
         Dim decFaceValue, decBalance As Decimal
 
-        If intMode = 0 Then
+        If intMode = EPSLibrary.FormMode.md_Insert Then
 
             ' Mode 0 inserts a new issue, and mode 1 updates the selected one.
             If MsgBox(clsYesNo.strClsYesNoShareIssue, MsgBoxStyle.YesNo + MsgBoxStyle.Critical + MsgBoxStyle.Question, EPSLibrary.strErrorMsgTitle) = MsgBoxResult.Yes Then
@@ -178,7 +178,7 @@ Partial Public Class IssueConvLSFrm
 
             End If
 
-        ElseIf intMode = 1 Then
+        ElseIf intMode = EPSLibrary.FormMode.md_Update Then
             If MsgBox(clsYesNo.strClsYesNoChanges, MsgBoxStyle.YesNo + MsgBoxStyle.Critical + MsgBoxStyle.Question, EPSLibrary.strErrorMsgTitle) = MsgBoxResult.Yes Then
                 If btnSaveValidation() = False Then
                     Exit Sub

@@ -1,5 +1,5 @@
 Partial Public Class IssueConvLSFrm
-    Dim intMode As Integer = 0
+    Dim intMode As Integer = EPSLibrary.FormMode.md_Insert
     Dim intInitStartLocationX As Integer = 11
     Dim intInitStartLocationY As Integer = 33
     Dim intGapX As Integer = 116

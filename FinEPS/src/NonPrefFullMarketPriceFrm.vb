@@ -9,7 +9,7 @@ Imports System.Data.OleDb
 Partial Public Class NonPrefFullMarketPriceFrm
     Inherits System.Windows.Forms.Form
 
-    Private intMode As Integer = 0 '0 for add mode 1 for update mode
+    Private intMode As Integer = EPSLibrary.FormMode.Add '0 for add mode 1 for update mode
     Private ITransaction As IDbTransaction
     Dim intID As Integer = 0            'the issue being edited
     Dim decDividend As Decimal          'the dividend rate as loaded
@@ -135,7 +135,7 @@ Partial Public Class NonPrefFullMarketPriceFrm
         Dim strMsg As String = ""
         If Not EPSLibrary.CheckFullMrkPrice(dtpDate.Text, False, "") Then Return False
         If EPSLibrary.blnDataLock AndAlso CDate(dtpDate.Text) < CDate(EPSLibrary.strDataLockYear) Then
-            strMsg = clsErrorMsg.strClsErrorMsgDataLockTransaction(If(intMode = 0, "save", "edit"), "issue date")
+            strMsg = clsErrorMsg.strClsErrorMsgDataLockTransaction(If(intMode = EPSLibrary.FormMode.Add, "save", "edit"), "issue date")
         ElseIf txtNoIssue.Text = "" Then
             strMsg = clsErrorMsg.strClsErrMsgComNoSecurities("shares")
         ElseIf CDbl(txtNoIssue.Text) = 0 Then
@@ -152,7 +152,7 @@ Partial Public Class NonPrefFullMarketPriceFrm
             strMsg = clsErrorMsg.strClsErrorMsgOrdPrefRedeem
         ElseIf CDate(dtpExpiry.Text) <= CDate(dtpDate.Text) Then
             strMsg = clsErrorMsg.strClsErrorMsgOrdRedempMoreThanDI
-        ElseIf intMode = 1 Then
+        ElseIf intMode = EPSLibrary.FormMode.Edit Then
             ' An edited issue still covers its redemptions and dividends.
             Dim strRedeem As String = clsCommon.checkPSLSMaxTransactionDate("pref", "Redeem", intID)
             Dim strDividend As String = EPSLibrary.getLatestDivDate("Dividend", intID)
@@ -173,13 +173,13 @@ Partial Public Class NonPrefFullMarketPriceFrm
     End Function
 
     Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
-        If MsgBox(If(intMode = 0, clsYesNo.strClsYesNoShareIssue, clsYesNo.strClsYesNoChanges), MsgBoxStyle.Exclamation + MsgBoxStyle.YesNo, EPSLibrary.strErrorMsgTitle) <> MsgBoxResult.Yes Then Exit Sub
+        If MsgBox(If(intMode = EPSLibrary.FormMode.Add, clsYesNo.strClsYesNoShareIssue, clsYesNo.strClsYesNoChanges), MsgBoxStyle.Exclamation + MsgBoxStyle.YesNo, EPSLibrary.strErrorMsgTitle) <> MsgBoxResult.Yes Then Exit Sub
         If Not btnSaveValidation() Then Exit Sub
 
         Dim objConn As New OleDbConnection(db_conn.ConnectDB)
         Dim objCmd As New OleDbCommand("", objConn)
         Dim objValues As New List(Of Object) From {CDate(dtpDate.Text), CDbl(txtNoIssue.Text), CDec(txtPrice.Text), CDate(dtpExpiry.Text), cboSub.SelectedValue}
-        If intMode = 0 Then
+        If intMode = EPSLibrary.FormMode.Add Then
             ' The balance starts at the number issued.
             objCmd.CommandText = "INSERT INTO PrefShare(IssueDate, NoOfShares, IssuePrice, ExpiryDate, SubCategoryID, TypeOfShareID, PrefShareBalance, Redeemable, Remarks, Dividend) " & _
                                  "VALUES(?, ?, ?, ?, ?, 17, ?, ?, ?, ?)"
@@ -191,7 +191,7 @@ Partial Public Class NonPrefFullMarketPriceFrm
             objValues.Add(CDbl(txtNoIssue.Text))
         End If
         objValues.AddRange(New Object() {(cboRed.SelectedItem = "Yes"), txtRemarks.Text, CDec(txtDividend.Text)})
-        If intMode = 1 Then objValues.Add(intID)
+        If intMode = EPSLibrary.FormMode.Edit Then objValues.Add(intID)
         For Each objValue As Object In objValues
             objCmd.Parameters.AddWithValue("?", objValue)
         Next
@@ -201,7 +201,7 @@ Partial Public Class NonPrefFullMarketPriceFrm
         objCmd.Transaction = ITransaction
         Try
             objCmd.ExecuteNonQuery()
-            If intMode = 0 Then
+            If intMode = EPSLibrary.FormMode.Add Then
                 ' A subcategory holds one issue; subCategoryFrm keeps it from then on.
                 objCmd.Parameters.Clear()
                 objCmd.CommandText = "UPDATE SubCategory SET NewCategory = 0 WHERE ID = ?"
@@ -219,7 +219,7 @@ Partial Public Class NonPrefFullMarketPriceFrm
         End Try
 
         tcbPreference.SelectTab("tcbBrowse")
-        intMode = 0
+        intMode = EPSLibrary.FormMode.Add
         Subcategory()
         ClearObjects()
         refreshDataGridview()
@@ -308,14 +308,14 @@ Partial Public Class NonPrefFullMarketPriceFrm
     Private Sub tcbPreference_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tcbPreference.Click
         ' Opening the detail page starts a new issue.
         If tcbPreference.SelectedIndex = 1 Then
-            intMode = 0
+            intMode = EPSLibrary.FormMode.Add
             Subcategory()
             ClearObjects()
         End If
     End Sub
 
     Private Sub btnAddNew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAddNew.Click
-        intMode = 0
+        intMode = EPSLibrary.FormMode.Add
         Subcategory()
         ClearObjects()
         tcbPreference.SelectTab("tcbDetail")

@@ -16,7 +16,7 @@ Partial Public Class PrefFullMarketPriceFrm
             ' whether this is a new issue (intMode 0) or an edit.
             If CDate(Me.dtpDate.Text) < CDate(EPSLibrary.strDataLockYear) Then
                 strErrMsg = ""
-                If intMode = 0 Then
+                If intMode = EPSLibrary.FormMode.Add Then
                     strErrMsg = clsErrorMsg.strClsErrorMsgDataLockTransaction("save", "issue date")
                 Else
                     strErrMsg = clsErrorMsg.strClsErrorMsgDataLockTransaction("edit", "issue date")
@@ -211,7 +211,7 @@ Partial Public Class PrefFullMarketPriceFrm
         ' Opening the detail tab (index 1) always starts a new issue and wipes any rows entered
         ' before.
         If tcbPreference.SelectedIndex = 1 Then
-            intMode = 0
+            intMode = EPSLibrary.FormMode.Add
             '//EVERYTIME THAT CLICK TAB PERTAMA CLEAR SEGALA BENDA
             ClearObjects()
         End If
@@ -416,7 +416,7 @@ Partial Public Class PrefFullMarketPriceFrm
         iRemoveYesNo = MsgBox(clsYesNo.strClsYesNoRemoveRow, MsgBoxStyle.OkCancel, EPSLibrary.strErrorMsgTitle)
         If iRemoveYesNo = DialogResult.OK Then
             ' A new issue has no stored ID, so an empty table name and 0 are passed.
-            If intMode = 0 Then
+            If intMode = EPSLibrary.FormMode.Add Then
                 strRatio = clsCommon.removePrefLSRatioRowRecord(sender, Me.Pn_converR, intStartIndex, htbl, _
                                 Me.dtpExpiry.Text, intMode, intInitStartLocationY, "", 0)
                 ' The returned array carries the new row index, the new layout Y and, in edit
@@ -440,7 +440,7 @@ Partial Public Class PrefFullMarketPriceFrm
 
     Private Sub btnAddNew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAddNew.Click
         Subcategory()
-        intMode = 0
+        intMode = EPSLibrary.FormMode.Add
         ' The form is cleared before the tab switch, so the detail tab opens already reset.
         ClearObjects()
         Me.tcbPreference.SelectTab("tcbDetail")

@@ -11,14 +11,14 @@ Partial Public Class PrefFullMarketPriceFrm
         ' Every period row registers six controls in htbl (ratio, from, to, two share counts,
         ' remove button), so Count / 6 gives the number of the last period row.
         Dim i As Short = htbl.Count / 6
-        If intMode = 0 Then
+        If intMode = EPSLibrary.FormMode.Add Then
             If dtpDate.Value >= dtpExpiry.Value Then
                 MsgBox(clsErrorMsg.strClsErrorMsgOrdRedempMoreThanDI, MsgBoxStyle.Exclamation, EPSLibrary.strErrorMsgTitle)
                 Exit Sub
             End If
             ' In Add mode the last period always ends on the expiry date.
             htbl("dtpTo" & i).value = dtpExpiry.Value
-        ElseIf intMode = 1 Then ' Edit
+        ElseIf intMode = EPSLibrary.FormMode.Edit Then ' Edit
 
 
             Dim strError As String 'Store error message
@@ -138,7 +138,7 @@ Partial Public Class PrefFullMarketPriceFrm
             strError = clsErrorMsg.strClsErrorMsgToGreaterFrom(1)
             MsgBox(strError, MsgBoxStyle.Exclamation, EPSLibrary.strErrorMsgTitle)
         Else
-            If intMode = 1 Then ' Edit
+            If intMode = EPSLibrary.FormMode.Edit Then ' Edit
 
                 strConversionDate = clsCommon.checkPSLSMaxTransactionDate("pref", "Conversion", dgvPreference.CurrentRow.Cells("ID").Value)
                 strRedeemDate = clsCommon.checkPSLSMaxTransactionDate("pref", "Redeem", dgvPreference.CurrentRow.Cells("ID").Value)
@@ -208,7 +208,7 @@ Partial Public Class PrefFullMarketPriceFrm
             End If
         Next
 
-        If intMode = 1 Then ' Edit
+        If intMode = EPSLibrary.FormMode.Edit Then ' Edit
 
             strConversionDate = clsCommon.checkPSLSMaxTransactionDate("pref", "Conversion", dgvPreference.CurrentRow.Cells("ID").Value)
             strRedeemDate = clsCommon.checkPSLSMaxTransactionDate("pref", "Redeem", dgvPreference.CurrentRow.Cells("ID").Value)

@@ -9,7 +9,7 @@ Partial Public Class PrefFullMarketPriceFrm
     ''' </summary>
     Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
 
-        If intMode = 0 Then
+        If intMode = EPSLibrary.FormMode.Add Then
 
             If MsgBox(clsYesNo.strClsYesNoShareIssue, MsgBoxStyle.Exclamation + MsgBoxStyle.YesNo, strErrorMsgTitle) = MsgBoxResult.Yes Then
 
@@ -171,7 +171,7 @@ Partial Public Class PrefFullMarketPriceFrm
                 PrefFullMarketPriceFrm_Load(Nothing, Nothing)
             End If
 
-        ElseIf intMode = 1 Then
+        ElseIf intMode = EPSLibrary.FormMode.Edit Then
 
             If MsgBox(clsYesNo.strClsYesNoChanges, MsgBoxStyle.Exclamation + MsgBoxStyle.YesNo, strErrorMsgTitle) = MsgBoxResult.Yes Then
 

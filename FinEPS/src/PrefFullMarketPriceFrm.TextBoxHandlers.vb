@@ -12,7 +12,7 @@ Partial Public Class PrefFullMarketPriceFrm
         '0: Adding Mode
         '1: Edit/View Mode
 
-        If intMode = 1 Then
+        If intMode = EPSLibrary.FormMode.Edit Then
             Dim _dtSelect As DataTable
             Dim _dStockBal, _dNoOfShare As Long
 

@@ -64,7 +64,7 @@ Partial Public Class PrefFullMarketPriceFrm
     Friend WithEvents dtpTo1 As LorviRix.TSi_DateTimePicker
     Friend WithEvents dtpDate As LorviRix.TSi_DateTimePicker
 
-    Private intMode As Integer = 0 '0 for add mode 1 for update mode
+    Private intMode As Integer = EPSLibrary.FormMode.Add '0 for add mode 1 for update mode
     ''' <summary>
     ''' Starts as Nothing; no transaction exists until one is assigned.
     ''' </summary>

@@ -102,9 +102,9 @@ Module clsConversionCommon
 
                     ' Limit for a new row: the monthly total minus what has already been paid. For
                     ' example, 1,000 monthly with 700 paid leaves 300.
-                    If intMode = 0 Then
+                    If intMode = EPSLibrary.FormMode.md_Insert Then
                         lngTotalDiv = lngTotalDivMonthly - lngTotalDivPaid
-                    ElseIf intMode = 1 Then
+                    ElseIf intMode = EPSLibrary.FormMode.md_Update Then
                         ' The grid row index is used to find the matching row in objDataTable, so
                         ' both must list rows in the same order.
                         Dim icount As Short
@@ -232,9 +232,9 @@ Module clsConversionCommon
                     ' Get Total Amount Dividend Paid
                     lngTotalDivPaid = sumDivPayDetails("Int", CInt(objDataGrid.CurrentRow.Cells("MonthID").Value), objMainDataGrid.CurrentRow.Cells("ID").Value)
 
-                    If intMode = 0 Then
+                    If intMode = EPSLibrary.FormMode.md_Insert Then
                         lngTotalDiv = lngTotalDivMonthly - lngTotalDivPaid
-                    ElseIf intMode = 1 Then
+                    ElseIf intMode = EPSLibrary.FormMode.md_Update Then
                         Dim icount As Short
                         icount = objDataGrid.CurrentRow.Index
                         lngTotalDivPaid = lngTotalDivPaid - CDec(objDataTable.Rows(icount)("PayDiv"))
@@ -303,9 +303,9 @@ Module clsConversionCommon
                     ' Get Total Amount Bond Paid
                     lngTotalBondPaid = sumDivPayDetails("Bond", CInt(objDataGrid.CurrentRow.Cells("MonthID").Value), objMainDataGrid.CurrentRow.Cells("ID").Value)
 
-                    If intMode = 0 Then
+                    If intMode = EPSLibrary.FormMode.md_Insert Then
                         lngTotalBond = lngTotalBondMonthly - lngTotalBondPaid
-                    ElseIf intMode = 1 Then
+                    ElseIf intMode = EPSLibrary.FormMode.md_Update Then
                         Dim icount As Short
                         icount = objDataGrid.CurrentRow.Index
                         ' In edit mode the row's stored PayDivDiscount is taken out, just as

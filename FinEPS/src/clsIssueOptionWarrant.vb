@@ -51,7 +51,7 @@ Public Class clsIssueOptionWarrant
         Dim strExpiry As String
         Dim strChkExpiryDate As String
 
-        If intMode = 0 Then  'For add
+        If intMode = EPSLibrary.FormMode.md_Insert Then  'For add
             ' Add mode: the expiry must be strictly after the issue date, and the last row's To
             ' date follows it.
             If dtDate >= dtpExpiry.Value Then
@@ -60,7 +60,7 @@ Public Class clsIssueOptionWarrant
             Else
                 htbl("dtpTo" & intCount).value = dtpExpiry.Value
             End If
-        ElseIf intMode = 1 Then 'for Edit
+        ElseIf intMode = EPSLibrary.FormMode.md_Update Then 'for Edit
             ' Edit mode: the expiry may not fall before the later of the last conversion and last
             ' lapse. On failure both the picker and the last row's To date revert to the grid
             ' value.
@@ -212,7 +212,7 @@ Public Class clsIssueOptionWarrant
                 htbl("btnRemove" & CDbl(strIndex) - 1).visible = False
             End If
 
-            If intMode = 1 Then 'For Edit
+            If intMode = EPSLibrary.FormMode.md_Update Then 'For Edit
                 Dim strChkConvDate As String
                 Dim strChkLapseDate As String
                 Dim strChkExpiry As String

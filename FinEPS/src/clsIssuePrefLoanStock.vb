@@ -109,7 +109,7 @@ Public Class clsIssuePrefLoanStock
             Else 'CDbl(intIndex) - 1 = 1
                 htbl("btnRemove" & CDbl(intIndex) - 1).visible = False
             End If
-            If intMode = 0 Then
+            If intMode = EPSLibrary.FormMode.md_Insert Then
                 'Create
                 htbl("dtpTo" & intStartIndex - 1).enabled = True
                 htbl("txtNoPS" & intStartIndex - 1).enabled = True

@@ -1195,7 +1195,7 @@ Module clsReviseBtnFunction
             If CDate(strDate) < CDate(EPSLibrary.strDataLockYear) Then
                 strDeleteDateMsg = ""
 
-                If intMode = 0 Then 'save mode
+                If intMode = EPSLibrary.FormMode.md_Insert Then 'save mode
                     strDeleteDateMsg = clsErrorMsg.strClsErrorMsgDataLockTransaction("save", "issue date")
                 Else 'edit mode
                     strDeleteDateMsg = clsErrorMsg.strClsErrorMsgDataLockTransaction("edit", "issue date")

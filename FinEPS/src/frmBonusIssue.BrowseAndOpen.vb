@@ -75,7 +75,7 @@ Partial Public Class frmBonusIssue
         If e.RowIndex = -1 Then
             Exit Sub
         Else
-            gintMode = 1
+            gintMode = EPSLibrary.FormMode.md_Update
             ClearData()
             With dgBonus.CurrentRow
                 Me.cboSubCategory.Text = .Cells(1).Value

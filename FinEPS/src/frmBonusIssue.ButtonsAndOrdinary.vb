@@ -180,7 +180,7 @@ Partial Public Class frmBonusIssue
         ' Selecting the second tab resets the form to insert mode, the same as cmdNew.
         If Me.tabBonusIssue.SelectedIndex = 1 Then
             Me.clearObject()
-            Me.gintMode = 0
+            Me.gintMode = EPSLibrary.FormMode.md_Insert
         End If
     End Sub
 
@@ -191,7 +191,7 @@ Partial Public Class frmBonusIssue
     Private Sub cmdNew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdNew.Click
         Me.clearObject()
 
-        Me.gintMode = 0
+        Me.gintMode = EPSLibrary.FormMode.md_Insert
 
         Me.tabBonusIssue.SelectTab("tcpDetail")
     End Sub
@@ -214,7 +214,7 @@ Partial Public Class frmBonusIssue
 
     Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
         ' gintMode 0 inserts a new record. Any other value updates the record selected in dgBonus.
-        If Me.gintMode = 0 Then
+        If Me.gintMode = EPSLibrary.FormMode.md_Insert Then
             If MsgBox(clsYesNo.strClsYesNoShareIssue, MsgBoxStyle.YesNo + MsgBoxStyle.Critical + MsgBoxStyle.Question, EPSLibrary.strErrorMsgTitle) = MsgBoxResult.Yes Then
                 ' The market price check runs only when inserting. The update branch skips it.
                 If (Not EPSLibrary.CheckFullMrkPrice(Me.dpIssueDate.Text)) Then

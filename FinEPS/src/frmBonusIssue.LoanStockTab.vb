@@ -156,7 +156,7 @@ Partial Public Class frmBonusIssue
         If cboLSSub.Text <> "" Then
             ' In mode 0 both entitlements are checked before loading, in mode 1 the table is
             ' loaded without checks, and any other mode does nothing.
-            If gintMode = 0 Then
+            If gintMode = EPSLibrary.FormMode.md_Insert Then
 
                 If txtLSFrom.Text = "" Then
                     MsgBox(clsErrorMsg.strClsErrorMsgOrdCurrentEntitlement, MsgBoxStyle.Exclamation, strErrorMsgTitle)
@@ -170,7 +170,7 @@ Partial Public Class frmBonusIssue
                 End If
 
                 SelectLSBonus()
-            ElseIf gintMode = 1 Then
+            ElseIf gintMode = EPSLibrary.FormMode.md_Update Then
                 SelectLSBonus()
             End If
         End If

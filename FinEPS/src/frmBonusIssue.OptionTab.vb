@@ -277,7 +277,7 @@ Partial Public Class frmBonusIssue
 
             ' Mode 0 checks all four inputs and their order before displaying. Mode 1 displays
             ' without checking.
-            If gintMode = 0 Then
+            If gintMode = EPSLibrary.FormMode.md_Insert Then
                 If txtOptionFrom.Text = "" Then
                     MsgBox(clsErrorMsg.strClsErrorMsgOrdCurrentEntitlement, MsgBoxStyle.Exclamation, EPSLibrary.strErrorMsgTitle)
                     Exit Sub
@@ -296,7 +296,7 @@ Partial Public Class frmBonusIssue
                 Else
                     SelectOptionBonus()
                 End If
-            ElseIf gintMode = 1 Then
+            ElseIf gintMode = EPSLibrary.FormMode.md_Update Then
                 SelectOptionBonus()
             End If
 

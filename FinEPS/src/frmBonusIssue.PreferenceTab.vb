@@ -256,7 +256,7 @@ Partial Public Class frmBonusIssue
         If cboPrefSub.Text <> "" Then
             ' Mode 0 validates both entitlements before loading. Mode 1 loads without checking
             ' them.
-            If gintMode = 0 Then
+            If gintMode = EPSLibrary.FormMode.md_Insert Then
                 If txtPrefFrom.Text = "" Then
                     MsgBox(clsErrorMsg.strClsErrorMsgOrdCurrentEntitlement, MsgBoxStyle.Exclamation, strErrorMsgTitle)
                     Exit Sub
@@ -270,7 +270,7 @@ Partial Public Class frmBonusIssue
                     Exit Sub
                 End If
                 selectPrefBonus()
-            ElseIf gintMode = 1 Then
+            ElseIf gintMode = EPSLibrary.FormMode.md_Update Then
                 selectPrefBonus()
             End If
 

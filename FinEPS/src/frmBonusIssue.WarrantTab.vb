@@ -266,7 +266,7 @@ Partial Public Class frmBonusIssue
         If cboWRSub.Text <> "" Then
             ' Mode 0 requires all four entries and A ≤ B before allocating. Mode 1 allocates
             ' without checks, and any other mode does nothing.
-            If gintMode = 0 Then
+            If gintMode = EPSLibrary.FormMode.md_Insert Then
                 If txtWRFrom.Text = "" Then
                     MsgBox(clsErrorMsg.strClsErrorMsgOrdCurrentEntitlement, MsgBoxStyle.Exclamation, strErrorMsgTitle)
                 ElseIf txtWarrant.Text = "" Then
@@ -280,7 +280,7 @@ Partial Public Class frmBonusIssue
                 Else
                     SelectWarrantBonus()
                 End If
-            ElseIf gintMode = 1 Then
+            ElseIf gintMode = EPSLibrary.FormMode.md_Update Then
                 SelectWarrantBonus()
             End If
         End If

@@ -32,7 +32,7 @@ Partial Public Class frmBonusIssue
     ''' These counters and flags start at their declared defaults each time the form is constructed.
     ''' They are not shared between instances.
     ''' </summary>
-    Private gintMode As Integer = 0
+    Private gintMode As Integer = EPSLibrary.FormMode.md_Insert
     Private intBonusID As Integer = 0
     ''' <summary>
     ''' Int16 holds only -32768 to 32767. Arithmetic that goes past that range throws an

@@ -7,7 +7,7 @@ Imports FinEPS.EPSLibrary
 ''' MarketPriceWeekly instead, dated at the start of the week as getWeekDate gives it.
 ''' </summary>
 Public Class frmDaily
-    Dim gintMode As Integer = 0
+    Dim gintMode As Integer = EPSLibrary.FormMode.Add
     Dim ITransaction As IDbTransaction
     Dim db_conn As New constr
     Dim strSecurities() As Object

@@ -300,7 +300,7 @@ Partial Public Class frmFiscalYear
         Dim dtRowQuarter, dtRowMonth As DataRow
 
         ' Both paths require btnValidation(0) to pass first.
-        If btnValidation(0) = False Then Exit Sub
+        If btnValidation(EPSLibrary.FormMode.md_Insert) = False Then Exit Sub
         ' With no quarter rows the year is treated as new: its name is checked, the data cleared
         ' and the year row built. Otherwise the existing periods are reopened.
         If dgQuarter.Rows.Count = 0 Then

@@ -9,7 +9,7 @@ Partial Public Class frmFiscalYear
         '-------Add------------
         If Me.Tag = 0 Then
             If MsgBox(clsYesNo.strClsYesNoFinancialYear, MsgBoxStyle.Exclamation + MsgBoxStyle.YesNo, EPSLibrary.strErrorMsgTitle) = vbYes Then
-                If btnValidation(0) = False Then Exit Sub
+                If btnValidation(EPSLibrary.FormMode.md_Insert) = False Then Exit Sub
                 If dgQuarter.Rows.Count <= 0 Then
                     MsgBox(clsErrorMsg.strClsErrorMsgSNoQuarAndMonth, MsgBoxStyle.Exclamation, EPSLibrary.strErrorMsgTitle)
                     Exit Sub
@@ -114,7 +114,7 @@ Partial Public Class frmFiscalYear
             '--------Edit-----------
         ElseIf Me.Tag = 1 Then
             If MsgBox(clsYesNo.strClsYesNoChanges, MsgBoxStyle.Exclamation + MsgBoxStyle.YesNo, EPSLibrary.strErrorMsgTitle) = vbYes Then
-                If btnValidation(1) = False Then Exit Sub
+                If btnValidation(EPSLibrary.FormMode.md_Update) = False Then Exit Sub
                 If dgQuarter.Rows.Count <= 0 Then
                     MsgBox(clsErrorMsg.strClsErrorMsgSNoQuarAndMonth, MsgBoxStyle.Exclamation, EPSLibrary.strErrorMsgTitle)
                     Exit Sub

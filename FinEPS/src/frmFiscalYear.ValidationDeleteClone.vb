@@ -33,7 +33,7 @@ Partial Public Class frmFiscalYear
         Dim intEndMonth As Short
 
         ' The fiscal year name is required only when saving.
-        If intMode = 0 Then
+        If intMode = EPSLibrary.FormMode.md_Insert Then
             If txtFiscalYear.Text = "" Then
                 MsgBox(clsErrorMsg.strClsErrorMsgSFY, MsgBoxStyle.Exclamation, EPSLibrary.strErrorMsgTitle)
                 Return False
@@ -45,7 +45,7 @@ Partial Public Class frmFiscalYear
         If EPSLibrary.blnDataLock Then
             If CDate(cboStartDate.Text) < CDate(EPSLibrary.strDataLockYear) Then
                 strErrMsg = ""
-                If intMode = 0 Then
+                If intMode = EPSLibrary.FormMode.md_Insert Then
                     strErrMsg = clsErrorMsg.strClsErrorMsgDataLockTransaction("save", "start date")
                 Else
                     strErrMsg = clsErrorMsg.strClsErrorMsgDataLockTransaction("edit", "start date")

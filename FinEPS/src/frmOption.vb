@@ -14,7 +14,7 @@ Partial Public Class frmOption
     Dim intMainID As Short = 4          'MainCategory of the subcategories, ImpactOfRevise.MainID
     Dim intConvType As Short = 13       'OptionTrans.TypeOfShareID of an exercise
     Dim intLapseType As Short = 20      'OptionRedemption.TypeOfShareID of a lapse
-    Dim intMode As Integer = 0 '0 for add mode 1 for update mode
+    Dim intMode As Integer = EPSLibrary.FormMode.Add '0 for add mode 1 for update mode
     Dim intID As Integer = 0            'the issue being edited
     Dim strGridExpiry As String = ""    'its expiry date as saved
     Dim dblIssued, dblBalance As Double 'its number issued and balance as saved
@@ -225,7 +225,7 @@ Partial Public Class frmOption
 
     Private Sub txtNoIssue_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtNoIssue.Validated
         ' Once some were exercised or lapsed, the number issued stays.
-        If intMode = 1 AndAlso dblBalance <> dblIssued AndAlso Val(txtNoIssue.Text.Replace(",", "")) <> dblIssued Then
+        If intMode = EPSLibrary.FormMode.Edit AndAlso dblBalance <> dblIssued AndAlso Val(txtNoIssue.Text.Replace(",", "")) <> dblIssued Then
             MsgBox(clsErrorMsg.strClsErrorMsgEditNoSecurities("convert"), MsgBoxStyle.Exclamation, EPSLibrary.strErrorMsgTitle)
             txtNoIssue.Text = dblIssued.ToString("N0")
         End If
@@ -235,7 +235,7 @@ Partial Public Class frmOption
         Dim strMsg As String = ""
         If Not EPSLibrary.CheckFullMrkPrice(dtpDate.Text, False, "") Then Return False
         If EPSLibrary.blnDataLock AndAlso CDate(dtpDate.Text) < CDate(EPSLibrary.strDataLockYear) Then
-            strMsg = clsErrorMsg.strClsErrorMsgDataLockTransaction(If(intMode = 0, "save", "edit"), "issue date")
+            strMsg = clsErrorMsg.strClsErrorMsgDataLockTransaction(If(intMode = EPSLibrary.FormMode.Add, "save", "edit"), "issue date")
         ElseIf cboSub.Text = "" Then
             strMsg = clsErrorMsg.strClsErrMsgComSubCat
         ElseIf txtNoIssue.Text = "" Then
@@ -254,17 +254,17 @@ Partial Public Class frmOption
 
     Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
         Dim blnSaved As Boolean
-        If MsgBox(If(intMode = 0, clsYesNo.strClsYesNoShareIssue, clsYesNo.strClsYesNoChanges), MsgBoxStyle.YesNo + MsgBoxStyle.Question, EPSLibrary.strErrorMsgTitle) <> MsgBoxResult.Yes Then Exit Sub
+        If MsgBox(If(intMode = EPSLibrary.FormMode.Add, clsYesNo.strClsYesNoShareIssue, clsYesNo.strClsYesNoChanges), MsgBoxStyle.YesNo + MsgBoxStyle.Question, EPSLibrary.strErrorMsgTitle) <> MsgBoxResult.Yes Then Exit Sub
         If Not btnSaveValidation() Then Exit Sub
 
-        If intMode = 0 Then
+        If intMode = EPSLibrary.FormMode.Add Then
             blnSaved = clsCommon.optionWarrantSaveRecord(dtpDate.Text, cboSub.SelectedValue, intTypeID, txtNoIssue.Text, dtpExpiry.Text, intStartIndex, htbl, intMainID)
         Else
             blnSaved = clsCommon.optionWarrantUpdateRecord(intID, intTypeID, dtpDate.Text, cboSub.SelectedValue, txtNoIssue.Text, dtpExpiry.Text, intStartIndex, htbl, stackExPrice, stackRatio)
         End If
         If blnSaved Then
             tcbOption.SelectTab("tcbBrowse")
-            intMode = 0
+            intMode = EPSLibrary.FormMode.Add
             Subcategory()
             ClearObjects()
             RefreshDataGrid()
@@ -325,14 +325,14 @@ Partial Public Class frmOption
     Private Sub tcbOption_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tcbOption.Click
         ' Opening the detail page starts a new issue.
         If tcbOption.SelectedIndex = 1 Then
-            intMode = 0
+            intMode = EPSLibrary.FormMode.Add
             Subcategory()
             ClearObjects()
         End If
     End Sub
 
     Private Sub btnAddNew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAddNew.Click
-        intMode = 0
+        intMode = EPSLibrary.FormMode.Add
         Subcategory()
         ClearObjects()
         tcbOption.SelectTab("tcbDetail")

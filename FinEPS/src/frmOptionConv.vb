@@ -12,7 +12,7 @@ Imports System.Data.OleDb
 Public Class frmOptionConv
     ' Exercise or lapse.
     Dim blnConvert As Boolean
-    Dim intMode As Integer = 0
+    Dim intMode As Integer = EPSLibrary.FormMode.md_Insert
     Dim ITransaction As IDbTransaction
     Dim db_conn As New constr
     Dim strSecurities() As Object
@@ -117,7 +117,7 @@ Public Class frmOptionConv
     End Sub
 
     Private Sub btnaddnew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnaddnew.Click
-        intMode = 0
+        intMode = EPSLibrary.FormMode.md_Insert
         intTransID = 0
         LoadDetail(0)
         txtNoOption.Text = ""
@@ -127,7 +127,7 @@ Public Class frmOptionConv
 
     Private Sub dgvConv_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvConv.CellDoubleClick
         If e.RowIndex = -1 Then Exit Sub
-        intMode = 1
+        intMode = EPSLibrary.FormMode.md_Update
         With dgvConv.Rows(e.RowIndex)
             intTransID = .Cells("ID").Value
             LoadDetail(.Cells(strNoCol).Value)
@@ -197,7 +197,7 @@ Public Class frmOptionConv
     Private Function btnSaveValidation() As Boolean
         Dim strMsg As String = ""
         If EPSLibrary.blnDataLock AndAlso dtpDate.Value.Date < CDate(EPSLibrary.strDataLockYear) Then
-            strMsg = clsErrorMsg.strClsErrorMsgDataLockTransaction(IIf(intMode = 0, "save", "edit"), IIf(blnConvert, "exercise date", "lapse date"))
+            strMsg = clsErrorMsg.strClsErrorMsgDataLockTransaction(IIf(intMode = EPSLibrary.FormMode.md_Insert, "save", "edit"), IIf(blnConvert, "exercise date", "lapse date"))
         ElseIf Not IsNumeric(txtNoOption.Text) Then
             strMsg = clsErrorMsg.strClsErrMsgComNoSecurities(LCase(strType) & "s")
         ElseIf CDbl(txtNoOption.Text) = 0 Then
@@ -220,7 +220,7 @@ Public Class frmOptionConv
 
     Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
         Dim strAsk As String
-        If intMode = 1 Then
+        If intMode = EPSLibrary.FormMode.md_Update Then
             strAsk = clsYesNo.strClsYesNoChanges
         ElseIf blnConvert Then
             strAsk = clsYesNo.strClsYesNoConversion
@@ -242,12 +242,12 @@ Public Class frmOptionConv
         dbCmd.Transaction = ITransaction
         Try
             If Not blnConvert Then
-                If intMode = 0 Then
+                If intMode = EPSLibrary.FormMode.md_Insert Then
                     SetParameters(dbCmd, "INSERT INTO OptionRedemption(OptionID, TransDate, NoOfOption, TypeOfShareID) VALUES(?, ?, ?, ?)", intOptionID, dtpDate.Value.Date, dblNo, intConvType)
                 Else
                     SetParameters(dbCmd, "UPDATE OptionRedemption SET TransDate = ?, NoOfOption = ? WHERE ID = ?", dtpDate.Value.Date, dblNo, intTransID)
                 End If
-            ElseIf intMode = 0 Then
+            ElseIf intMode = EPSLibrary.FormMode.md_Insert Then
                 SetParameters(dbCmd, "INSERT INTO OptionTrans(OptionID, TransDate, NoOfCovOption, NoOfOrdShares, ActualConvRatioFrom, ActualConvRatioTo, OptionsRatioId, AntiDilution, MethodOfComputation, TypeOfShareID) VALUES(?, ?, ?, ?, ?, ?, ?, 0, 0, ?)", _
                               intOptionID, dtpDate.Value.Date, dblNo, dblNoOS, dblRatioFrom, dblRatioTo, intRatioID, intConvType)
                 dbCmd.ExecuteNonQuery()

@@ -14,7 +14,7 @@ Public Class frmPrefShareConversion
     Protected strType As String = "pref"
     Protected blnConvert As Boolean = True
 
-    Dim intMode As Integer = 0 '0 for add, 1 for edit
+    Dim intMode As Integer = EPSLibrary.FormMode.md_Insert '0 for add, 1 for edit
     Dim ITransaction As IDbTransaction
     Dim db_conn As New constr
     Dim strSecurities() As String
@@ -139,16 +139,16 @@ Public Class frmPrefShareConversion
 
     Private Sub tcbConv_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tcbConv.Click
         ' Clicking onto the detail tab starts a fresh add for the picked security.
-        If tcbConv.SelectedIndex = 1 Then ClearObjects(0, 0)
+        If tcbConv.SelectedIndex = 1 Then ClearObjects(EPSLibrary.FormMode.md_Insert, 0)
     End Sub
 
     Private Sub btnaddnew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnaddnew.Click
-        ClearObjects(0, 0)
+        ClearObjects(EPSLibrary.FormMode.md_Insert, 0)
     End Sub
 
     Private Sub dgvTrans_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvTrans.CellDoubleClick
         If e.RowIndex = -1 Then Exit Sub
-        ClearObjects(1, dgvTrans.CurrentRow.Cells("ID").Value)
+        ClearObjects(EPSLibrary.FormMode.md_Update, dgvTrans.CurrentRow.Cells("ID").Value)
     End Sub
 
     ''' <summary>
@@ -169,12 +169,12 @@ Public Class frmPrefShareConversion
         txtNoOS.Text = ""
         dtpDate.Value = Date.Today
         Dim drow As DataRow = Nothing
-        If intMode = 1 Then
+        If intMode = EPSLibrary.FormMode.md_Update Then
             drow = dtblMain("SELECT * FROM " & strTable & " WHERE ID = ?", intID).Rows(0)
             dtpDate.Value = drow("TransDate")
         End If
         LoadExpense()
-        If intMode = 1 Then
+        If intMode = EPSLibrary.FormMode.md_Update Then
             decOldNo = drow(strNoCol)
             txtNo.Text = CDbl(decOldNo).ToString("N2")
             If blnConvert Then txtNoOS.Text = CDbl(drow("NoOfOrdShares")).ToString("N0")
@@ -269,7 +269,7 @@ Public Class frmPrefShareConversion
         If Not CheckFullMrkPrice(formatDate(dtpDate.Value)) Then Return False
 
         If blnDataLock AndAlso dtpDate.Value.Date < CDate(strDataLockYear) Then
-            strMsg = strClsErrorMsgDataLockTransaction(IIf(intMode = 0, "save", "edit"), LCase(lblDate.Text))
+            strMsg = strClsErrorMsgDataLockTransaction(IIf(intMode = EPSLibrary.FormMode.md_Insert, "save", "edit"), LCase(lblDate.Text))
         ElseIf txtNo.Text = "" Then
             strMsg = strClsErrMsgComNoSecurities(strUnit)
         ElseIf CDec(txtNo.Text) = 0 Then
@@ -313,7 +313,7 @@ Public Class frmPrefShareConversion
                                              IIf(CDec(txtNoOS.Text) = Int(decNo * decConvTo / decConvFrom), 0, 1)})
             strSQL = strSQL & ", NoOfOrdShares, ActualConvRatioFrom, ActualConvRatioTo, " & strRatioCol & ", MethodOfComputation"
         End If
-        If intMode = 0 Then
+        If intMode = EPSLibrary.FormMode.md_Insert Then
             lstValues.AddRange(New Object() {intShareID, intTypeOfShareID})
             strSQL = "INSERT INTO " & strTable & "(" & strSQL & ", " & strShareCol & ", TypeOfShareID) VALUES(" & String.Join(", ", Enumerable.Repeat("?", lstValues.Count)) & ")"
         Else
@@ -332,7 +332,7 @@ Public Class frmPrefShareConversion
             Next
             dbCmd.ExecuteNonQuery()
             dbCmd.Parameters.Clear()
-            If intMode = 0 Then
+            If intMode = EPSLibrary.FormMode.md_Insert Then
                 dbCmd.CommandText = "SELECT @@IDENTITY"
                 intTransID = dbCmd.ExecuteScalar()
             End If

@@ -169,7 +169,7 @@ Public Class frmQuarterAndMonth
     ''' Prepares a new quarter in the editors. Nothing is added to dtblQuarter until btnAdd_Click.
     ''' </summary>
     Private Sub btnNew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNew.Click
-        intMode = 0
+        intMode = EPSLibrary.FormMode.md_Insert
         Dim currentRow As Short = dgvQuarter.Rows.Count
         ' cboDesc holds a prompt at index 0 and "Quarter 1" to "Quarter 7" after it. With n
         ' existing rows, "Quarter n+1" is selected, and seven rows is the limit.
@@ -258,7 +258,7 @@ Public Class frmQuarterAndMonth
             ' blnChange is cleared only after a successful save, and cmdSave_Click requires that
             ' before the form can be left.
             If Tag = 0 Then
-                If intMode = 0 Then
+                If intMode = EPSLibrary.FormMode.md_Insert Then
                     If dgvQuarter.Rows.Count = 0 Then
                         btnAddWhenIntModeZeroNRowZero()
                     Else
@@ -271,7 +271,7 @@ Public Class frmQuarterAndMonth
 
                     btnNew.Visible = True
                     blnChange = False
-                ElseIf intMode = 1 Then
+                ElseIf intMode = EPSLibrary.FormMode.md_Update Then
                     Dim intCurrentRow As Integer
                     intCurrentRow = dgvQuarter.CurrentRow.Index
                     ' For any row after the first, dates are checked against the previous quarter.
@@ -321,7 +321,7 @@ Public Class frmQuarterAndMonth
                     btnDelete.Visible = False
                 End If
             ElseIf Tag = 1 Then
-                If intMode = 0 Then
+                If intMode = EPSLibrary.FormMode.md_Insert Then
                     Dim strMsg As String
                     If CDate(cboEndDate.Text) > CDate(strFiscalEndDate) Then
                         strMsg = clsErrorMsg.strClsErrorMsgSFYREndDate(Format(CDate(strFiscalEndDate), "dd MMM yyyy"))
@@ -343,7 +343,7 @@ Public Class frmQuarterAndMonth
                         btnNew.Visible = True
                         blnChange = False
                     End If
-                ElseIf intMode = 1 Then
+                ElseIf intMode = EPSLibrary.FormMode.md_Update Then
                     Dim intCurrentRow As Integer
                     intCurrentRow = dgvQuarter.CurrentRow.Index
                     If intCurrentRow > 0 Then
@@ -730,7 +730,7 @@ Public Class frmQuarterAndMonth
             btnNew.Visible = False
             btnAdd.Visible = False
         End If
-        intMode = 1
+        intMode = EPSLibrary.FormMode.md_Update
         With dgvQuarter.CurrentRow
             cboStartDate.Text = clsLibrary.formatDate(.Cells("QStartDate").Value)
             cboEndDate.Text = .Cells("QEndDate").Value

@@ -14,7 +14,7 @@ Partial Public Class frmReverse
         Dim orodataTable As DataTable
         Dim x, intSub, intLSSub, intOPSub, intWRSub As Int16
 
-        gintMode = 1
+        gintMode = EPSLibrary.FormMode.md_Update
 
         'Clear all data
         ClearData()

@@ -47,7 +47,7 @@ Partial Public Class frmReverse
 
     Private Sub btnNew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNew.Click
         clearObject()
-        gintMode = 0
+        gintMode = EPSLibrary.FormMode.md_Insert
         Me.tbcReverse.SelectTab("Detail")
     End Sub
 
@@ -77,7 +77,7 @@ Partial Public Class frmReverse
     Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
         ' gintMode is 0 only for a new record, as set by btnNew and tbcReverse_Click. Any other
         ' value takes the update path.
-        If gintMode = 0 Then
+        If gintMode = EPSLibrary.FormMode.md_Insert Then
             If MsgBox(clsYesNo.strClsYesNoShareIssue, MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.Critical, EPSLibrary.strErrorMsgTitle) = MsgBoxResult.Yes Then
                 'check Issue Date is not the full market price date
                 If EPSLibrary.CheckFullMrkPrice(Me.dpIssueDate.Text) = False Then
@@ -125,7 +125,7 @@ Partial Public Class frmReverse
         ' switches back to new-record mode. Any pending edit is discarded.
         If Me.tbcReverse.SelectedIndex = 1 Then
             Call clearObject()
-            gintMode = 0
+            gintMode = EPSLibrary.FormMode.md_Insert
         End If
     End Sub
 

@@ -45,7 +45,7 @@ Partial Public Class frmReverse
     '//==================================================//
     '//                    Global Variables
     '//==================================================//
-    Private gintMode As Integer = 0
+    Private gintMode As Integer = EPSLibrary.FormMode.md_Insert
     Private ShareChange As Boolean = False
 	''' <summary>
 	''' As a Short this holds only -32,768 to 32,767, and going past either end raises an

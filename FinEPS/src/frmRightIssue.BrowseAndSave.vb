@@ -46,7 +46,7 @@ Partial Public Class frmRightIssue
 
     Private Sub btnNew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNew.Click
         Call clearObject()
-        gintMode = 0
+        gintMode = EPSLibrary.FormMode.md_Insert
         Me.tbcRight.SelectTab("Detail")
     End Sub
 
@@ -80,7 +80,7 @@ Partial Public Class frmRightIssue
     Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
         Dim blnCommit As Boolean
 
-        If gintMode = 0 Then
+        If gintMode = EPSLibrary.FormMode.md_Insert Then
             If MsgBox(clsYesNo.strClsYesNoShareIssue, MsgBoxStyle.Exclamation + MsgBoxStyle.YesNo, strErrorMsgTitle) = MsgBoxResult.Yes Then
                 ' Only new entries repeat the market price check at save time. The edit branch
                 ' goes straight to validation.
@@ -151,7 +151,7 @@ Partial Public Class frmRightIssue
         ' drops any edit in progress.
         If Me.tbcRight.SelectedIndex = 1 Then
             Call clearObject()
-            gintMode = 0
+            gintMode = EPSLibrary.FormMode.md_Insert
         End If
     End Sub
 

@@ -205,7 +205,7 @@ Partial Public Class frmRightIssue
         Dim str() As String
         Dim issueTable As DataTable
 
-        gintMode = 1
+        gintMode = EPSLibrary.FormMode.md_Update
         ' ClearData must run before the clsRevise calls below, because they receive these tables
         ' as arguments.
         Call ClearData()

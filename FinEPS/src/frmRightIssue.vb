@@ -58,7 +58,7 @@ Partial Public Class frmRightIssue
 
 #Region "Variables Declaration Area"
     'To identify new or edit
-    Dim gintMode As Int32 = 0
+    Dim gintMode As Int32 = EPSLibrary.FormMode.md_Insert
 
     'To keep track of changes
     Private ShareChange As Boolean = False

@@ -16,7 +16,7 @@ Partial Public Class frmShareSplit
 
         ' A double-click on the header row reports RowIndex -1 and loads nothing.
         If e.RowIndex = -1 Then Exit Sub
-        gintMode = 1
+        gintMode = EPSLibrary.FormMode.md_Update
         Dim strSQL, ipdate, strDate() As String
         Dim I, Index1, Index2, Index3, Index4 As Short
 

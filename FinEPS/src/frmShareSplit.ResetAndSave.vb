@@ -34,7 +34,7 @@ Partial Public Class frmShareSplit
         ' edit that was in progress.
         If tbcShareSplit.SelectedIndex = 1 Then
             Call clearObject()
-            gintMode = 0
+            gintMode = EPSLibrary.FormMode.md_Insert
         End If
     End Sub
 
@@ -271,7 +271,7 @@ Partial Public Class frmShareSplit
         Dim isSuccessfullyAdded, IsSuccessfullyUpdated As Boolean
         'gintMode 0 is add record
         'gintMode 1 is edit record
-        If gintMode = 0 Then
+        If gintMode = EPSLibrary.FormMode.md_Insert Then
             If MsgBox(clsYesNo.strClsYesNoShareIssue, MsgBoxStyle.Exclamation + MsgBoxStyle.YesNo, EPSLibrary.strErrorMsgTitle) = MsgBoxResult.Yes Then
 
                 ' In add mode the market price check runs again before saving, even though Next
@@ -326,7 +326,7 @@ Partial Public Class frmShareSplit
 
     Private Sub btnNew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNew.Click
         Call clearObject()
-        gintMode = 0
+        gintMode = EPSLibrary.FormMode.md_Insert
         tbcShareSplit.SelectTab("Detail")
     End Sub
 

@@ -5,7 +5,7 @@ Partial Public Class frmShareSplit
     ''' <summary>
     ''' Instance field starting at 0; it is not Shared, so each open form keeps its own mode.
     ''' </summary>
-    Private gintMode As Integer = 0
+    Private gintMode As Integer = EPSLibrary.FormMode.md_Insert
     Private ShareChange As Boolean = False
     Private intChange As Short = 0
     Private PreferenceDataTable As System.Data.DataTable

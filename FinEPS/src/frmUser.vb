@@ -10,7 +10,7 @@ Partial Public Class frmUser
     ''' 0 means a new user is being entered and 1 means an existing user is being edited; btnSave
     ''' branches on it.
     ''' </summary>
-    Private gintMode As Integer = 0
+    Private gintMode As Integer = EPSLibrary.FormMode.md_Insert
     Public ITransaction As IDbTransaction                       'Transaction
     'Constr Class
     Private db_conn As New constr
@@ -76,7 +76,7 @@ Partial Public Class frmUser
 #Region "Button Area"
 
     Private Sub btnNew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNew.Click
-        gintMode = 0
+        gintMode = EPSLibrary.FormMode.md_Insert
         ClearObject()
         tbcUser.SelectTab("Detail")
     End Sub
@@ -122,13 +122,13 @@ Partial Public Class frmUser
 
         ' Both statements take the password, name and group first, and then the key of the row:
         ' the new UserID or the ID of the edited row.
-        If gintMode = 0 Then
+        If gintMode = EPSLibrary.FormMode.md_Insert Then
             If checkDuplicate(txtID.Text) = False Then Exit Sub
             If MsgBox(clsYesNo.strClsYesNoUser, MsgBoxStyle.YesNo + MsgBoxStyle.Critical + _
                         MsgBoxStyle.Question, strErrorMsgTitle) = MsgBoxResult.Yes Then
                 saveUser("INSERT INTO UserSetup(UserPassword, UserName, GroupID, UserID) VALUES(?, ?, ?, ?)", txtID.Text)
             End If
-        ElseIf gintMode = 1 Then
+        ElseIf gintMode = EPSLibrary.FormMode.md_Update Then
             If MsgBox(clsYesNo.strClsYesNoChanges, _
             MsgBoxStyle.YesNo + MsgBoxStyle.Critical + MsgBoxStyle.Question, strErrorMsgTitle) = MsgBoxResult.Yes Then
                 ' The ID is taken from the browse row that is current at save time, as the double-click
@@ -169,7 +169,7 @@ Partial Public Class frmUser
         ' Clicking a tab header while the Detail page is selected starts a new user, as on the user
         ' group screen; editing is reached only through a double-click on the browse grid.
         If tbcUser.SelectedIndex = 1 Then
-            gintMode = 0
+            gintMode = EPSLibrary.FormMode.md_Insert
             ClearObject()
         End If
     End Sub
@@ -183,7 +183,7 @@ Partial Public Class frmUser
         ' A double-click on the column header row gives RowIndex -1.
         If e.RowIndex = -1 Then Exit Sub
 
-        gintMode = 1
+        gintMode = EPSLibrary.FormMode.md_Update
         With dgvUser.CurrentRow
             txtID.Text = .Cells("UserID").Value
             txtName.Text = .Cells("UserName").Value

@@ -3,7 +3,7 @@ Partial Public Class frmUserGroup
     ''' 0 means a new group is being entered and 1 means an existing group is being edited; btnSave
     ''' branches on it.
     ''' </summary>
-    Private gintMode As Integer = 0
+    Private gintMode As Integer = EPSLibrary.FormMode.md_Insert
     ''' <summary>
     ''' Delete, save and copy each assign a new transaction to this field on their own connection
     ''' before use.
@@ -178,7 +178,7 @@ Partial Public Class frmUserGroup
     End Sub
 
     Private Sub btnNew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNew.Click
-        gintMode = 0
+        gintMode = EPSLibrary.FormMode.md_Insert
         ClearObject()
         tbcUserGroup.SelectTab("Detail")
     End Sub
@@ -192,7 +192,7 @@ Partial Public Class frmUserGroup
         Dim strSQL As String
         Dim strName As String
 
-        If gintMode = 0 Then
+        If gintMode = EPSLibrary.FormMode.md_Insert Then
             If MsgBox(clsYesNo.strClsYesNoUserGroup, MsgBoxStyle.YesNo + MsgBoxStyle.Critical + _
                         MsgBoxStyle.Question, strErrorMsgTitle) = MsgBoxResult.Yes Then
                 Dim intMaxID As Integer
@@ -437,7 +437,7 @@ Partial Public Class frmUserGroup
 
                 RefreshDG()
             End If
-        ElseIf gintMode = 1 Then
+        ElseIf gintMode = EPSLibrary.FormMode.md_Update Then
 
             If MsgBox(clsYesNo.strClsYesNoChanges, _
             MsgBoxStyle.YesNo + MsgBoxStyle.Critical + MsgBoxStyle.Question, strErrorMsgTitle) = MsgBoxResult.Yes Then
@@ -833,7 +833,7 @@ Partial Public Class frmUserGroup
         ' mode 0 and clears the page. Editing an existing group is reached only through a
         ' double-click on the browse grid.
         If tbcUserGroup.SelectedIndex = 1 Then
-            gintMode = 0
+            gintMode = EPSLibrary.FormMode.md_Insert
             ClearObject()
         End If
     End Sub
@@ -850,7 +850,7 @@ Partial Public Class frmUserGroup
         Dim intGroupID As Integer
         Dim strSQL As String
 
-        gintMode = 1
+        gintMode = EPSLibrary.FormMode.md_Update
         Dim dg As DataGridViewRow
 
         'Main tab

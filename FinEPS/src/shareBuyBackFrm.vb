@@ -6,7 +6,7 @@ Imports System.Data.OleDb
 ''' </summary>
 Public Class shareBuyBackFrm
     'Global variables declaration
-    Dim gintMode As Integer = 0 '0 - insert mode, 1 -edit mode
+    Dim gintMode As Integer = EPSLibrary.FormMode.md_Insert '0 - insert mode, 1 -edit mode
     ''' <summary>
     ''' Holds the transaction last begun by an insert or delete. It is replaced on each one.
     ''' </summary>
@@ -75,7 +75,7 @@ Public Class shareBuyBackFrm
     End Sub
 
     Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
-        If gintMode = 0 Then
+        If gintMode = EPSLibrary.FormMode.md_Insert Then
             Dim ShareDesc As String = ""
             Dim strSQL As String
 
@@ -169,7 +169,7 @@ Public Class shareBuyBackFrm
                 Call RefreshDG()
             End If
 
-        ElseIf gintMode = 1 Then
+        ElseIf gintMode = EPSLibrary.FormMode.md_Update Then
             If MsgBox(clsYesNo.strClsYesNoChanges, MsgBoxStyle.Exclamation + MsgBoxStyle.YesNo, EPSLibrary.strErrorMsgTitle) = MsgBoxResult.Yes Then
 
                 ''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''' validation
@@ -242,7 +242,7 @@ Public Class shareBuyBackFrm
             Return False
         End If
 
-        If gintMode = 1 Then
+        If gintMode = EPSLibrary.FormMode.md_Update Then
             If rdoBuyBack.Checked = False And rdoReverse.Checked = False Then
                 MsgBox(clsErrorMsg.strClsErrorMsgOrdPlsSelect, MsgBoxStyle.Exclamation, EPSLibrary.strErrorMsgTitle)
                 Return False
@@ -254,7 +254,7 @@ Public Class shareBuyBackFrm
             If DateTime.Compare(CType(dtpPurchase.Text, Date), CType(EPSLibrary.strDataLockYear, Date)) < 0 Then
                 Dim strLockMsg As String = ""
 
-                If gintMode = 0 Then
+                If gintMode = EPSLibrary.FormMode.md_Insert Then
                     strLockMsg = clsErrorMsg.strClsErrorMsgDataLockTransaction("save", "date of purchase")
                 Else
                     strLockMsg = clsErrorMsg.strClsErrorMsgDataLockTransaction("edit", "date of purchase")
@@ -265,7 +265,7 @@ Public Class shareBuyBackFrm
         End If
 
         'validation - number of shares alloted
-        If gintMode = 0 Then
+        If gintMode = EPSLibrary.FormMode.md_Insert Then
             If CDbl(txtNoIssue.Text) > Share Then
                 Dim errMsg As String = clsErrorMsg.strClsErrorMsgInssuficient(dtpPurchase.Text, CStr(Share))
                 MsgBox(errMsg, MsgBoxStyle.Exclamation, EPSLibrary.strErrorMsgTitle)
@@ -301,7 +301,7 @@ Public Class shareBuyBackFrm
         End If
 
         'assign Edit Mode
-        gintMode = 1
+        gintMode = EPSLibrary.FormMode.md_Update
 
         With dgvShareBuy.CurrentRow
             cbo_Sub.Text = CStr(.Cells(1).Value)
@@ -407,7 +407,7 @@ Public Class shareBuyBackFrm
         ' Opening the detail tab directly always starts a new entry and drops any edit in
         ' progress.
         If tcbShareBuyBuy.SelectedIndex = 1 Then
-            gintMode = 0
+            gintMode = EPSLibrary.FormMode.md_Insert
             Call ClearObject()
         End If
     End Sub
@@ -439,7 +439,7 @@ Public Class shareBuyBackFrm
 
     Private Sub btnNew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNew.Click
         Call ClearObject()
-        gintMode = 0
+        gintMode = EPSLibrary.FormMode.md_Insert
         tcbShareBuyBuy.SelectTab("tcbDetail")
     End Sub
 

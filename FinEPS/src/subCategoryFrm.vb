@@ -13,7 +13,7 @@ Public Class subCategoryFrm
             refreshDG()
         End If
     End Sub
-    Private gintMode As Integer = 0
+    Private gintMode As Integer = EPSLibrary.FormMode.md_Insert
     Private db_conn As New constr
     ''' <summary>
     ''' Permission flags for this screen: index 0 gates Save when adding (clearObject), index 1
@@ -42,7 +42,7 @@ Public Class subCategoryFrm
     End Sub
 
     Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
-        If gintMode = 0 Then
+        If gintMode = EPSLibrary.FormMode.md_Insert Then
             If MsgBox(clsYesNo.strClsYesNoSubCategory, MsgBoxStyle.YesNo + MsgBoxStyle.Question + MsgBoxStyle.Critical, strErrorMsgTitle) = MsgBoxResult.Yes Then
                 ' Main category 1 never receives new subcategories. Without the professional
                 ' edition the list holds only 1 and 4, so new rows can go only under 4.
@@ -81,7 +81,7 @@ Public Class subCategoryFrm
                 End Try
                 Call refreshDG()
             End If
-        ElseIf gintMode = 1 Then
+        ElseIf gintMode = EPSLibrary.FormMode.md_Update Then
             If MsgBox(clsYesNo.strClsYesNoChanges, MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.Critical, strErrorMsgTitle) = MsgBoxResult.Yes Then
                 Dim dependencyChkMode As Integer = 0
                 Dim canDelete As Boolean
@@ -142,7 +142,7 @@ Public Class subCategoryFrm
     ''' </summary>
     Private Function btnSaveValidation() As Boolean
 
-        If gintMode = 0 Then
+        If gintMode = EPSLibrary.FormMode.md_Insert Then
             If txtSub.Text = "" Then
                 MsgBox(clsErrorMsg.strClsErrorMsgSSub, MsgBoxStyle.Exclamation, strErrorMsgTitle)
                 Return False
@@ -188,7 +188,7 @@ Public Class subCategoryFrm
         If e.RowIndex = -1 Then
             Exit Sub
         End If
-        gintMode = 1
+        gintMode = EPSLibrary.FormMode.md_Update
         If e.RowIndex = -1 Then
             Exit Sub
         End If
@@ -238,7 +238,7 @@ Public Class subCategoryFrm
     ''' </summary>
     Private Sub tbcSub_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tbcSub.Click
         If tbcSub.SelectedIndex = 1 Then
-            gintMode = 0
+            gintMode = EPSLibrary.FormMode.md_Insert
             Call clearObject()
         ElseIf tbcSub.SelectedIndex = 0 Then
             ' When another form opened this one, the summary tab cannot be shown and the user
@@ -289,7 +289,7 @@ Public Class subCategoryFrm
     End Sub
 
     Private Sub btnNew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNew.Click
-        gintMode = 0
+        gintMode = EPSLibrary.FormMode.md_Insert
         Call clearObject()
         tbcSub.SelectTab("tbcSubD")
     End Sub
