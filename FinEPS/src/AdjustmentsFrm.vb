@@ -33,8 +33,8 @@ Public Class AdjustmentsFrm
         For Each strCol As String In New String() {"ID", "YearId", "MonthId", "QuarterId"}
             dgvAdjust.Columns(strCol).Visible = False
         Next
-        btnAdd.Enabled = (strSecurities(0) = True)
-        btnDelete.Enabled = (strSecurities(2) = True And dgvAdjust.Rows.Count > 0)
+        btnAdd.Enabled = (strSecurities(EPSLibrary.FormAccess.SaveAccess) = True)
+        btnDelete.Enabled = (strSecurities(EPSLibrary.FormAccess.DeleteAccess) = True And dgvAdjust.Rows.Count > 0)
     End Sub
 
     Private Sub clearObject()
@@ -43,7 +43,7 @@ Public Class AdjustmentsFrm
         txtJournal.Text = ""
         txtDesc.Text = ""
         txtAmount.Text = ""
-        btnSave.Enabled = (strSecurities(0) = True)
+        btnSave.Enabled = (strSecurities(EPSLibrary.FormAccess.SaveAccess) = True)
         Call FillPeriods()
     End Sub
 
@@ -76,7 +76,7 @@ Public Class AdjustmentsFrm
             txtDesc.Text = .Cells("ShortDesc").Value & ""
             txtAmount.Text = .Cells("AdjustmentAmt").Value & ""
         End With
-        btnSave.Enabled = (strSecurities(1) = True)
+        btnSave.Enabled = (strSecurities(EPSLibrary.FormAccess.UpdateAccess) = True)
         tbcAdjust.SelectTab("Detail")
     End Sub
 

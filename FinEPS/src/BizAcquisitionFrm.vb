@@ -54,7 +54,7 @@ Public Class BizAcquisitionFrm
         dt = clsLibrary.dtblMain(strSQL)
 
         dgvAcquisition.DataSource = dt
-        If strSecurities(2) = True Then
+        If strSecurities(EPSLibrary.FormAccess.DeleteAccess) = True Then
             If dgvAcquisition.Rows.Count > 0 Then
                 btnDelete.Enabled = True
             Else
@@ -251,7 +251,7 @@ Public Class BizAcquisitionFrm
 
         drSelected = Nothing
 
-        If strSecurities(1) = True Then
+        If strSecurities(EPSLibrary.FormAccess.UpdateAccess) = True Then
             btnSave.Enabled = True
         Else
             btnSave.Enabled = False
@@ -360,7 +360,7 @@ Public Class BizAcquisitionFrm
         dtpDate.Enabled = True
         txtRemark.Text = ""
 
-        If strSecurities(0) = True Then
+        If strSecurities(EPSLibrary.FormAccess.SaveAccess) = True Then
             btnSave.Enabled = True
         Else
             btnSave.Enabled = False

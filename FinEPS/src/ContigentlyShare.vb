@@ -35,7 +35,7 @@ Public Class ContigentlyShare
         ' LoginAction returns flags by index: 0 enables Save for a new issue, 1 enables Save for
         ' an edit, and 2 enables Delete.
         Dim ReturnValue As Object() = LoginAction("Contigently")
-        If ReturnValue(2) = True Then
+        If ReturnValue(EPSLibrary.FormAccess.DeleteAccess) = True Then
             ' Delete is enabled only when there is at least one row, because the delete handler
             ' reads CurrentRow.
             If dgvConShare.Rows.Count > 0 Then
@@ -88,7 +88,7 @@ Public Class ContigentlyShare
         dtpDate.Text = Now.Date
 
         Dim ReturnValue As Object() = LoginAction("Contigently")
-        If ReturnValue(0) = True Then
+        If ReturnValue(EPSLibrary.FormAccess.SaveAccess) = True Then
             btnSave.Enabled = True
         Else
             btnSave.Enabled = False
@@ -129,7 +129,7 @@ Public Class ContigentlyShare
             txtNoofCont.Enabled = False
 
             Dim ReturnValue As Object() = LoginAction("Contigently")
-            If ReturnValue(1) = True Then
+            If ReturnValue(EPSLibrary.FormAccess.UpdateAccess) = True Then
                 btnSave.Enabled = True
             Else
                 btnSave.Enabled = False

@@ -66,7 +66,7 @@ Public Class FullMrkPrice
 
         ' Delete is enabled only when the user has delete rights and the grid has at least one
         ' row.
-        If strSecurities(2) = True Then
+        If strSecurities(EPSLibrary.FormAccess.DeleteAccess) = True Then
             If dgvFullMrkPrice.Rows.Count > 0 Then
                 btnDelete.Enabled = True
             Else
@@ -338,7 +338,7 @@ Public Class FullMrkPrice
         dtpPayment.Text = DgvRow.Cells(5).Value
         DgvRow = Nothing
 
-        If strSecurities(1) = True Then
+        If strSecurities(EPSLibrary.FormAccess.UpdateAccess) = True Then
             btn_save.Enabled = True
         Else
             btn_save.Enabled = False
@@ -470,7 +470,7 @@ Public Class FullMrkPrice
 
         ' The save permission comes from strSecurities: index 0 for add here, index 1 for edit,
         ' and index 2 for delete.
-        If strSecurities(0) = True Then
+        If strSecurities(EPSLibrary.FormAccess.SaveAccess) = True Then
             btn_save.Enabled = True
         Else
             btn_save.Enabled = False

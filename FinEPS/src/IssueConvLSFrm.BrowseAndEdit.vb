@@ -60,7 +60,7 @@ Partial Public Class IssueConvLSFrm
             ' is empty.
             intSclick = dgvTable.Rows(0).Item("ID")
             ' Element 2 of strSecurities decides whether Delete is enabled.
-            If strSecurities(2) = True Then
+            If strSecurities(EPSLibrary.FormAccess.DeleteAccess) = True Then
                 btnDelete.Enabled = True
             Else
                 btnDelete.Enabled = False
@@ -152,7 +152,7 @@ Partial Public Class IssueConvLSFrm
         End With
 
         ' Element 1 of strSecurities decides whether Save is enabled.
-        If strSecurities(1) = True Then
+        If strSecurities(EPSLibrary.FormAccess.UpdateAccess) = True Then
             btnSave.Enabled = True
         Else
             btnSave.Enabled = False

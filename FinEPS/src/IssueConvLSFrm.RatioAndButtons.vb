@@ -244,7 +244,7 @@ Partial Public Class IssueConvLSFrm
         txtNoOS1.Text = ""
         txtRatio1.Text = ""
         ' btnSave is enabled only when strSecurities(0) is True.
-        If strSecurities(0) = True Then btnSave.Enabled = True Else btnSave.Enabled = False
+        If strSecurities(EPSLibrary.FormAccess.SaveAccess) = True Then btnSave.Enabled = True Else btnSave.Enabled = False
     End Sub
 
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click

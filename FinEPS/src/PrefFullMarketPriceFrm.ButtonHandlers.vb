@@ -269,7 +269,7 @@ Partial Public Class PrefFullMarketPriceFrm
         intGapX = 31
         intGapY = 30
         ' Save is only enabled when strSecurities(0) is True.
-        If Me.strSecurities(0) = True Then
+        If Me.strSecurities(EPSLibrary.FormAccess.SaveAccess) = True Then
             Me.btnSave.Enabled = True
         Else
             Me.btnSave.Enabled = False

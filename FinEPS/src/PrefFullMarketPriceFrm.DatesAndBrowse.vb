@@ -359,7 +359,7 @@ Partial Public Class PrefFullMarketPriceFrm
 
             ' Delete is enabled only when element 2 of strSecurities is True and at least one
             ' share is listed.
-            If strSecurities(2) = True Then 'cater for delete button
+            If strSecurities(EPSLibrary.FormAccess.DeleteAccess) = True Then 'cater for delete button
                 btnDelete.Enabled = True
             Else
                 btnDelete.Enabled = False

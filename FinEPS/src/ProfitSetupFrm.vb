@@ -34,14 +34,14 @@ Public Class ProfitSetupFrm
                                         IIf(blnDataLock, intDataLockYearID, 0))
         NotAllowDGvSort(dgvProfit)
         dgvProfit.Columns("ID").Visible = False
-        btnAdd.Enabled = (strSecurities(0) = True)
-        btnDelete.Enabled = (strSecurities(2) = True And dgvProfit.Rows.Count > 0)
+        btnAdd.Enabled = (strSecurities(EPSLibrary.FormAccess.SaveAccess) = True)
+        btnDelete.Enabled = (strSecurities(EPSLibrary.FormAccess.DeleteAccess) = True And dgvProfit.Rows.Count > 0)
     End Sub
 
     Private Sub clearObject()
         Me.Tag = 0
         cboYear.Enabled = True
-        btnSave.Enabled = (strSecurities(0) = True)
+        btnSave.Enabled = (strSecurities(EPSLibrary.FormAccess.SaveAccess) = True)
         Call FillPeriods()
     End Sub
 
@@ -90,7 +90,7 @@ Public Class ProfitSetupFrm
         Me.Tag = 1
         cboYear.SelectedValue = dgvProfit.Rows(e.RowIndex).Cells("ID").Value
         cboYear.Enabled = False
-        btnSave.Enabled = (strSecurities(1) = True)
+        btnSave.Enabled = (strSecurities(EPSLibrary.FormAccess.UpdateAccess) = True)
         Call FillPeriods()
         tbcProfit.SelectTab("Detail")
     End Sub

@@ -259,7 +259,7 @@ Module clsLibrary
             .Tag = objFrm 'Pass the Calling FORM pointer
             ' blnCanAdd(0) is the add right returned by LoginAction("SubCategory"). Without it,
             ' Save stays disabled.
-            If blnCanAdd(0) = True Then
+            If blnCanAdd(EPSLibrary.FormAccess.SaveAccess) = True Then
                 .btnSave.Enabled = True
             Else
                 .btnSave.Enabled = False

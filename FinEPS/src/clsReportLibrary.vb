@@ -125,7 +125,7 @@ Module clsReportLibrary
         ' Only the first element of the LoginAction result is read. A True value enables the
         ' report button, and anything else disables it.
         Dim resultArray() As Object = EPSLibrary.LoginAction(strReportType)
-        If resultArray(0) = True Then
+        If resultArray(EPSLibrary.FormAccess.SaveAccess) = True Then
             objBtnDisplay.Enabled = True
         Else
             objBtnDisplay.Enabled = False
@@ -213,7 +213,7 @@ Module clsReportLibrary
         End If
 
         Dim resultArray() As Object = EPSLibrary.LoginAction(strReportType)
-        If resultArray(0) = True Then
+        If resultArray(EPSLibrary.FormAccess.SaveAccess) = True Then
             objBtnDisplay.Enabled = True
         Else
             objBtnDisplay.Enabled = False
@@ -264,7 +264,7 @@ Module clsReportLibrary
         End If
 
         Dim resultArray() As Object = EPSLibrary.LoginAction(strReportType)
-        If resultArray(0) = True Then
+        If resultArray(EPSLibrary.FormAccess.SaveAccess) = True Then
             objBtnDisplay.Enabled = True
         Else
             objBtnDisplay.Enabled = False
@@ -318,7 +318,7 @@ Module clsReportLibrary
         End If
 
         Dim resultArray() As Object = EPSLibrary.LoginAction(strReportType)
-        If resultArray(0) = True Then
+        If resultArray(EPSLibrary.FormAccess.SaveAccess) = True Then
             objBtnDisplay.Enabled = True
         Else
             objBtnDisplay.Enabled = False

@@ -24,7 +24,7 @@ Partial Public Class frmBonusIssue
         Dim strSQL As String = clsRevise.revisedMainDGVSelectStatement(2)
         Dim dtblDG As DataTable = clsLibrary.dtblMain(strSQL)
         Me.dgBonus.DataSource = dtblDG
-        If strSecurities(2) = True Then
+        If strSecurities(EPSLibrary.FormAccess.DeleteAccess) = True Then
             If Me.dgBonus.Rows.Count > 0 Then
                 Me.cmdDelete.Enabled = True
             Else
@@ -47,7 +47,7 @@ Partial Public Class frmBonusIssue
             ' The header box is locked once the price check passes, so the date cannot change
             ' after it was checked.
             gboData.Enabled = False
-            If strSecurities(0) = True Then
+            If strSecurities(EPSLibrary.FormAccess.SaveAccess) = True Then
                 Me.btnSave.Enabled = True
             Else
                 Me.btnSave.Enabled = False
@@ -373,7 +373,7 @@ Partial Public Class frmBonusIssue
 
             ' Saving a reviewed issue depends on strSecurities(1). A new issue uses
             ' strSecurities(0) and delete uses strSecurities(2).
-            If strSecurities(1) = True Then
+            If strSecurities(EPSLibrary.FormAccess.UpdateAccess) = True Then
                 Me.btnSave.Enabled = True
             Else
                 Me.btnSave.Enabled = False

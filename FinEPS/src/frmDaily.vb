@@ -41,7 +41,7 @@ Public Class frmDaily
         ' With the data lock on, prices dated before strDataLockYear are hidden.
         dgvDaily.DataSource = clsLibrary.dtblMain(strGrid, If(blnDataLock, CDate(strDataLockYear), #1/1/1753#))
 
-        btnDelete.Enabled = strSecurities(2) = True And dgvDaily.Rows.Count > 0
+        btnDelete.Enabled = strSecurities(EPSLibrary.FormAccess.DeleteAccess) = True And dgvDaily.Rows.Count > 0
     End Sub
 
     Private Sub dgvDaily_DataBindingComplete(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewBindingCompleteEventArgs) Handles dgvDaily.DataBindingComplete
@@ -176,7 +176,7 @@ Public Class frmDaily
             txtMarketPrice.Text = CType(DgvRow.Cells("MarketPrice").Value, Double).ToString("N" & txtMarketPrice.DecimalPoint)
         End If
 
-        btn_save.Enabled = strSecurities(1) = True
+        btn_save.Enabled = strSecurities(EPSLibrary.FormAccess.UpdateAccess) = True
         ' The date of a price cannot be changed; delete it and enter it again.
         dtpDate.Enabled = False
         tcbDaily.SelectTab("tcbDailyD")
@@ -213,7 +213,7 @@ Public Class frmDaily
         dtpDate.Text = Now.Date
         chkTradingDay.Checked = True
         txtMarketPrice.Text = ""
-        btn_save.Enabled = strSecurities(0) = True
+        btn_save.Enabled = strSecurities(EPSLibrary.FormAccess.SaveAccess) = True
     End Sub
 
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click

@@ -40,7 +40,7 @@ Public Class frmDailyRange
         End While
         dgvDaily.DataSource = dtblDays
 
-        btnSave.Enabled = strSecurities(0) = True
+        btnSave.Enabled = strSecurities(EPSLibrary.FormAccess.SaveAccess) = True
     End Sub
 
     Private Sub dgvDaily_DataBindingComplete(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewBindingCompleteEventArgs) Handles dgvDaily.DataBindingComplete

@@ -18,7 +18,7 @@ Public Class frmDelete
         txtName.Text = strCompanyName
         txtCode.Text = strDBName
         txtLocation.Text = strApplicationPath
-        If strSecurities(2) = True Then
+        If strSecurities(EPSLibrary.FormAccess.DeleteAccess) = True Then
             btnYes.Enabled = True
         Else
             btnYes.Enabled = False

@@ -61,8 +61,8 @@ Public Class frmDividend
         For Each strCol As String In New String() {"ID", "SubCategoryID", "YearID", "MainCategoryID"}
             dgvDiv.Columns(strCol).Visible = False
         Next
-        btnAdd.Enabled = (strSecurities(0) = True)
-        btnDelete.Enabled = (strSecurities(2) = True And dgvDiv.Rows.Count > 0)
+        btnAdd.Enabled = (strSecurities(EPSLibrary.FormAccess.SaveAccess) = True)
+        btnDelete.Enabled = (strSecurities(EPSLibrary.FormAccess.DeleteAccess) = True And dgvDiv.Rows.Count > 0)
     End Sub
 
     Private Sub clearObject()
@@ -70,7 +70,7 @@ Public Class frmDividend
         cboYear.Enabled = True
         cboSub.Enabled = True
         cboSub.SelectedIndex = 0
-        btnSave.Enabled = (strSecurities(0) = True)
+        btnSave.Enabled = (strSecurities(EPSLibrary.FormAccess.SaveAccess) = True)
         Call FillSchedule()
     End Sub
 
@@ -128,7 +128,7 @@ Public Class frmDividend
         End With
         cboYear.Enabled = False
         cboSub.Enabled = False
-        btnSave.Enabled = (strSecurities(1) = True)
+        btnSave.Enabled = (strSecurities(EPSLibrary.FormAccess.UpdateAccess) = True)
         Call FillSchedule()
         tbcDiv.SelectTab("Detail")
     End Sub

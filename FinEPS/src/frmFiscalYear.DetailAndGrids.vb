@@ -22,7 +22,7 @@ Partial Public Class frmFiscalYear
         Dim strSQL As String
         ' Index 0 decides whether a new year can be saved; index 1 does the same for an opened
         ' year.
-        If strSecurities(0) = True Then
+        If strSecurities(EPSLibrary.FormAccess.SaveAccess) = True Then
             btnSave.Enabled = True
         Else
             btnSave.Enabled = False
@@ -210,7 +210,7 @@ Partial Public Class frmFiscalYear
                 cboEndDate.Enabled = True
             End If
 
-            If strSecurities(1) = True Then
+            If strSecurities(EPSLibrary.FormAccess.UpdateAccess) = True Then
                 btnSave.Enabled = True
             Else
                 btnSave.Enabled = False

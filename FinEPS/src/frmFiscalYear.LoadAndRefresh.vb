@@ -31,7 +31,7 @@ Partial Public Class frmFiscalYear
         If intYearCount = 0 Then
 
             ' Right 0 governs add, clone and save. Right 2 governs delete.
-            If strSecurities(0) = True Then
+            If strSecurities(EPSLibrary.FormAccess.SaveAccess) = True Then
                 btnSave.Enabled = True
             Else
                 btnSave.Enabled = False
@@ -62,7 +62,7 @@ Partial Public Class frmFiscalYear
             blnRefreshNoFYR = False
         End If
 
-        If strSecurities(0) = True Then
+        If strSecurities(EPSLibrary.FormAccess.SaveAccess) = True Then
             If dgvFiscal.Rows.Count > 0 Then
                 btnClone.Enabled = True
             Else
@@ -72,7 +72,7 @@ Partial Public Class frmFiscalYear
             btnClone.Enabled = False
 
         End If
-        If strSecurities(2) = True Then
+        If strSecurities(EPSLibrary.FormAccess.DeleteAccess) = True Then
             If dgvFiscal.Rows.Count > 0 Then
                 btnDelete.Enabled = True
             Else
@@ -142,7 +142,7 @@ Partial Public Class frmFiscalYear
             End If
         End If
 
-        If strSecurities(0) = True Then
+        If strSecurities(EPSLibrary.FormAccess.SaveAccess) = True Then
             If blnDataLock = True Then
                 If dgvFiscal.Rows.Count > 0 Then
                     btnAdd.Enabled = True
@@ -176,7 +176,7 @@ Partial Public Class frmFiscalYear
         End If
 
 
-        If strSecurities(2) = True Then
+        If strSecurities(EPSLibrary.FormAccess.DeleteAccess) = True Then
             If dgvFiscal.Rows.Count > 0 Then
                 btnDelete.Enabled = True
             Else

@@ -168,7 +168,7 @@ Partial Public Class frmFiscalYear
             .blnChange = False
             ' The first entry of strSecurities decides whether the dialog may save. It is compared
             ' to True, so it must convert to Boolean.
-            If strSecurities(0) = True Then
+            If strSecurities(EPSLibrary.FormAccess.SaveAccess) = True Then
                 .cmdSave.Enabled = True
             Else
                 .cmdSave.Enabled = False
@@ -376,7 +376,7 @@ Partial Public Class frmFiscalYear
                     .btnNew.Visible = False
                     .blnChange = False
 
-                    If strSecurities(0) = True Then
+                    If strSecurities(EPSLibrary.FormAccess.SaveAccess) = True Then
                         .cmdSave.Enabled = True
                     Else
                         .cmdSave.Enabled = False

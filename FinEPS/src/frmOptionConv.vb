@@ -68,7 +68,7 @@ Public Class frmOptionConv
         dgvOption.DataSource = dgvTable
         ' The first issue is selected until another row is clicked.
         If dgvTable.Rows.Count > 0 Then intOptionID = dgvTable.Rows(0).Item("ID") Else intOptionID = 0
-        btnaddnew.Enabled = (strSecurities(0) = True AndAlso intOptionID <> 0)
+        btnaddnew.Enabled = (strSecurities(EPSLibrary.FormAccess.SaveAccess) = True AndAlso intOptionID <> 0)
         refreshDataGridConv()
     End Sub
 
@@ -86,7 +86,7 @@ Public Class frmOptionConv
             dgvTable = clsLibrary.dtblMain(strSQL & " ORDER BY TransDate", intOptionID, intConvType)
         End If
         dgvConv.DataSource = dgvTable
-        btnDelete.Enabled = (strSecurities(2) = True AndAlso dgvTable.Rows.Count > 0)
+        btnDelete.Enabled = (strSecurities(EPSLibrary.FormAccess.DeleteAccess) = True AndAlso dgvTable.Rows.Count > 0)
     End Sub
 
     Private Sub dgvOption_DataBindingComplete(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewBindingCompleteEventArgs) Handles dgvOption.DataBindingComplete
@@ -121,7 +121,7 @@ Public Class frmOptionConv
         intTransID = 0
         LoadDetail(0)
         txtNoOption.Text = ""
-        btnSave.Enabled = (strSecurities(0) = True)
+        btnSave.Enabled = (strSecurities(EPSLibrary.FormAccess.SaveAccess) = True)
         tcbConv.SelectTab("tcbDetail")
     End Sub
 
@@ -134,7 +134,7 @@ Public Class frmOptionConv
             dtpDate.Value = .Cells("TransDate").Value
             txtNoOption.Text = CDbl(.Cells(strNoCol).Value).ToString("N0")
         End With
-        btnSave.Enabled = (strSecurities(1) = True)
+        btnSave.Enabled = (strSecurities(EPSLibrary.FormAccess.UpdateAccess) = True)
         tcbConv.SelectTab("tcbDetail")
     End Sub
 

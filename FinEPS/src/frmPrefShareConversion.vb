@@ -58,7 +58,7 @@ Public Class frmPrefShareConversion
         txtRatio.Visible = blnConvert
         lblNoOrdShare.Visible = blnConvert
         txtNoOS.Visible = blnConvert
-        btnaddnew.Enabled = (strSecurities(0) = True)
+        btnaddnew.Enabled = (strSecurities(EPSLibrary.FormAccess.SaveAccess) = True)
 
         RefreshDataGrid(0)
     End Sub
@@ -102,7 +102,7 @@ Public Class frmPrefShareConversion
         Else
             dgvTrans.DataSource = loanStockConversionDataTable(intID)
         End If
-        btnDelete.Enabled = (strSecurities(2) = True And dgvTrans.Rows.Count > 0)
+        btnDelete.Enabled = (strSecurities(EPSLibrary.FormAccess.DeleteAccess) = True And dgvTrans.Rows.Count > 0)
     End Sub
 
     Private Sub dgvShare_DataBindingComplete(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewBindingCompleteEventArgs) Handles dgvShare.DataBindingComplete

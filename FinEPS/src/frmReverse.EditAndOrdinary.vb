@@ -351,7 +351,7 @@ Partial Public Class frmReverse
         tbcDetail.Enabled = True
 
         ' Save follows strSecurities(1) and nothing else. Loading a record does not grant it.
-        If strSecurities(1) = True Then
+        If strSecurities(EPSLibrary.FormAccess.UpdateAccess) = True Then
             btnSave.Enabled = True
         Else
             btnSave.Enabled = False

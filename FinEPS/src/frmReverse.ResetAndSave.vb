@@ -21,7 +21,7 @@ Partial Public Class frmReverse
 
         ' strSecurities(2) gates Delete here and strSecurities(0) gates Save in btnNext_Click.
         ' Even with the right, Delete stays off while the grid has no rows.
-        If strSecurities(2) = True Then
+        If strSecurities(EPSLibrary.FormAccess.DeleteAccess) = True Then
             If dgvReverse.Rows.Count > 0 Then
                 btnDelete.Enabled = True
             Else
@@ -62,7 +62,7 @@ Partial Public Class frmReverse
         Me.gboData.Enabled = False
         ' Reloads every linked security for the entered issue date and resets their inputs.
         Call clearObjectSub()
-        If strSecurities(0) = True Then
+        If strSecurities(EPSLibrary.FormAccess.SaveAccess) = True Then
             Me.btnSave.Enabled = True
         Else
             Me.btnSave.Enabled = False

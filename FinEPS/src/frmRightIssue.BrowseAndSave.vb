@@ -21,7 +21,7 @@ Partial Public Class frmRightIssue
 
         ' Delete is enabled only when flag 2 of strSecurities is True and the browse grid has at
         ' least one row.
-        If strSecurities(2) = True Then
+        If strSecurities(EPSLibrary.FormAccess.DeleteAccess) = True Then
             If Me.dgvRight.Rows.Count > 0 Then
                 Me.btnDelete.Enabled = True
             Else
@@ -64,7 +64,7 @@ Partial Public Class frmRightIssue
         Call clearObjectSub()
 
         ' Flag 0 of strSecurities decides whether Save is offered.
-        If strSecurities(0) = True Then
+        If strSecurities(EPSLibrary.FormAccess.SaveAccess) = True Then
             Me.btnSave.Enabled = True
         Else
             Me.btnSave.Enabled = False

@@ -489,7 +489,7 @@ Partial Public Class frmRightIssue
         gboData.Enabled = False
         tbcDetail.Enabled = True
         ' Saving is allowed only when strSecurities(2) is True.
-        If strSecurities(2) = True Then btnSave.Enabled = True Else btnSave.Enabled = False
+        If strSecurities(EPSLibrary.FormAccess.DeleteAccess) = True Then btnSave.Enabled = True Else btnSave.Enabled = False
         tbcDetail.SelectTab(0)
         tbcRight.SelectTab("Detail")
     End Sub

@@ -11,7 +11,7 @@ Public Class frmSetting
     Private Sub frmSetting_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
 
         refreshDG()
-        If strSecurities(1) = True Then
+        If strSecurities(EPSLibrary.FormAccess.UpdateAccess) = True Then
             ' An empty list keeps Save disabled even for users allowed to save.
             If dgvSetting.Rows.Count > 0 Then
                 btnSave.Enabled = True

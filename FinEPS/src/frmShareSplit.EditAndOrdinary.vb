@@ -350,7 +350,7 @@ Partial Public Class frmShareSplit
         intChange = 1
         btnLoad.Enabled = False
         ' Saving is allowed only when strSecurities(1) is True.
-        If strSecurities(1) = True Then
+        If strSecurities(EPSLibrary.FormAccess.UpdateAccess) = True Then
             btnSave.Enabled = True
         Else
             btnSave.Enabled = False

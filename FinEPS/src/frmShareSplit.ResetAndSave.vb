@@ -17,7 +17,7 @@ Partial Public Class frmShareSplit
         dgvSplit.DataSource = dt
 
         ' sets delete button to false if no records and to true if records
-        If strSecurities(2) = True Then
+        If strSecurities(EPSLibrary.FormAccess.DeleteAccess) = True Then
             ' After a delete empties the grid, this turns the delete button off again.
             If dgvSplit.Rows.Count > 0 Then
                 btnDelete.Enabled = True
@@ -252,7 +252,7 @@ Partial Public Class frmShareSplit
         tbcDetail.Enabled = True
         gboData.Enabled = False
         ' sets save button to false if no rights and to true if rights
-        If strSecurities(0) = True Then
+        If strSecurities(EPSLibrary.FormAccess.SaveAccess) = True Then
             btnSave.Enabled = True
         Else
             btnSave.Enabled = False

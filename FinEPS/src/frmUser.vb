@@ -42,7 +42,7 @@ Partial Public Class frmUser
         NotAllowDGvSort(dgvUser)
 
         'If got delete right or not
-        If strSecurities(2) = True Then
+        If strSecurities(EPSLibrary.FormAccess.DeleteAccess) = True Then
             If dgvUser.Rows.Count > 0 Then
                 btnDelete.Enabled = True
             Else
@@ -64,7 +64,7 @@ Partial Public Class frmUser
         txtID.Enabled = True
         cboGroup.Enabled = True
         If cboGroup.Items.Count > 0 Then cboGroup.SelectedIndex = 0
-        If strSecurities(0) = True Then
+        If strSecurities(EPSLibrary.FormAccess.SaveAccess) = True Then
             btnSave.Enabled = True
         Else
             btnSave.Enabled = False
@@ -197,7 +197,7 @@ Partial Public Class frmUser
         End With
 
         ' Saving changes needs the update right, index 1.
-        If strSecurities(1) = True Then
+        If strSecurities(EPSLibrary.FormAccess.UpdateAccess) = True Then
             btnSave.Enabled = True
         Else
             btnSave.Enabled = False

@@ -55,7 +55,7 @@ Partial Public Class frmUserGroup
         NotAllowDGvSort(dgvUserGroup)
 
         'If got delete right or not
-        If strSecurities(2) = True Then
+        If strSecurities(EPSLibrary.FormAccess.DeleteAccess) = True Then
             ' Delete is offered only when at least one group is listed.
             If dgvUserGroup.Rows.Count > 0 Then
                 btnDelete.Enabled = True
@@ -980,7 +980,7 @@ Partial Public Class frmUserGroup
 
             ' This overrides the Enabled = True above: saving changes needs the update right,
             ' index 1.
-            If strSecurities(1) = True Then
+            If strSecurities(EPSLibrary.FormAccess.UpdateAccess) = True Then
                 btnSave.Enabled = True
             Else
                 btnSave.Enabled = False
@@ -1040,7 +1040,7 @@ Partial Public Class frmUserGroup
 
             tbcDetail.Enabled = True
             ' A new group needs the insert right, index 0.
-            If strSecurities(0) = True Then
+            If strSecurities(EPSLibrary.FormAccess.SaveAccess) = True Then
                 btnSave.Enabled = True
             Else
                 btnSave.Enabled = False

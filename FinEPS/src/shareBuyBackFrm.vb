@@ -63,7 +63,7 @@ Public Class shareBuyBackFrm
         dgvShareBuy.DataSource = dtblShareBuy
 
         ' strSecurities(2) gates delete. An empty grid also disables it.
-        If strSecurities(2) = True Then
+        If strSecurities(EPSLibrary.FormAccess.DeleteAccess) = True Then
             If dgvShareBuy.Rows.Count > 0 Then
                 btnDelete.Enabled = True 'enable delete button
             Else
@@ -323,7 +323,7 @@ Public Class shareBuyBackFrm
         End With
 
         ' strSecurities(1) gates saving an edit, while strSecurities(0) gates saving a new entry.
-        If strSecurities(1) = True Then
+        If strSecurities(EPSLibrary.FormAccess.UpdateAccess) = True Then
             btnSave.Enabled = True 'enable save button
         Else
             btnSave.Enabled = False
@@ -420,7 +420,7 @@ Public Class shareBuyBackFrm
         dtpPurchase.Text = CStr(Now.Date)
         dtpPurchase.Enabled = True
 
-        If strSecurities(0) = True Then
+        If strSecurities(EPSLibrary.FormAccess.SaveAccess) = True Then
             btnSave.Enabled = True 'enable save button
         Else
             btnSave.Enabled = False

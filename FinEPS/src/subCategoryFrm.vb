@@ -30,7 +30,7 @@ Public Class subCategoryFrm
         Dim dtblSub As DataTable = dtblMain(strSelect)
         dgvSub.DataSource = dtblSub
         ' Delete needs both the permission and at least one row to act on.
-        If strSecurities(2) = True Then
+        If strSecurities(EPSLibrary.FormAccess.DeleteAccess) = True Then
             If dgvSub.Rows.Count > 0 Then
                 btnDelete.Enabled = True
             Else
@@ -199,7 +199,7 @@ Public Class subCategoryFrm
         ' The main category is locked while editing, so the UPDATE below writes back the row's own
         ' MainCategoryID.
         cboMain.Enabled = False
-        If strSecurities(1) = True Then
+        If strSecurities(EPSLibrary.FormAccess.UpdateAccess) = True Then
             btnSave.Enabled = True
         Else
             btnSave.Enabled = False
@@ -254,7 +254,7 @@ Public Class subCategoryFrm
         cboMain.SelectedIndex = 0
         txtSub.Text = ""
         txtDescription.Text = ""
-        If strSecurities(0) = True Then
+        If strSecurities(EPSLibrary.FormAccess.SaveAccess) = True Then
             btnSave.Enabled = True
         Else
             btnSave.Enabled = False
