@@ -37,7 +37,7 @@ Partial Public Class RptParam
                         intYearID1 = arSelectedYrID.Item(3)
                         ' Year-to-date uses monthly schedules when intPnLReportType is 0 and
                         ' quarterly schedules for any other value.
-                        If intPnLReportType = 0 Then
+                        If intPnLReportType = enuRecType.Adj Then
                             ' IntsYr is a Short, so a table with more than 32,767 rows raises an
                             ' overflow.
                             For IntsYr = 0 To .Rows.Count - 1 Step 1
@@ -120,7 +120,7 @@ Partial Public Class RptParam
                 Else
                     ' The start dates match, so only the current period is recalculated.
                     If rdbYearToDate.Checked = True Then
-                        If intPnLReportType = 0 Then
+                        If intPnLReportType = enuRecType.Adj Then
                             For IntsYr = 0 To .Rows.Count - 1 Step 1
                                 StartDate1 = EPSLibrary.getStartDate("month", intYearID)
                                 '28 Jan 2013

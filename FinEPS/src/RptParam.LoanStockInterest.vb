@@ -40,7 +40,7 @@ Partial Public Class RptParam
 
                         ' Report type 0 gives monthly schedules for year to date; any other value
                         ' gives quarterly ones.
-                        If intPnLReportType = 0 Then
+                        If intPnLReportType = enuRecType.Adj Then
                             For i = 0 To rsSubCat.Rows.Count - 1
                                 strStart1 = getStartDate("month", intFromYearID)
                                 ' An entry applies when the period ID is at or after the entry's
@@ -151,7 +151,7 @@ Partial Public Class RptParam
                     If Me.rdbYearToDate.Checked Then 'year to date
 
                         ' Same report-type split as the year-to-date comparison branch.
-                        If intPnLReportType = 0 Then
+                        If intPnLReportType = enuRecType.Adj Then
                             For i = 0 To rsSubCat.Rows.Count - 1
                                 strStart1 = getStartDate("month", intFromYearID)
                                 If (intFromYearID >= rsSubCat.Rows(i).Item("MonthID") And CDate(strStart1) <= CDate(rsSubCat.Rows(i).Item("ExpiryDate"))) Then

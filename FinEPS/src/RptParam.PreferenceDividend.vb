@@ -42,7 +42,7 @@ Partial Public Class RptParam
                     intFrmYr = CInt(arSelectedYrID.Item(3))
                     ' A report type of 0 builds monthly schedules for year-to-date, and any other
                     ' value builds quarterly ones.
-                    If intPnLReportType = 0 Then
+                    If intPnLReportType = enuRecType.Adj Then
                         For intCtr = 0 To tb.Rows.Count - 1 'get all pref share within year
                             strMth1 = getStartDate("month", intExpYr)
                             ' A share qualifies only if its MonthID is at or before this period
@@ -148,7 +148,7 @@ Partial Public Class RptParam
                 ' comparison pass.
                 intExpYr = CInt(arSelectedYrID.Item(0))
                 If rdbYearToDate.Checked Then
-                    If intPnLReportType = 0 Then
+                    If intPnLReportType = enuRecType.Adj Then
                         For intCtr = 0 To tb.Rows.Count - 1 'get all pref share within year
 
                             ' The start date depends only on the period ID, so it is the same for

@@ -98,7 +98,7 @@ Partial Public Class RptParam
     ''' interest and discount schedules of the preference shares and loan stocks in the period.
     ''' </summary>
     Private Function btnDisplayValidation() As Boolean
-        If intPnLReportType = 0 Then
+        If intPnLReportType = enuRecType.Adj Then
             If Not checkMonthlyProfitLoss() Then Return False
         Else
             If Not checkQuarterProfitLoss() Then Return False
@@ -120,7 +120,7 @@ Partial Public Class RptParam
         intImpactOfRIonConvSecurities = sysArL(3)
         intRISplitPeriod = sysArL(4)
         ' Profit entered by quarter gives no monthly report.
-        rdbMonth.Enabled = (intPnLReportType = 0)
+        rdbMonth.Enabled = (intPnLReportType = enuRecType.Adj)
         arSelectedYrID = New ArrayList
         dtYear = clsReportLibrary.BindCbYear()
         rdbYearly.Checked = True

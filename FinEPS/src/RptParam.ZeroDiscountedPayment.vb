@@ -119,7 +119,7 @@ Partial Public Class RptParam
                         intEndMthID = arSelectedYrID(3)
                         ' When intPnLReportType is 0, the month-based schedule query is used. Any
                         ' other value uses the quarter-based query in the Else branch.
-                        If intPnLReportType = 0 Then
+                        If intPnLReportType = enuRecType.Adj Then
                             ' Year To Date's Interest Payable Schedule
                             For intDLS = 0 To .Rows.Count - 1
                                 ' A bond is checked for the earlier period only when its MonthID
@@ -450,7 +450,7 @@ Partial Public Class RptParam
                         intYrID = arSelectedYrID(2)
                         ' The same intPnLReportType split as above: 0 uses the month-based query,
                         ' and anything else uses the quarter-based one.
-                        If intPnLReportType = 0 Then
+                        If intPnLReportType = enuRecType.Adj Then
                             ' Year To Date's Interest Payable Schedule
                             For intDLS = 0 To .Rows.Count - 1
                                 ' A bond is checked only when its MonthID is at or before the

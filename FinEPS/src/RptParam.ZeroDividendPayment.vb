@@ -53,7 +53,7 @@ Partial Public Class RptParam
                     intYrID = arSelectedYrID(3)
                     ' A value of 0 uses the monthly year-to-date lookup gated on MonthID. Any
                     ' other value uses the quarterly lookup gated on QuarterID.
-                    If intPnLReportType = 0 Then
+                    If intPnLReportType = enuRecType.Adj Then
                         For k = 0 To PaySubCatDate.Rows.Count - 1
                             ' The lookup runs only when the id is not below the row's MonthID.
                             ' Otherwise this subcategory is skipped for this pass without a
@@ -391,7 +391,7 @@ Partial Public Class RptParam
                     ' Year to date here uses element 2 together with intPayYr (element 0), the
                     ' same pair as the first pass of the other branch.
                     intYr = arSelectedYrID(2)
-                    If intPnLReportType = 0 Then
+                    If intPnLReportType = enuRecType.Adj Then
                         For k = 0 To PaySubCatDate.Rows.Count - 1
                             If intPayYr >= PaySubCatDate.Rows(k)("MonthID") Then
                                 ' Year to date

@@ -47,7 +47,7 @@ Partial Public Class RptParam
                         monID = arSelectedYrID(3)
                         ' intPnLReportType 0 uses the monthly year-to-date schedule query, and any
                         ' other value uses the quarterly one.
-                        If intPnLReportType = 0 Then
+                        If intPnLReportType = enuRecType.Adj Then
                             For x = 0 To .Rows.Count - 1
                                 If intYrID >= .Rows(x)("MonthID") Then
 
@@ -355,7 +355,7 @@ Partial Public Class RptParam
                         ' For single-period year-to-date, element 2 of arSelectedYrID is passed
                         ' ahead of intYrID as the other end of the range.
                         eMonID = arSelectedYrID(2)
-                        If intPnLReportType = 0 Then
+                        If intPnLReportType = enuRecType.Adj Then
                             For x = 0 To .Rows.Count - 1
                                 If intYrID >= .Rows(x)("MonthID") Then
 

@@ -746,7 +746,7 @@ Public Class clsAntiDilution
         Select Case lRptParam.ReportMode
             Case "YearToDate"
                 Select Case pnlRecordType
-                    Case 0
+                    Case enuRecType.Adj
                         If lRptParam.YearsInReport > 1 Then
                             strApdStr = "YearID between " & lRptParam.CorrespondYearToDateID & _
                                         " AND " & lRptParam.CurrentYearToDateID & " AND " & _
@@ -755,7 +755,7 @@ Public Class clsAntiDilution
                             strApdStr = "YearId = " & lRptParam.CurrentYearToDateID & _
                                         " AND MonthID <= " & lRptParam.CurrentYearId
                         End If
-                    Case 1
+                    Case enuRecType.Edit
                         If lRptParam.YearsInReport > 1 Then
                             strApdStr = "YearID between " & lRptParam.CorrespondYearToDateID & _
                                         " AND " & lRptParam.CurrentYearToDateID & " AND " & _
@@ -801,9 +801,9 @@ Public Class clsAntiDilution
                 Select Case lRptParam.ReportMode
                     Case "YearToDate"
                         Select Case pnlRecordType
-                            Case 0
+                            Case enuRecType.Adj
                                 appendStrForShare = " YearId = " & lRptParam.CurrentYearToDateID & " and MonthId <= " & lRptParam.CurrentYearId
-                            Case 1
+                            Case enuRecType.Edit
                                 appendStrForShare = " YearId = " & lRptParam.CurrentYearToDateID & " and QuarterId <= " & lRptParam.CurrentYearId
                         End Select
                     Case "Yearly"
@@ -819,9 +819,9 @@ Public Class clsAntiDilution
                     Select Case lRptParam.ReportMode
                         Case "YearToDate"
                             Select Case pnlRecordType
-                                Case 0
+                                Case enuRecType.Adj
                                     appendStrForShare = " YearId = " & lRptParam.CorrespondYearToDateID & " and MonthId <= " & lRptParam.CorrespondYearId
-                                Case 1
+                                Case enuRecType.Edit
                                     appendStrForShare = " YearId = " & lRptParam.CorrespondYearToDateID & " and QuarterId <= " & lRptParam.CorrespondYearId
                             End Select
                         Case "Yearly"
@@ -878,9 +878,9 @@ Public Class clsAntiDilution
                 Select Case lRptParam.ReportMode
                     Case "YearToDate"
                         Select Case pnlRecordType
-                            Case 0
+                            Case enuRecType.Adj
                                 appendStrForShare = " YearId = " & lRptParam.CurrentYearToDateID & " and MonthId <= " & lRptParam.CurrentYearId
-                            Case 1
+                            Case enuRecType.Edit
                                 appendStrForShare = " YearId = " & lRptParam.CurrentYearToDateID & " and QuarterId <= " & lRptParam.CurrentYearId
                         End Select
                     Case "Yearly"
@@ -896,9 +896,9 @@ Public Class clsAntiDilution
                     Select Case lRptParam.ReportMode
                         Case "YearToDate"
                             Select Case pnlRecordType
-                                Case 0
+                                Case enuRecType.Adj
                                     appendStrForShare = " YearId = " & lRptParam.CorrespondYearToDateID & " and MonthId <= " & lRptParam.CorrespondYearId
-                                Case 1
+                                Case enuRecType.Edit
                                     appendStrForShare = " YearId = " & lRptParam.CorrespondYearToDateID & " and QuarterId <= " & lRptParam.CorrespondYearId
                             End Select
                         Case "Yearly"

@@ -114,13 +114,13 @@ Public Class clsAntidilutionRI
                 ' PnLRecordType 0 bounds by MonthID and 1 by QuarterID. In YearToDate mode,
                 ' CurrentYearId is that bound and the ToDateID values are the years. Example: ids
                 ' 4 and 5 with CurrentYearId 30 give "YearID between 4 AND 5 AND MonthID <= 30".
-                If strOpType = 0 Then
+                If strOpType = enuRecType.Adj Then
                     If lRptParam.YearsInReport > 1 Then
                         strAppend1 = "YearID between " & lRptParam.CorrespondYearToDateID & " AND " & lRptParam.CurrentYearToDateID & " AND " & "MonthID <= " & lRptParam.CurrentYearId
                     ElseIf lRptParam.YearsInReport = 1 Then
                         strAppend1 = "YearId = " & lRptParam.CurrentYearToDateID & " AND MonthID <= " & lRptParam.CurrentYearId
                     End If
-                ElseIf strOpType = 1 Then
+                ElseIf strOpType = enuRecType.Edit Then
                     If lRptParam.YearsInReport > 1 Then
                         strAppend1 = "YearID between " & lRptParam.CorrespondYearToDateID & " AND " & lRptParam.CurrentYearToDateID & " AND " & "QuarterID <= " & lRptParam.CurrentYearId
                     ElseIf lRptParam.YearsInReport = 1 Then
@@ -588,9 +588,9 @@ Public Class clsAntidilutionRI
         Dim strAppend As String = ""
         Select Case lRptParam.ReportMode
             Case "YearToDate"
-                If intProfitType = 0 Then
+                If intProfitType = enuRecType.Adj Then
                     strAppend = "YearId = " & intYTDID & " AND " & "MonthId <= " & intYearID
-                ElseIf intProfitType = 1 Then
+                ElseIf intProfitType = enuRecType.Edit Then
                     strAppend = "YearId = " & intYTDID & " AND " & "QuarterId <= " & intYearID
                 End If
             Case "Yearly"

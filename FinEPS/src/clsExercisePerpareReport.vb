@@ -212,7 +212,7 @@ Public Class clsExercisePerpareReport
     Private Sub getMonthStartAndEndDate()
         Dim strSql As String = "SELECT StartDate, EndDate, YearID, QuarterId, Id FROM PeriodMonth WHERE "
         If strRptMode = "YearToDate" Then
-            If intPnLRecType = 0 Then ' Yearly
+            If intPnLRecType = enuRecType.Adj Then ' Yearly
                 If intYrInRpt > 1 Then
                     ' Year to date: the YearToDate ids pick the year, and CurrentYearId and
                     ' CorrespondYearId act as upper bounds on Id for yearly P&L records. Every

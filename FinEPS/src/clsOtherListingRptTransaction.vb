@@ -130,7 +130,7 @@ Module clsOtherListingRptTransaction
         Dim strQuery As String = ""
         ' 0 joins on MonthId to PeriodMonth. Any other value joins on QuarterId to PeriodQuarter.
         ' The inner join drops entries whose period id has no match.
-        If objIntPnL = 0 Then
+        If objIntPnL = enuRecType.Adj Then
             strQuery = "SELECT PeriodYear.FiscalYear, PeriodMonth.Description, ProfitCon, ProfitDcon, Total " & _
                 "FROM PeriodMonth INNER JOIN (PeriodYear INNER JOIN OperationProfitOrLoss ON PeriodYear.ID = OperationProfitOrLoss.YearId) ON PeriodMonth.Id = OperationProfitOrLoss.MonthId " & _
                 "WHERE OperationProfitOrLoss.YearId = " & objIntFiscal
@@ -146,7 +146,7 @@ Module clsOtherListingRptTransaction
         Dim strQuery As String = ""
         ' 0 keeps adjustments with no QuarterId, and any other value keeps those with no MonthId.
         ' An entry with both ids set appears in neither list.
-        If objIntPnL = 0 Then
+        If objIntPnL = enuRecType.Adj Then
             strQuery = "SELECT FiscalYear, JournalId, Period, ShortDesc, AdjustmentAmt " & _
                 "FROM PeriodYear INNER JOIN AdjOnEarning ON PeriodYear.ID = AdjOnEarning.YearId " & _
                 "WHERE YearId = " & objIntFiscal & " AND QuarterId Is Null"
@@ -415,7 +415,7 @@ Module clsOtherListingRptTransaction
             For i = 0 To objDataTable.Rows.Count - 1
                 ' Monthly adjustments show Period alone. Quarterly ones are prefixed with the
                 ' fiscal year, for example FiscalYear followed by a space and then Period.
-                If objIntPnL = 0 Then
+                If objIntPnL = enuRecType.Adj Then
                     .AddDtReportRow(objDataTable.Rows(i)("Period"), _
                                 objDataTable.Rows(i)("JournalId"), _
                                 objDataTable.Rows(i)("ShortDesc"), _

@@ -269,7 +269,7 @@ Public Class clsPnL
             ' drFilterString.
             Case "YearToDate"
                 recordtype = CShort(lRptParam.PnLRecordType)
-                If recordtype = 0 Then
+                If recordtype = enuRecType.Adj Then
                     If lRptParam.YearsInReport > 1 Then
                         ' BETWEEN expects the comparative YearId to be no greater than the
                         ' current one. Any year with an id between them is loaded as well, but
@@ -278,7 +278,7 @@ Public Class clsPnL
                     ElseIf lRptParam.YearsInReport = 1 Then
                         strFilterStmt = "YearId = " & lRptParam.CurrentYearToDateID
                     End If
-                ElseIf recordtype = 1 Then
+                ElseIf recordtype = enuRecType.Edit Then
                     If lRptParam.YearsInReport > 1 Then
                         strFilterStmt = "YearID BETWEEN " & lRptParam.CorrespondYearToDateID & " AND " & lRptParam.CurrentYearToDateID
                     ElseIf lRptParam.YearsInReport = 1 Then
@@ -295,7 +295,7 @@ Public Class clsPnL
             ' PeriodMonth. Every month Id from the lowest to the highest in that quarter is
             ' included. Each call makes two database queries per period.
             Case "Quarterly"
-                If lRptParam.PnLRecordType = 0 Then
+                If lRptParam.PnLRecordType = enuRecType.Adj Then
                     If lRptParam.YearsInReport > 1 Then
                         Dim tempCurfrom As Integer
                         Dim tempCurTo As Integer
@@ -330,14 +330,14 @@ Public Class clsPnL
                 End If
         End Select
         Select Case lRptParam.PnLRecordType
-            Case 0
+            Case enuRecType.Adj
                 sqlStr = "SELECT " & _
                             "OperationProfitOrLoss.ID, OperationProfitOrLoss.ProfitCon, " & _
                             "OperationProfitOrLoss.ProfitDcon, OperationProfitOrLoss.YearId, " & _
                             "OperationProfitOrLoss.QuarterId, OperationProfitOrLoss.MonthId " & _
                          "FROM OperationProfitOrLoss " & _
                          "WHERE " & strFilterStmt & " AND (MonthId > 0)"
-            Case 1
+            Case enuRecType.Edit
                 sqlStr = "SELECT " & _
                             "OperationProfitOrLoss.ID, OperationProfitOrLoss.ProfitCon, " & _
                             "OperationProfitOrLoss.ProfitDcon, OperationProfitOrLoss.YearId, " & _
@@ -460,7 +460,7 @@ Public Class clsPnL
         Select Case lRptParam.ReportMode
             Case "YearToDate"
                 recordtype = CShort(lRptParam.PnLRecordType)
-                If recordtype = 0 Then
+                If recordtype = enuRecType.Adj Then
                     If lRptParam.YearsInReport > 1 Then
                         ' In YearToDate mode the cap is on MonthID for monthly records and on
                         ' QuarterID for quarterly records, matching drWithSubFilterString.
@@ -468,7 +468,7 @@ Public Class clsPnL
                     ElseIf lRptParam.YearsInReport = 1 Then
                         strfilter = "YearId = " & lRptParam.CurrentYearToDateID & " AND " & "MonthID <= " & lRptParam.CurrentYearId
                     End If
-                ElseIf recordtype = 1 Then
+                ElseIf recordtype = enuRecType.Edit Then
                     If lRptParam.YearsInReport > 1 Then
                         strfilter = "YearID between " & lRptParam.CorrespondYearToDateID & " AND " & lRptParam.CurrentYearToDateID & " AND QuarterID <= " & lRptParam.CurrentYearId
                     ElseIf lRptParam.YearsInReport = 1 Then
@@ -482,7 +482,7 @@ Public Class clsPnL
                     strfilter = "YearId = " & lRptParam.CurrentYearId
                 End If
             Case "Quarterly"
-                If lRptParam.PnLRecordType = 0 Then
+                If lRptParam.PnLRecordType = enuRecType.Adj Then
                     If lRptParam.YearsInReport > 1 Then
                         Dim tempCurfrom As Integer
                         Dim tempCurTo As Integer
@@ -571,13 +571,13 @@ Public Class clsPnL
         Select Case lRptParam.ReportMode
             Case "YearToDate"
                 recordtype = CShort(lRptParam.PnLRecordType)
-                If recordtype = 0 Then
+                If recordtype = enuRecType.Adj Then
                     If lRptParam.YearsInReport > 1 Then
                         strfilter = "DivPaymentDetails.YearID BETWEEN " & lRptParam.CorrespondYearToDateID & " AND " & lRptParam.CurrentYearToDateID & " AND MonthID <= " & lRptParam.CurrentYearId
                     ElseIf lRptParam.YearsInReport = 1 Then
                         strfilter = "DivPaymentDetails.YearId = " & lRptParam.CurrentYearToDateID & " AND " & "MonthID <= " & lRptParam.CurrentYearId
                     End If
-                ElseIf recordtype = 1 Then
+                ElseIf recordtype = enuRecType.Edit Then
                     If lRptParam.YearsInReport > 1 Then
                         strfilter = "DivPaymentDetails.YearID BETWEEN " & lRptParam.CorrespondYearToDateID & " AND " & lRptParam.CurrentYearToDateID & " AND QuarterID <= " & lRptParam.CurrentYearId
                     ElseIf lRptParam.YearsInReport = 1 Then
@@ -591,7 +591,7 @@ Public Class clsPnL
                     strfilter = "DivPaymentDetails.YearId = " & lRptParam.CurrentYearId
                 End If
             Case "Quarterly"
-                If lRptParam.PnLRecordType = 0 Then
+                If lRptParam.PnLRecordType = enuRecType.Adj Then
                     If lRptParam.YearsInReport > 1 Then
                         Dim tempCurfrom As Integer
                         Dim tempCurTo As Integer
@@ -1447,13 +1447,13 @@ Public Class clsPnL
         Select Case lRptParam.ReportMode
             Case "YearToDate"
                 recordtype = CShort(lRptParam.PnLRecordType)
-                If recordtype = 0 Then
+                If recordtype = enuRecType.Adj Then
                     If lRptParam.YearsInReport > 1 Then
                         strfilter = "YearID between " & lRptParam.CorrespondYearToDateID & " AND " & lRptParam.CurrentYearToDateID
                     ElseIf lRptParam.YearsInReport = 1 Then
                         strfilter = "YearId = " & lRptParam.CurrentYearToDateID
                     End If
-                ElseIf recordtype = 1 Then
+                ElseIf recordtype = enuRecType.Edit Then
                     If lRptParam.YearsInReport > 1 Then
                         strfilter = "YearID between " & lRptParam.CorrespondYearToDateID & " AND " & lRptParam.CurrentYearToDateID
                     ElseIf lRptParam.YearsInReport = 1 Then
@@ -1467,7 +1467,7 @@ Public Class clsPnL
                     strfilter = "YearId = " & lRptParam.CurrentYearId
                 End If
             Case "Quarterly"
-                If lRptParam.PnLRecordType = 0 Then
+                If lRptParam.PnLRecordType = enuRecType.Adj Then
                     If lRptParam.YearsInReport > 1 Then
                         Dim tempCurfrom As Integer
                         Dim tempCurTo As Integer
@@ -1502,10 +1502,10 @@ Public Class clsPnL
         End Select
 
         Select Case lRptParam.PnLRecordType
-            Case 0
+            Case enuRecType.Adj
                 strSQL = "SELECT AdjustmentAmt, ShortDesc, YearId, QuarterId, MonthId FROM AdjOnEarning WHERE " & strfilter & " AND NOT isnull(MonthId)"
 
-            Case 1
+            Case enuRecType.Edit
                 strSQL = "SELECT AdjustmentAmt, ShortDesc, YearId, QuarterId, MonthId  FROM AdjOnEarning WHERE " & strfilter & " AND NOT isnull(QuarterId)"
 
         End Select
@@ -1631,15 +1631,15 @@ Public Class clsPnL
         Select Case lRptParam.ReportMode
             Case "YearToDate"
                 recordType = CShort(lRptParam.PnLRecordType)
-                If recordType = 0 Then
+                If recordType = enuRecType.Adj Then
                     strFilter = "MonthId <= " & intYearID & " AND " & "YearID = " & intYTDID
-                ElseIf recordType = 1 Then
+                ElseIf recordType = enuRecType.Edit Then
                     strFilter = "QuarterId <= " & intYearID & " AND " & "YearID = " & intYTDID
                 End If
             Case "Yearly"
                 strFilter = "YearId = " & intYearID
             Case "Quarterly"
-                If lRptParam.PnLRecordType = 0 Then
+                If lRptParam.PnLRecordType = enuRecType.Adj Then
                     ' Quarterly mode with monthly records makes two database queries on each
                     ' call, and this runs for every period of every sum.
                     tempstart = SelectInt32FromDB("SELECT MIN(Id) FROM PeriodMonth WHERE QuarterId = " & intYearID)
@@ -1670,15 +1670,15 @@ Public Class clsPnL
         Select Case lRptParam.ReportMode
             Case "YearToDate"
                 recordType = CShort(lRptParam.PnLRecordType)
-                If recordType = 0 Then
+                If recordType = enuRecType.Adj Then
                     strFilter = "SubCatId = " & intSubID & " AND MonthId <= " & intYearID & " AND " & "YearID = " & intYTDID
-                ElseIf recordType = 1 Then
+                ElseIf recordType = enuRecType.Edit Then
                     strFilter = "SubCatId = " & intSubID & " AND QuarterId <= " & intYearID & " AND " & "YearID = " & intYTDID
                 End If
             Case "Yearly"
                 strFilter = "SubCatId = " & intSubID & " and YearId = " & intYearID
             Case "Quarterly"
-                If lRptParam.PnLRecordType = 0 Then
+                If lRptParam.PnLRecordType = enuRecType.Adj Then
                     tempstart = SelectInt32FromDB("SELECT Min(Id) FROM PeriodMonth WHERE QuarterId = " & intYearID)
                     tempend = SelectInt32FromDB("SELECT MAX(Id) FROM PeriodMonth WHERE QuarterId = " & intYearID)
 

@@ -44,7 +44,7 @@ Partial Public Class clsPnlCalculateExpensesWithRI
                         ' loan-stock blocks, by contrast, every non-zero value takes the quarter
                         ' branch.
                         Select Case CShort(lRptParam.PnLRecordType)
-                            Case 0 'Year To Date Report
+                            Case enuRecType.Adj 'Year To Date Report
                                 ' Any count above 1 gives exactly two halves, current and prior.
                                 ' Because this is an ElseIf on 1, a count of 0 or below builds
                                 ' nothing here.
@@ -114,7 +114,7 @@ Partial Public Class clsPnlCalculateExpensesWithRI
                             ' The year is still fixed by CurrentYearToDateID, but CurrentYearId is
                             ' compared with QuarterID here. Every month of every quarter up to and
                             ' including the chosen one counts.
-                            Case 1 'Quater To Date Report
+                            Case enuRecType.Edit 'Quater To Date Report
                                 If lRptParam.YearsInReport > 1 Then
                                     ' QuarterID must stay qualified with the payment table name.
                                     ' PeriodMonth also has a QuarterId column, so the bare name
@@ -226,7 +226,7 @@ Partial Public Class clsPnlCalculateExpensesWithRI
                     Case "Quarterly"
                         ' The comparison here is made without CShort, so PnLRecordType only has to
                         ' compare equal to 0.
-                        If lRptParam.PnLRecordType = 0 Then 'Qtr To Date Report
+                        If lRptParam.PnLRecordType = enuRecType.Adj Then 'Qtr To Date Report
                             If lRptParam.YearsInReport > 1 Then
                                 ' The current quarter's bounds are the lowest and highest
                                 ' PeriodMonth.Id whose QuarterId equals CurrentYearId. For
@@ -403,7 +403,7 @@ Partial Public Class clsPnlCalculateExpensesWithRI
                         ' Unlike the preferred-share block, no value of PnLRecordType leaves the
                         ' query empty here.
                         Select Case CShort(lRptParam.PnLRecordType)
-                            Case 0 'Year To Date Report
+                            Case enuRecType.Adj 'Year To Date Report
                                 ' The Else below covers any count of 1 or less, so a zero count
                                 ' still builds the single-year query.
                                 If lRptParam.YearsInReport > 1 Then
@@ -567,7 +567,7 @@ Partial Public Class clsPnlCalculateExpensesWithRI
                     ' As for preferred shares, a PnLRecordType of 0 selects by a month-id range
                     ' and any other value by the stored QuarterId.
                     Case "Quarterly"
-                        If lRptParam.PnLRecordType = 0 Then 'Qtr To Date Report
+                        If lRptParam.PnLRecordType = enuRecType.Adj Then 'Qtr To Date Report
                             If lRptParam.YearsInReport > 1 Then
                                 ' The current quarter's lowest and highest month ids come from
                                 ' PeriodMonth. A quarter of ids 22 to 24 gives the range 22 to 24.
@@ -733,7 +733,7 @@ Partial Public Class clsPnlCalculateExpensesWithRI
                         ' Case 0 takes the month cut-off, and Case Else takes every other
                         ' PnLRecordType into the quarter cut-off.
                         Select Case CShort(lRptParam.PnLRecordType)
-                            Case 0 'Year To Date Report
+                            Case enuRecType.Adj 'Year To Date Report
                                 ' A count above 1 adds the prior period, and the Else covers 1 or
                                 ' less.
                                 If lRptParam.YearsInReport > 1 Then
@@ -892,7 +892,7 @@ Partial Public Class clsPnlCalculateExpensesWithRI
                     ' A PnLRecordType of 0 selects by a month-id range, and any other value
                     ' selects by the stored QuarterId.
                     Case "Quarterly"
-                        If lRptParam.PnLRecordType = 0 Then 'Qtr To Date Report
+                        If lRptParam.PnLRecordType = enuRecType.Adj Then 'Qtr To Date Report
                             If lRptParam.YearsInReport > 1 Then
                                 ' The current quarter's bounds are the lowest and highest
                                 ' PeriodMonth.Id for QuarterId = CurrentYearId.

@@ -19,9 +19,9 @@ Partial Public Class clsPnlCalculateExpensesWithRI
                 ' year intYTDyearID. A record type other than 0 or 1 leaves the filter as an empty
                 ' string.
                 Select Case CShort(lRptParam.PnLRecordType)
-                    Case 0  'Monthly
+                    Case enuRecType.Adj  'Monthly
                         lstrTransFilter = "MonthId <= " & intYearID & " AND DivPaymentDetails.YearID = " & intYTDyearID
-                    Case 1  'Quarterly
+                    Case enuRecType.Edit  'Quarterly
                         lstrTransFilter = "DivPaymentDetails.QuarterId <= " & intYearID & " AND DivPaymentDetails.YearID = " & intYTDyearID
                     Case Else
 
@@ -31,7 +31,7 @@ Partial Public Class clsPnlCalculateExpensesWithRI
             Case "Yearly"
                 lstrTransFilter = "DivPaymentDetails.YearId = " & intYearID
             Case "Quarterly"
-                If lRptParam.PnLRecordType = 0 Then
+                If lRptParam.PnLRecordType = enuRecType.Adj Then
                     ' Over monthly records, a quarter becomes the range from the lowest to the
                     ' highest PeriodMonth Id with that QuarterId, e.g. Ids 4 to 6 give "MonthId >=
                     ' 4 AND MonthId <= 6". Each call costs two database queries.
@@ -58,9 +58,9 @@ Partial Public Class clsPnlCalculateExpensesWithRI
         Select Case lRptParam.ReportMode
             Case "YearToDate"
                 Select Case CShort(lRptParam.PnLRecordType)
-                    Case 0  'Monthly
+                    Case enuRecType.Adj  'Monthly
                         lstrTransFilter = "MonthId <= " & intYearID & " AND YearID = " & intYTDyearID
-                    Case 1  'Quarterly
+                    Case enuRecType.Edit  'Quarterly
                         lstrTransFilter = "QuarterId <= " & intYearID & " AND YearID = " & intYTDyearID
                     Case Else
                 End Select
@@ -68,7 +68,7 @@ Partial Public Class clsPnlCalculateExpensesWithRI
             Case "Yearly"
                 lstrTransFilter = "YearId = " & intYearID
             Case "Quarterly"
-                If lRptParam.PnLRecordType = 0 Then
+                If lRptParam.PnLRecordType = enuRecType.Adj Then
                     lintStartMonth = clsLibrary.SelectInt32FromDB("SELECT Min(Id) FROM PeriodMonth WHERE QuarterId = " & intYearID)
                     lintEndMonth = clsLibrary.SelectInt32FromDB("SELECT MAX(Id) FROM PeriodMonth WHERE QuarterId = " & intYearID)
                     lstrTransFilter = "MonthId >= " & lintStartMonth & " AND MonthId <= " & lintEndMonth
@@ -89,9 +89,9 @@ Partial Public Class clsPnlCalculateExpensesWithRI
         Select Case lRptParam.ReportMode
             Case "YearToDate"
                 Select Case CShort(lRptParam.PnLRecordType)
-                    Case 0  'Monthly
+                    Case enuRecType.Adj  'Monthly
                         lstrTransFilter = "SubCatId = " & intSubID & " AND MonthId <= " & intYearID & " AND YearID = " & intYTDyearID
-                    Case 1  'Quarterly
+                    Case enuRecType.Edit  'Quarterly
                         lstrTransFilter = "SubCatId = " & intSubID & " AND QuarterId <= " & intYearID & " AND YearID = " & intYTDyearID
                     Case Else
 
@@ -101,7 +101,7 @@ Partial Public Class clsPnlCalculateExpensesWithRI
             Case "Yearly"
                 lstrTransFilter = "SubCatId = " & intSubID & " AND YearId = " & intYearID
             Case "Quarterly"
-                If lRptParam.PnLRecordType = 0 Then
+                If lRptParam.PnLRecordType = enuRecType.Adj Then
                     lintStartMonth = clsLibrary.SelectInt32FromDB("SELECT Min(Id) FROM PeriodMonth WHERE QuarterId = " & intYearID)
                     lintEndMonth = clsLibrary.SelectInt32FromDB("SELECT MAX(Id) FROM PeriodMonth WHERE QuarterId = " & intYearID)
                     lstrTransFilter = "SubCatId = " & intSubID & " AND MonthId >= " & lintStartMonth & " AND MonthId <= " & lintEndMonth

@@ -166,7 +166,7 @@ Module clsReportLibrary
 
         ' A value of 0 selects the month list and 1 the quarter list. Any other value binds
         ' neither, fills no dates, and leaves the labels and combos as they were.
-        If intPnLReportType = 0 Then
+        If intPnLReportType = enuRecType.Adj Then
             Dim dtblMonth As DataTable = BindCbMonth(objCboYear)
             With objCboMonth
                 .DataSource = dtblMonth
@@ -184,7 +184,7 @@ Module clsReportLibrary
             objCboQuarter.Visible = False
             objCboMonth.Visible = True
 
-        ElseIf intPnLReportType = 1 Then
+        ElseIf intPnLReportType = enuRecType.Edit Then
             Dim dtblQtr As DataTable = BindCbQuarter(objCboYear)
             Dim strArray() As String
             For Each drQuarter As DataRow In dtblQtr.Rows
