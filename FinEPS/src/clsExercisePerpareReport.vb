@@ -337,7 +337,7 @@ Public Class clsExercisePerpareReport
             ' expected to be 1 or 2. Both sections go into the same theDataTable.
             For intAddNew = 1 To intYrInRpt ' to get information for 2 years 
                 If intAddNew = 1 Then ' For current year
-                    If intReportType = 0 Then ' Option
+                    If intReportType = FinancialYearVariance.ReporType.OptionType Then ' Option
                         .AddDtReportRow("Details of option exercised for the period ended " & strCuEndDate, "", "", "", "", "", "", "", "", "", "", "", "Title")
                     Else ' Warrant
                         .AddDtReportRow("Details of warrant exercised for the period ended " & strCuEndDate, "", "", "", "", "", "", "", "", "", "", "", "Title")
@@ -345,7 +345,7 @@ Public Class clsExercisePerpareReport
                     .AddDtReportRow("Period", "Market Price" & vbCrLf & "(Lowest - Higher)", "Type of Securities", "Method Of Computation", "Exercise Price", "Conversion Ratio", "No Of Convertible Securities", "No Of Ordinary Shares", "", "", "", "", "Title")
 
                     ' Get Warrant/Option Transaction table information and fill into data table
-                    If intReportType = 0 Then ' Option
+                    If intReportType = FinancialYearVariance.ReporType.OptionType Then ' Option
                         ' Transactions for the whole year are fetched once here and then split
                         ' per period below.
                         dt = getOptionWarrantData(strStartDate, strEndDate, "option") ' Option
@@ -379,7 +379,7 @@ Public Class clsExercisePerpareReport
                                     ' two cells blank.
                                     intOptId = dt1.Rows(intAddr)("OptionID")
 
-                                    If intReportType = 0 Then ' Option
+                                    If intReportType = FinancialYearVariance.ReporType.OptionType Then ' Option
                                         ' MethodOfComputation 0 is shown as Auto and every
                                         ' other value as Manual.
                                         If dt1.Rows(intAddr)("MethodOfComputation") = 0 Then
@@ -407,7 +407,7 @@ Public Class clsExercisePerpareReport
                                     ' Same OptionID as the row above, so the name cell is left
                                     ' blank and only the terms and counts are shown.
                                     If dt1.Rows(intAddr)("OptionID") = intOptId Then
-                                        If intReportType = 0 Then ' Option
+                                        If intReportType = FinancialYearVariance.ReporType.OptionType Then ' Option
                                             If dt1.Rows(intAddr)("MethodOfComputation") = 0 Then
                                                 strMoc = "Auto"
                                             Else
@@ -429,7 +429,7 @@ Public Class clsExercisePerpareReport
                                         ' Its name is shown again, and intOptId moves on to
                                         ' it.
                                         intOptId = dt1.Rows(intAddr)("OptionID")
-                                        If intReportType = 0 Then ' Option
+                                        If intReportType = FinancialYearVariance.ReporType.OptionType Then ' Option
                                             If dt1.Rows(intAddr)("MethodOfComputation") = 0 Then
                                                 strMoc = "Auto"
                                             Else
@@ -480,7 +480,7 @@ Public Class clsExercisePerpareReport
                     ' Same layout as the current-year section, but using the comparative end
                     ' date in the title and the comparative date window. prepareReport
                     ' supplies that window only when YearsInReport is above 1.
-                    If intReportType = 0 Then ' Option
+                    If intReportType = FinancialYearVariance.ReporType.OptionType Then ' Option
                         .AddDtReportRow("Details of option exercised for the period ended " & strCoEndDate, "", "", "", "", "", "", "", "", "", "", "", "Title")
                     Else ' Warrant
                         .AddDtReportRow("Details of warrant exercised for the period ended " & strCoEndDate, "", "", "", "", "", "", "", "", "", "", "", "Title")
@@ -488,7 +488,7 @@ Public Class clsExercisePerpareReport
                     .AddDtReportRow("Period", "Market Price" & vbCrLf & "(Lowest - Higher)", "Type of Securities", "Method Of Computation", "Exercise Price", "Conversion Ratio", "No Of Convertible Securities", "No Of Ordinary Shares", "", "", "", "", "Title")
 
                     ' Get Warrant/Option Transaction table information and fill into data table
-                    If intReportType = 0 Then ' Option
+                    If intReportType = FinancialYearVariance.ReporType.OptionType Then ' Option
                         dt = getOptionWarrantData(strCoStart, strCoEnd, "option") ' Option
                     Else ' Warrant
                         dt = getOptionWarrantData(strCoStart, strCoEnd, "warrant") ' Warrant
@@ -506,7 +506,7 @@ Public Class clsExercisePerpareReport
                                 If intAddr = 0 Then ' Display row
                                     intOptId = dt1.Rows(intAddr)("OptionID")
 
-                                    If intReportType = 0 Then ' Option
+                                    If intReportType = FinancialYearVariance.ReporType.OptionType Then ' Option
                                         If dt1.Rows(intAddr)("MethodOfComputation") = 0 Then
                                             strConv1 = "Auto"
                                         Else
@@ -527,7 +527,7 @@ Public Class clsExercisePerpareReport
                                     End If
                                 Else ' Same row as previous
                                     If dt1.Rows(intAddr)("OptionID") = intOptId Then
-                                        If intReportType = 0 Then ' Option
+                                        If intReportType = FinancialYearVariance.ReporType.OptionType Then ' Option
                                             If dt1.Rows(intAddr)("MethodOfComputation") = 0 Then
                                                 strMoc = "Auto"
                                             Else
@@ -546,7 +546,7 @@ Public Class clsExercisePerpareReport
                                         End If
                                     Else
                                         intOptId = dt1.Rows(intAddr)("OptionID")
-                                        If intReportType = 0 Then ' Option
+                                        If intReportType = FinancialYearVariance.ReporType.OptionType Then ' Option
                                             If dt1.Rows(intAddr)("MethodOfComputation") = 0 Then
                                                 strMoc = "Auto"
                                             Else

@@ -173,7 +173,7 @@ Public Class clsMovementPrepareReport
             ' Any value above 1 includes the comparative period. Otherwise the comparative dates
             ' are passed as empty strings.
             If intYrInRpt > 1 Then 'current and correspoonding
-                If intReportType = 0 Then 'option
+                If intReportType = FinancialYearVariance.ReporType.OptionType Then 'option
                     clsMovementRatioNEP.CalculateConversionRatio(dtblMovement, _
                     "Option", strCuStartDate, strCuEndDate, strCuReportDate, _
                     strCoStartDate, strCoEndDate, strCoReportDate)
@@ -183,7 +183,7 @@ Public Class clsMovementPrepareReport
                     strCoStartDate, strCoEndDate, strCoReportDate)
                 End If
             Else
-                If intReportType = 0 Then 'option
+                If intReportType = FinancialYearVariance.ReporType.OptionType Then 'option
                     clsMovementRatioNEP.CalculateConversionRatio(dtblMovement, _
                     "Option", strCuStartDate, strCuEndDate, strCuReportDate, _
                     "", "", "")
@@ -207,7 +207,7 @@ Public Class clsMovementPrepareReport
     Private Sub getOptionWarrantData()
         Dim strSQL As String = ""
 
-        If intReportType = 0 Then
+        If intReportType = FinancialYearVariance.ReporType.OptionType Then
             ' Rows are taken when issued by the period end and not expired before the period
             ' start, so an issue expiring inside the period is still listed. TransDate is the
             ' earlier of the expiry date and the period end. Dates go into the SQL as # literals,
@@ -438,7 +438,7 @@ Public Class clsMovementPrepareReport
                     If intYrInRpt > 1 Then
 
                         .BuildDataTable()
-                        If intReportType = 0 Then
+                        If intReportType = FinancialYearVariance.ReporType.OptionType Then
                             .AddDtReportRow("Movement in option for the period ended " & _
                             strCuEndDate, "", "", "", "", "", "", "", "", "", "", "", "Title")
                         Else
@@ -457,7 +457,7 @@ Public Class clsMovementPrepareReport
                         .AddDtReportRow("", "", "", "", "", "", _
                             "0", "0", "0", "0", "0", "", "Total")
 
-                        If intReportType = 0 Then
+                        If intReportType = FinancialYearVariance.ReporType.OptionType Then
                             .AddDtReportRow("Movement in option for the period ended " & _
                             strCoEndDate, "", "", "", "", "", "", "", "", "", "", "", "Title")
                         Else
@@ -480,7 +480,7 @@ Public Class clsMovementPrepareReport
                     Else
 
                         .BuildDataTable()
-                        If intReportType = 0 Then
+                        If intReportType = FinancialYearVariance.ReporType.OptionType Then
                             .AddDtReportRow("Movement in option for the period ended " & _
                             strCuEndDate, "", "", "", "", "", "", "", "", "", "", "", "Title")
                         Else
@@ -523,7 +523,7 @@ Public Class clsMovementPrepareReport
             ' are only read when intYrInTable is 2.
             For i = 1 To intYrInTable
                 If i = 1 Then
-                    If intReportType = 0 Then
+                    If intReportType = FinancialYearVariance.ReporType.OptionType Then
                         .AddDtReportRow("Movement in option for the period ended " & _
                         strEndDate, "", "", "", "", "", "", "", "", "", "", "", "Title")
                     Else
@@ -570,7 +570,7 @@ Public Class clsMovementPrepareReport
                                     "", "Total")
 
                 Else
-                    If intReportType = 0 Then
+                    If intReportType = FinancialYearVariance.ReporType.OptionType Then
                         .AddDtReportRow("Movement in option for the period ended " & _
                         strCoEnd, "", "", "", "", "", "", "", "", "", "", "", "Title")
                     Else

@@ -135,9 +135,9 @@ Public Class frmMovementLoading
                 End If
             End If
             If blnOption = True Then
-                .reportType = 0
+                .reportType = FinancialYearVariance.ReporType.OptionType
             ElseIf blnWarrant = True Then
-                .reportType = 1
+                .reportType = FinancialYearVariance.ReporType.WarrantType
             End If
             If strCuStart <> strCoStart Then
                 .YearsInReport = 2
