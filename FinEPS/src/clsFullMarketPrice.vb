@@ -415,7 +415,7 @@ Public Class clsFullMarketPrice
                                 If dt.Rows.Count > 0 Then
                                     For intRow = 0 To dt.Rows.Count - 1
                                         Select Case dt.Rows(intRow).Item("ShareType")
-                                            Case 2  'Bonus shares
+                                            Case CORPORATE_ACTION_TRANSACTION_CODE.BonusIssueID  'Bonus shares
                                                 ' Bonus factor is (From + To) / To. From 1, To 2
                                                 ' gives 1.5, so 21.05 becomes 31.58.
                                                 decBRSAmt = decBRSAmt * ((dt.Rows(intRow).Item("RatioFrom") + dt.Rows(intRow).Item("RatioTo")) / dt.Rows(intRow).Item("RatioTo"))
@@ -545,7 +545,7 @@ Public Class clsFullMarketPrice
                                     If dt.Rows.Count > 0 Then
                                         For intRVRow = 0 To dt.Rows.Count - 1
                                             Select Case dt.Rows(intRVRow).Item("ShareType")
-                                                Case 2  'Bonus shares
+                                                Case CORPORATE_ACTION_TRANSACTION_CODE.BonusIssueID  'Bonus shares
                                                     decBRSAmt = decBRSAmt * ((dt.Rows(intRVRow).Item("RatioFrom") + dt.Rows(intRVRow).Item("RatioTo")) / dt.Rows(intRVRow).Item("RatioTo"))
                                                     strCalString = strCalString & " * ((" & dt.Rows(intRVRow).Item("RatioFrom") & " + " & dt.Rows(intRVRow).Item("RatioTo") & " ) / (" & dt.Rows(intRVRow).Item("RatioTo") & "))"
                                                 Case 4  'Share split

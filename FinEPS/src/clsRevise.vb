@@ -1386,14 +1386,14 @@ Module clsRevise
                 ' 2, 4, 5 or 8 here, or no event select is built and strSQL stays empty before any
                 ' conversion text is appended.
                 Select Case intType
-                    Case Is = 2
-                        strSQL = CountRevisedSub(True, strDate, 2, intID) & " UNION ALL " & CountRevisedSub(False, strDate, 4) & " UNION ALL " & CountRevisedSub(False, strDate, 5) & " UNION ALL " & CountRevisedSub(False, strDate, 8)
+                    Case Is = CORPORATE_ACTION_TRANSACTION_CODE.BonusIssueID
+                        strSQL = CountRevisedSub(True, strDate, CORPORATE_ACTION_TRANSACTION_CODE.BonusIssueID, intID) & " UNION ALL " & CountRevisedSub(False, strDate, 4) & " UNION ALL " & CountRevisedSub(False, strDate, 5) & " UNION ALL " & CountRevisedSub(False, strDate, 8)
                     Case Is = 4
-                        strSQL = CountRevisedSub(False, strDate, 2) & " UNION ALL " & CountRevisedSub(True, strDate, 4, intID) & " UNION ALL " & CountRevisedSub(False, strDate, 5) & " UNION ALL " & CountRevisedSub(False, strDate, 8)
+                        strSQL = CountRevisedSub(False, strDate, CORPORATE_ACTION_TRANSACTION_CODE.BonusIssueID) & " UNION ALL " & CountRevisedSub(True, strDate, 4, intID) & " UNION ALL " & CountRevisedSub(False, strDate, 5) & " UNION ALL " & CountRevisedSub(False, strDate, 8)
                     Case Is = 5
-                        strSQL = CountRevisedSub(False, strDate, 2) & " UNION ALL " & CountRevisedSub(False, strDate, 4) & " UNION ALL " & CountRevisedSub(True, strDate, 5, intID) & " UNION ALL " & CountRevisedSub(False, strDate, 8)
+                        strSQL = CountRevisedSub(False, strDate, CORPORATE_ACTION_TRANSACTION_CODE.BonusIssueID) & " UNION ALL " & CountRevisedSub(False, strDate, 4) & " UNION ALL " & CountRevisedSub(True, strDate, 5, intID) & " UNION ALL " & CountRevisedSub(False, strDate, 8)
                     Case Is = 8
-                        strSQL = CountRevisedSub(False, strDate, 2) & " UNION ALL " & CountRevisedSub(False, strDate, 4) & " UNION ALL " & CountRevisedSub(False, strDate, 5) & " UNION ALL " & CountRevisedSub(True, strDate, 8, intID)
+                        strSQL = CountRevisedSub(False, strDate, CORPORATE_ACTION_TRANSACTION_CODE.BonusIssueID) & " UNION ALL " & CountRevisedSub(False, strDate, 4) & " UNION ALL " & CountRevisedSub(False, strDate, 5) & " UNION ALL " & CountRevisedSub(True, strDate, 8, intID)
                 End Select
 
                 If blnSelectConversion = True Then
@@ -1419,7 +1419,7 @@ Module clsRevise
 
         If bln = False Then
             Select Case intType
-                Case Is = 2
+                Case Is = CORPORATE_ACTION_TRANSACTION_CODE.BonusIssueID
                     strSQL = "SELECT ID, 'Bonus Issue' AS Type, TypeOfShareID, IssueDate FROM OrdShare WHERE TypeOfShareID = 2 AND IssueDate >= #" & strDate & "#"
                 Case Is = 4
                     strSQL = "SELECT ID, 'Share Split' AS Type, TypeOfShareID, IssueDate FROM OrdShare WHERE TypeOfShareID = 4 AND IssueDate >= #" & strDate & "#"
@@ -1431,7 +1431,7 @@ Module clsRevise
         Else
 
             Select Case intType
-                Case Is = 2
+                Case Is = CORPORATE_ACTION_TRANSACTION_CODE.BonusIssueID
                     strSQL = "SELECT ID, 'Bonus Issue' AS Type, TypeOfShareID, IssueDate FROM OrdShare WHERE TypeOfShareID = 2 AND IssueDate >= #" & strDate & "# AND ID <> " & intID
                 Case Is = 4
                     strSQL = "SELECT ID, 'Share Split' AS Type, TypeOfShareID, IssueDate FROM OrdShare WHERE TypeOfShareID = 4 AND IssueDate >= #" & strDate & "# AND ID <> " & intID

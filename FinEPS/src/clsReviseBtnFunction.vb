@@ -205,7 +205,7 @@ Module clsReviseBtnFunction
 
                     ' Only 2, 4, 5 and 8 can come back from the query, so any value other than
                     ' 2, 4 or 5 is labelled a rights issue.
-                    If strTypeID = 2 Then
+                    If strTypeID = CORPORATE_ACTION_TRANSACTION_CODE.BonusIssueID Then
                         EPSLibrary.dtCutOffType = "Bonus Issue"
                     ElseIf strTypeID = 4 Then
                         EPSLibrary.dtCutOffType = "Share Split"
@@ -454,7 +454,7 @@ Module clsReviseBtnFunction
                 EPSLibrary.dtCutOffDate = CDate(strDate)
 
                 ' Any type other than 2, 4 or 5 is labelled a rights issue.
-                If intType = 2 Then
+                If intType = CORPORATE_ACTION_TRANSACTION_CODE.BonusIssueID Then
                     EPSLibrary.dtCutOffType = "Bonus Issue"
                 ElseIf intType = 4 Then
                     EPSLibrary.dtCutOffType = "Share Split"
@@ -935,7 +935,7 @@ Module clsReviseBtnFunction
 
                 EPSLibrary.dtCutOffDate = CDate(strDate)
 
-                If intType = 2 Then
+                If intType = CORPORATE_ACTION_TRANSACTION_CODE.BonusIssueID Then
                     EPSLibrary.dtCutOffType = "Bonus Issue"
                 ElseIf intType = 4 Then
                     EPSLibrary.dtCutOffType = "Share Split"

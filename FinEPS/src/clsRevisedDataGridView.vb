@@ -15,7 +15,7 @@ Module clsRevisedDataGridView
             .Columns("IssueDate").Width = 120
             .Columns("IssueDate").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
 
-            If intType = 2 Then
+            If intType = CORPORATE_ACTION_TRANSACTION_CODE.BonusIssueID Then
                 .Columns("Conversion").HeaderText = "Bonus Conversion Ratio"
                 .Columns("Conversion").Width = 160
             ElseIf intType = 4 Then

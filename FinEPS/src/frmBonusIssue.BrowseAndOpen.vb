@@ -21,7 +21,7 @@ Partial Public Class frmBonusIssue
     ''' strSecurities(2) and the list has at least one row.
     ''' </summary>
     Private Sub RefreshDG()
-        Dim strSQL As String = clsRevise.revisedMainDGVSelectStatement(2)
+        Dim strSQL As String = clsRevise.revisedMainDGVSelectStatement(CORPORATE_ACTION_TRANSACTION_CODE.BonusIssueID)
         Dim dtblDG As DataTable = clsLibrary.dtblMain(strSQL)
         Me.dgBonus.DataSource = dtblDG
         If strSecurities(EPSLibrary.FormAccess.DeleteAccess) = True Then

@@ -360,7 +360,7 @@ Public Class frmMDI
 
         ' Only type ids 2, 4, 5 and 8 set dtCutOffType; any other id leaves its earlier value in
         ' place.
-        If shrTitleShareId = 2 Then
+        If shrTitleShareId = CORPORATE_ACTION_TRANSACTION_CODE.BonusIssueID Then
             dtCutOffType = "Bonus Issue"
         ElseIf shrTitleShareId = 4 Then
             dtCutOffType = "Share Split"
