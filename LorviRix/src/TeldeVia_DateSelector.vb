@@ -192,9 +192,9 @@ Public Class TeldeVia_DateSelector
     Private Sub txtYear_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtYear.KeyPress
 
         ' Only digits, Enter and Backspace get through; everything else is discarded.
-        If Char.IsDigit(e.KeyChar) Or e.KeyChar = Chr(13) Or e.KeyChar = Chr(8) Then
+        If Char.IsDigit(e.KeyChar) Or e.KeyChar = ChrW(Keys.Enter) Or e.KeyChar = ChrW(Keys.Back) Then
 
-            If e.KeyChar = Chr(13) Then
+            If e.KeyChar = ChrW(Keys.Enter) Then
 
                 ' 1900 matches the calendar's MinDate; an out-of-range year is reselected and the
                 ' Enter swallowed.
