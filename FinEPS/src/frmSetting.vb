@@ -126,7 +126,7 @@ Public Class frmSetting
             .Columns("IssueDate").Width = 120
             .Columns("IssueDate").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
 
-            .Columns("ShareImpact").HeaderText = "Tick for " & Chr(13) & Chr(10) & "disable impact"
+            .Columns("ShareImpact").HeaderText = "Tick for " & vbCrLf & "disable impact"
             .Columns("ShareImpact").Width = 100
 
         End With
