@@ -14,7 +14,7 @@ Partial Public Class IssueConvLSFrm
                 MsgBox(strMsg, MsgBoxStyle.Exclamation, strErrorMsgTitle)
                 ' Stops at the first bad row, so the start-date chaining below does not run.
                 Exit Sub
-            ElseIf CDate(htbl("dtpTo" & i).value) > CDate(dtpExpiry.Value) Then
+            ElseIf CDate(htbl("dtpTo" & i).value) > dtpExpiry.Value Then
                 strMsg = clsErrorMsg.strClsErrorMsgToEarlierRedemp(i)
                 MsgBox(strMsg, MsgBoxStyle.Exclamation, strErrorMsgTitle)
                 Exit Sub

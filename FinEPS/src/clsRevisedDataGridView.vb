@@ -58,7 +58,7 @@ Module clsRevisedDataGridView
                     newValue = CType(e.FormattedValue, String)
                     ' Remove the asterisk, it is only there to indicate uncommited changes.
                     If Not objDataGrid.CurrentCell.IsInEditMode Then
-                        newValue = CStr(newValue).TrimEnd("*"c)
+                        newValue = newValue.TrimEnd("*"c)
                     End If
 
                     ' The "int" message is shown for any text that is not numeric, including an
@@ -110,14 +110,14 @@ Module clsRevisedDataGridView
                     newValue = CType(e.FormattedValue, String)
                     ' Remove the asterisk, it is only there to indicate uncommited changes.
                     If Not objDataGrid.CurrentCell.IsInEditMode Then
-                        newValue = CStr(newValue).TrimEnd("*"c)
+                        newValue = newValue.TrimEnd("*"c)
                     End If
 
                     If Not (IsNumeric(newValue)) Then
                         strIsNumeric = clsErrorMsg.strClsErrorMsgDataGrid("int")
                         MsgBox(strIsNumeric, MsgBoxStyle.Information, EPSLibrary.strErrorMsgTitle)
                         e.Cancel = True
-                    ElseIf CDbl(CType(e.FormattedValue, String).ToString) < 0 Then
+                    ElseIf CDbl(CType(e.FormattedValue, String)) < 0 Then
                         strPositive = clsErrorMsg.strClsErrorMsgDataGrid("positive")
                         MsgBox(strPositive, MsgBoxStyle.Information, EPSLibrary.strErrorMsgTitle)
                         e.Cancel = True
@@ -160,14 +160,14 @@ Module clsRevisedDataGridView
                     newValue = CType(e.FormattedValue, String)
                     ' Remove the asterisk, it is only there to indicate uncommited changes.
                     If Not objDataGrid.CurrentCell.IsInEditMode Then
-                        newValue = CStr(newValue).TrimEnd("*"c)
+                        newValue = newValue.TrimEnd("*"c)
                     End If
 
                     If Not (IsNumeric(newValue)) Then
                         strNumeric = clsErrorMsg.strClsErrorMsgDataGrid("numeric")
                         MsgBox(strNumeric, MsgBoxStyle.Exclamation, EPSLibrary.strErrorMsgTitle)
                         e.Cancel = True
-                    ElseIf CDbl(CType(e.FormattedValue, String).ToString) < 0 Then
+                    ElseIf CDbl(CType(e.FormattedValue, String)) < 0 Then
                         strPositive = clsErrorMsg.strClsErrorMsgDataGrid("positive")
                         MsgBox(strPositive, MsgBoxStyle.Exclamation, EPSLibrary.strErrorMsgTitle)
                         e.Cancel = True

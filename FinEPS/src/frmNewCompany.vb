@@ -165,7 +165,7 @@ Public Class frmNewCompany
         ' Must build the same path as the one stored in tblMain, for example "C:\Data" and "ABC"
         ' give "C:\Data\ABC.mdb". This is set before loginProcess and the password reset open
         ' db_conn.ConnectDB.
-        strApplicationPath = txtPath.Text.ToString & "\" & txtAbbr.Text & ".mdb"
+        strApplicationPath = txtPath.Text & "\" & txtAbbr.Text & ".mdb"
         strDBName = txtAbbr.Text
 
         '---------------------------------------------------------------------

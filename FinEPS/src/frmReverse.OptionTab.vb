@@ -392,7 +392,7 @@ Partial Public Class frmReverse
         ' False only while cboSub_SelectedIndexChanged fills the box. Only other changes are
         ' passed on.
         If Me.blnOpFrom = True Then
-            clsRevisedTextChange.RevisedOptionTabTextChange(OptionTempRatioDataTable, CStr(cboSub.Text), CStr(txtOptionFrom.Text), ShareChange, btnOPRecal)
+            clsRevisedTextChange.RevisedOptionTabTextChange(OptionTempRatioDataTable, cboSub.Text, txtOptionFrom.Text, ShareChange, btnOPRecal)
         End If
 
     End Sub
@@ -406,7 +406,7 @@ Partial Public Class frmReverse
     Private Sub txtOptionTo_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtOptionTo.TextChanged
 
         If Me.blnOpTo = True Then
-            clsRevisedTextChange.RevisedOptionTabTextChange(OptionTempRatioDataTable, CStr(cboSub.Text), CStr(txtOptionTo.Text), ShareChange, btnOPRecal)
+            clsRevisedTextChange.RevisedOptionTabTextChange(OptionTempRatioDataTable, cboSub.Text, txtOptionTo.Text, ShareChange, btnOPRecal)
         End If
 
     End Sub
@@ -414,7 +414,7 @@ Partial Public Class frmReverse
     Private Sub txtOPAdjExer_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtOPAdjExer.TextChanged
 
         If Me.blnOpExerPrice = True Then
-            clsRevisedTextChange.RevisedOptionTabTextChange(OptionTempRatioDataTable, CStr(cboSub.Text), CStr(txtOPAdjExer.Text), ShareChange, btnOPRecal)
+            clsRevisedTextChange.RevisedOptionTabTextChange(OptionTempRatioDataTable, cboSub.Text, txtOPAdjExer.Text, ShareChange, btnOPRecal)
         End If
 
     End Sub
@@ -422,7 +422,7 @@ Partial Public Class frmReverse
     Private Sub txtOPAdjMP_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtOPAdjMP.TextChanged
 
         If Me.blnOpMrkPrice = True Then
-            clsRevisedTextChange.RevisedOptionTabTextChange(OptionTempRatioDataTable, CStr(cboSub.Text), CStr(txtOPAdjMP.Text), ShareChange, btnOPRecal)
+            clsRevisedTextChange.RevisedOptionTabTextChange(OptionTempRatioDataTable, cboSub.Text, txtOPAdjMP.Text, ShareChange, btnOPRecal)
         End If
 
     End Sub
@@ -524,8 +524,8 @@ Partial Public Class frmReverse
 
         'purpose : consolidate warrant+exerciseprice datatable
 
-        WarrantDataTable = clsRevise.reviseWarrantDataTable(WarrantDataTable, CStr(dpIssueDate.Text))
-        WarrantEXDataTable = clsRevise.reviseWarrantExcersicePriceTable(WarrantEXDataTable, CStr(dpIssueDate.Text))
+        WarrantDataTable = clsRevise.reviseWarrantDataTable(WarrantDataTable, dpIssueDate.Text)
+        WarrantEXDataTable = clsRevise.reviseWarrantExcersicePriceTable(WarrantEXDataTable, dpIssueDate.Text)
 
         'make the relative control enabled  
         'so that user could switch into other screen
