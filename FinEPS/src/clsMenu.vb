@@ -274,7 +274,7 @@ Public Class clsMenu
         ' The parent is the side panel, and it holds only the side buttons, so this loop restyles
         ' every button and highlights the one whose name matches. Names are unique within a tab
         ' because the codes are.
-        For i = 0 To CType(btn.Parent.Controls.Count - 1, Integer)
+        For i = 0 To btn.Parent.Controls.Count - 1
             With btn.Parent
                 If .Controls(i).Name = btn.Name Then
                     .Controls(i).BackColor = Color.CornflowerBlue

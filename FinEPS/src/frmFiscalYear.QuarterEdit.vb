@@ -36,7 +36,7 @@ Partial Public Class frmFiscalYear
                 ' defineColumn must run before NewRow so the dialog tables have the columns being
                 ' filled.
                 .defineColumn()
-                For intTmpQrtRow = 0 To CInt(CType(dgQuarter.DataSource, DataTable).Rows.Count - 1)
+                For intTmpQrtRow = 0 To CType(dgQuarter.DataSource, DataTable).Rows.Count - 1
                     dtRowQuarter = .dtblQuarter.NewRow
                     dtRowQuarter("QID") = CType(dgQuarter.DataSource, DataTable).Rows(intTmpQrtRow)("QID")
                     dtRowQuarter("QOriID") = CType(dgQuarter.DataSource, DataTable).Rows(intTmpQrtRow)("QOriID")
@@ -49,7 +49,7 @@ Partial Public Class frmFiscalYear
                     .dtblQuarter.Rows.Add(dtRowQuarter)
                 Next
 
-                For intTmpMntRow = 0 To CInt(CType(dgvTempMonth.DataSource, DataTable).Rows.Count - 1)
+                For intTmpMntRow = 0 To CType(dgvTempMonth.DataSource, DataTable).Rows.Count - 1
                     dtRowMonth = .dtblMonth.NewRow
                     dtRowMonth("MID") = CType(dgvTempMonth.DataSource, DataTable).Rows(intTmpMntRow)("MID")
                     dtRowMonth("MOriID") = CType(dgvTempMonth.DataSource, DataTable).Rows(intTmpMntRow)("MOriID")
@@ -95,7 +95,7 @@ Partial Public Class frmFiscalYear
             ' This is the index of the last quarter row, and the dialog's pickers and description
             ' start from that quarter. With no quarter rows it is -1 and Rows(-1) throws, so at
             ' least one quarter must exist here.
-            intTmpQrtRow = CInt(.dtblQuarter.Rows.Count - 1)
+            intTmpQrtRow = .dtblQuarter.Rows.Count - 1
             .txtFiscalYear.Text = txtFiscalYear.Text
             .cboStartDate.Text = CStr(.dtblQuarter.Rows(intTmpQrtRow)("QStartDate"))
             .cboEndDate.Text = CStr(.dtblQuarter.Rows(intTmpQrtRow)("QEndDate"))
@@ -119,7 +119,7 @@ Partial Public Class frmFiscalYear
                 .cboEndDate.Enabled = True
             End If
 
-            .intReadRowCount = CInt(dgQuarter.Rows.Count)
+            .intReadRowCount = dgQuarter.Rows.Count
             .intQuarterRow = dtFiscalQuater.Rows.Count
             .intMonthRow = dtFiscalMonth.Rows.Count
 
@@ -362,7 +362,7 @@ Partial Public Class frmFiscalYear
                     .dtEndDate = .cboEndDate.Value
                     .strFiscalEndDate = Format(CDate(dtYear.Rows(0).Item("YEndDate")), "dd MMM yyyy")
                     .cboStartDate.Enabled = False
-                    .intReadRowCount = CInt(dgQuarter.Rows.Count)
+                    .intReadRowCount = dgQuarter.Rows.Count
                     .intQuarterRow = dtFiscalQuater.Rows.Count
                     .intMonthRow = dtFiscalMonth.Rows.Count
                     ' dgQuarter is empty in this branch, so this selects index 1.

@@ -167,7 +167,7 @@ Partial Public Class frmReverse
         With LoanStockTempDataTable
             ' If strSub matches no row, l stays 0 and the entitlements are written to the first
             ' row.
-            For i = 0 To CType(.Rows.Count - 1, Integer)
+            For i = 0 To .Rows.Count - 1
                 If strSub = .Rows(i).Item("SubName") Then
                     l = i
                     Exit For
@@ -206,7 +206,7 @@ Partial Public Class frmReverse
             Dim myCurrencyManager As CurrencyManager = Me.BindingContext(Me.dgvLS.DataSource)
             Dim r As DataGridViewRow
 
-            For i = 0 To CType(myCurrencyManager.Count - 1, Integer)
+            For i = 0 To myCurrencyManager.Count - 1
                 r = Me.dgvLS.Rows(i)
                 ' A row is shown only if it belongs to this subsidiary (column 3) and its date in
                 ' column 4 is on or before the issue date.
@@ -222,7 +222,7 @@ Partial Public Class frmReverse
         End If
 
         ''--------------Calculation of Revised Ratio in Col. 11-----------
-        For i = 0 To CType(Me.dgvLS.Rows.Count - 1, Integer)
+        For i = 0 To Me.dgvLS.Rows.Count - 1
             If Me.dgvLS.Rows(i).Visible = True Then
                 Dim db As Double
 
@@ -416,7 +416,7 @@ Partial Public Class frmReverse
             Dim r As DataGridViewRow
             Dim k As Integer
 
-            For k = 0 To CType(myCurrencyManager.Count - 1, Integer)
+            For k = 0 To myCurrencyManager.Count - 1
                 r = Me.dgvOPBonus.Rows(k)
                 ' Option rows must match the issue date exactly, whereas loan stock rows accept
                 ' any date up to the issue date.
@@ -470,7 +470,7 @@ Partial Public Class frmReverse
             Dim r As DataGridViewRow
             Dim k As Integer
 
-            For k = 0 To CType(myCurrencyManager.Count - 1, Integer)
+            For k = 0 To myCurrencyManager.Count - 1
                 r = Me.dgvOPPrice.Rows(k)
                 If r.Cells(3).Value = strOPSub And r.Cells(4).Value = CDate(strOPSubID) Then
                     r.Visible = True
