@@ -452,10 +452,8 @@ Partial Public Class PrefFullMarketPriceFrm
         ' to match.
         If cboRed.SelectedIndex = 2 Then
             Try
-                Dim mydate As Date
                 ' Any failure in this block is swallowed by the Catch below.
-                mydate = New Date(2999, 12, 31)
-                dtpExpiry.Value = mydate
+                dtpExpiry.Value = New Date(2999, 12, 31)
                 dtpExpiry.Enabled = False
                 intRowIndex = htbl.Count / 6
                 Me.htbl("dtpTo" & intRowIndex).value = Me.dtpExpiry.Value
