@@ -8,8 +8,6 @@ Public Class frmListingDaily
 
     Dim objPreReport As clsListingPrepareReport
 
-    Dim rdsListing As ReportDataSource
-
     Private Sub frmListingDaily_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
 
         DisableReportViewer()
@@ -86,14 +84,13 @@ Public Class frmListingDaily
             End If
 
             .LocalReport.ReportPath = Application.StartupPath & "\rdlc\Market Price Listing Report\" & strRdlc
-            rdsListing = New ReportDataSource("ds_dtMarketPrice", objPreReport.dtblListing)
 
             rptParam(0) = New ReportParameter("ReportName", strReportName)
             rptParam(1) = New ReportParameter("CompanyName", strCompanyName)
 
             .LocalReport.SetParameters(rptParam)
 
-            .LocalReport.DataSources.Add(rdsListing)
+            .LocalReport.DataSources.Add(New ReportDataSource("ds_dtMarketPrice", objPreReport.dtblListing))
             .RefreshReport()
 
             .Enabled = True
