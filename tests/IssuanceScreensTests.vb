@@ -82,7 +82,7 @@ Public Class IssuanceScreensTests
 
     <Fact>
     Public Sub EditedOptionKeepsOnlyThePeriodsLeftOnTheScreen()
-        Dim frm As frmOption = CType(Opened("frmOption"), frmOption)
+        Dim frm As frmOption = Opened(Of frmOption)()
         EnterTwoPeriods(frm, 2)
         Messages(Sub() frm.btnSave.PerformClick())
 
@@ -113,7 +113,7 @@ Public Class IssuanceScreensTests
 
     <Fact>
     Public Sub OptionPartlyExercisedIsNotDeleted()
-        Dim frm As frmOption = CType(Opened("frmOption"), frmOption)
+        Dim frm As frmOption = Opened(Of frmOption)()
         EnterTwoPeriods(frm, 2)
         Messages(Sub() frm.btnSave.PerformClick())
         Execute("UPDATE Options SET AmtConverted = 100, OptionBalance = 900")
@@ -124,7 +124,7 @@ Public Class IssuanceScreensTests
 
     <Fact>
     Public Sub EditedOptionsExpiryBeforeItsLastExerciseIsRefused()
-        Dim frm As frmOption = CType(Opened("frmOption"), frmOption)
+        Dim frm As frmOption = Opened(Of frmOption)()
         EnterTwoPeriods(frm, 2)
         Messages(Sub() frm.btnSave.PerformClick())
         Execute("INSERT INTO OptionTrans(OptionID, TypeOfShareID, TransDate, NoOfCovOption) VALUES(1, 13, #01 Jun 2022#, 100)")
@@ -212,7 +212,7 @@ Public Class IssuanceScreensTests
 
     ''' <summary>500,000 redeemable shares at 1.20 issued 1 Mar 2020, expiring 28 Feb 2025, 5% dividend.</summary>
     Private Function NonConvertibleIssued() As NonPrefFullMarketPriceFrm
-        Dim frm As NonPrefFullMarketPriceFrm = CType(Opened("NonPrefFullMarketPriceFrm"), NonPrefFullMarketPriceFrm)
+        Dim frm As NonPrefFullMarketPriceFrm = Opened(Of NonPrefFullMarketPriceFrm)()
         frm.btnAddNew.PerformClick()
         frm.cboSub.SelectedValue = 4
         frm.dtpDate.Value = #3/1/2020#
@@ -264,7 +264,7 @@ Public Class IssuanceScreensTests
 
     <Fact>
     Public Sub ExpiryBeforeTheIssueDateIsRefused()
-        Dim frm As frmOption = CType(Opened("frmOption"), frmOption)
+        Dim frm As frmOption = Opened(Of frmOption)()
         frm.btnAddNew.PerformClick()
         frm.cboSub.SelectedValue = 2
         frm.dtpDate.Value = #1/1/2020#

@@ -160,12 +160,11 @@ Public Class OptionReportTests
             cmd.Parameters.AddWithValue("?", #12/1/2024#)
             cmd.ExecuteNonQuery()
         End Using
-        For Each frm As Form In {CType(Opened(Of frmRptExercise)(), Form), Opened(Of frmRptMovement)()}
-            Dim btnDisplay As Button = CType(frm.Controls("btnDisplayReport"), Button)
-            PickYear(CType(frm.Controls("gbCriteria").Controls("CbYear"), ComboBox), "FY2024")
-            Assert.Equal({clsErrorMsg.strClsErrorMsgRNoDaily("FY2024")}, Messages(Sub() btnDisplay.PerformClick()))
+        For Each frm As frmRptExercise In {Opened(Of frmRptExercise)(), Opened(Of frmRptMovement)()}
+            PickYear(frm.CbYear, "FY2024")
+            Assert.Equal({clsErrorMsg.strClsErrorMsgRNoDaily("FY2024")}, Messages(Sub() frm.btnDisplayReport.PerformClick()))
             Assert.True(frm.Enabled)
-            Assert.False(CType(frm.Controls("rptVw"), Control).Enabled)
+            Assert.False(frm.rptVw.Enabled)
         Next
     End Sub
 End Class
