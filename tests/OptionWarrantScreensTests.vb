@@ -42,13 +42,13 @@ Public Class OptionWarrantScreensTests
 
         ' Both reports of the year as frmExerciseLoading and frmMovementLoading run them.
         Dim objExercise As New clsExercisePerpareReport With {.ReportMode = "Yearly", .CurrentYearStartDate = "01 Jan 2024", .CurrentYearEndDate = "31 Dec 2024",
-                                                             .CurrentYearId = 1, .CurrentYearDesc = "FY2024", .PnLRecordType = 0, .reportType = 0, .YearsInReport = 1}
+                                                             .CurrentYearId = 1, .CurrentYearDesc = "FY2024", .PnLRecordType = enuRecType.Adj, .reportType = FinancialYearVariance.ReporType.OptionType, .YearsInReport = 1}
         objExercise.main()
         Dim drowJune As DataRow = objExercise.dtblExercise.Rows.Cast(Of DataRow).Single(Function(drow) drow("colReportDesc").ToString().StartsWith("01 Jun 2024"))
         Assert.Equal({"ESOS 2024 issued on 01 Jan 2024", "1.50", "401", "601"}, {drowJune("colCYrDil"), drowJune("colPYrDil"), drowJune("colExtra2"), drowJune("colExtra3")})
 
         Dim objMovement As New clsMovementPrepareReport With {.ReportMode = "Yearly", .CurrentYearStartDate = "01 Jan 2024", .CurrentYearEndDate = "31 Dec 2024", .CurrentYearReportDate = "30 Apr 2025",
-                                                             .CurrentYearId = 1, .CurrentYearDesc = "FY2024", .PnLRecordType = 0, .reportType = 0, .YearsInReport = 1}
+                                                             .CurrentYearId = 1, .CurrentYearDesc = "FY2024", .PnLRecordType = enuRecType.Adj, .reportType = FinancialYearVariance.ReporType.OptionType, .YearsInReport = 1}
         objMovement.Main()
         Dim drowOption As DataRow = objMovement.dtblReport.Rows.Cast(Of DataRow).Single(Function(drow) drow("colReportDesc").ToString() = "ESOS 2024")
         Assert.Equal({"1,000", "(401)", "0", "599"}, {drowOption("colExtra3"), drowOption("colExtra4"), drowOption("colExtra5"), drowOption("colExtra6")})

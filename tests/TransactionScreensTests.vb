@@ -66,7 +66,7 @@ Public Class TransactionScreensTests
         Assert.Equal(1, frm.dgvAdjust.Rows.Count)
 
         ' clsPnL's own read for a one-year yearly report on monthly figures.
-        Dim objParam As New clsPrepareReport With {.ReportMode = "Yearly", .CurrentYearId = YearID, .PnLRecordType = 0}
+        Dim objParam As New clsPrepareReport With {.ReportMode = "Yearly", .CurrentYearId = YearID, .PnLRecordType = enuRecType.Adj}
         GetType(clsPrepareReport).GetField("YrInRpt", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(objParam, 1)
         Dim dtblAdjust As DataTable = CType(GetType(clsPnL).GetMethod("loadAdjustment", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(New clsPnL(objParam), Nothing), DataTable)
         Dim drowAdjust As DataRow = Assert.Single(dtblAdjust.Rows.Cast(Of DataRow))
