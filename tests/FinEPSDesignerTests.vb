@@ -1,8 +1,8 @@
 Imports System.Reflection
 
 ''' <summary>
-''' The screens whose designer parts were missing, each built from its class name as
-''' mdlMenu.ShowForm builds it. Their Load needs a company database and is not run here.
+''' Screens built from their class name as mdlMenu.ShowForm builds them. Their Load needs a
+''' company database and is not run here.
 ''' </summary>
 Public Class FinEPSDesignerTests
 

@@ -89,10 +89,7 @@ Public Class UserAndDeleteCompanyTests
         Return Messages(Sub() frm.btnLogin.PerformClick())
     End Function
 
-    ''' <summary>
-    ''' The abbreviations of the companies frmSelect lists, read with its own query: under Mono the
-    ''' screen itself stops at the lower-case names ("abbr", "path") it looks its grid columns up by.
-    ''' </summary>
+    ''' <summary>The abbreviations of the companies frmSelect lists, read with its own query.</summary>
     Private Shared Function CompanyList() As IEnumerable(Of String)
         Return clsLibrary.dtblSysMain("SELECT ID, CompanyName, Abbr, path FROM tblMain ORDER BY ID").Rows.Cast(Of DataRow).Select(Function(r) CStr(r("Abbr")))
     End Function
