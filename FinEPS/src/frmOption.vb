@@ -19,7 +19,7 @@ Partial Public Class frmOption
     Dim strGridExpiry As String = ""    'its expiry date as saved
     Dim dblIssued, dblBalance As Double 'its number issued and balance as saved
     ' Each period row registers eight controls in htbl under their names (dtpFrom1 ... btnRemove1),
-    ' which is how the helpers find them and count the rows.
+    ' which is how clsIssueOptionWarrant finds them and counts the rows.
     Dim intStartIndex As Integer = 1
     Dim intInitStartLocationY As Integer = 0
     Dim intGapY As Integer = 30

@@ -17,8 +17,8 @@ Public Class frmOptionConv
     Dim db_conn As New constr
     Dim strSecurities() As Object
     ' Options.TypeOfShareID of the issues (15 / 16), OptionTrans.TypeOfShareID of their exercises
-    ' (13 / 14) or OptionRedemption.TypeOfShareID of their lapses (20 / 21), the word the helpers
-    ' take ("Option" / "Warrant"), the grid's column of the number and the Options column it adds to.
+    ' (13 / 14) or OptionRedemption.TypeOfShareID of their lapses (20 / 21), the word of the captions
+    ' and lookups ("Option" / "Warrant"), the grid's column of the number and the Options column it adds to.
     Dim intIssueType, intConvType As Short
     Dim strType, strNoCol, strAmtCol As String
     ' The issue selected on the Summary tab and the exercise or lapse being edited (0 for a new one).
