@@ -81,7 +81,7 @@ ByVal e As System.Windows.Forms.MouseEventArgs) Handles txtDate.MouseDown
         If e.Button = Windows.Forms.MouseButtons.Right Then
             Dim tmpContext As New TeldeVia_ContextMenu()
 
-            If txtDate.ContextMenu IsNot Nothing Then txtDate.ContextMenu.Dispose()
+            If TypeOf txtDate.ContextMenu Is TeldeVia_ContextMenu Then txtDate.ContextMenu.Dispose()
             sender.contextmenu = tmpContext
         End If
 

@@ -126,11 +126,10 @@ Public Class TeldeVia_FileNameTextbox
 
     Private Sub TeldeVia_FileNameTextbox_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseDown
         If e.Button = MouseButtons.Right Then
+            If TypeOf Me.ContextMenu Is TeldeVia_ContextMenu Then Me.ContextMenu.Dispose()
             Dim objContextMenu As New TeldeVia_ContextMenu
-            Dim objOldMenu As ContextMenu = sender.contextmenu
             ' Late-bound assignment. It compiles only while Option Strict is Off.
             sender.contextmenu = objContextMenu
-            If TypeOf objOldMenu Is TeldeVia_ContextMenu Then objOldMenu.Dispose()
         End If
     End Sub
 

@@ -57,9 +57,8 @@ Public Class TeldeVia_ComboBox
             Dim tmpContext As New LorviRix.TeldeVia_ContextMenu()
 
             ' A fresh menu replaces the combo box's context menu on every right-click.
-            Dim oldContext As ContextMenu = Me.ContextMenu
+            If TypeOf Me.ContextMenu Is LorviRix.TeldeVia_ContextMenu Then Me.ContextMenu.Dispose()
             sender.contextmenu = tmpContext
-            If TypeOf oldContext Is LorviRix.TeldeVia_ContextMenu Then oldContext.Dispose()
         End If
 
     End Sub

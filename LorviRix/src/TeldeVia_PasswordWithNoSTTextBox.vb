@@ -153,12 +153,11 @@ Public Class TeldeVia_PasswordWithNoSTTextBox
     Private Sub TeldeVia_PasswordWithNoSTTextBox_MouseDown(ByVal sender As Object, _
                                 ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseDown
         If e.Button = MouseButtons.Right Then
-            Dim old As ContextMenu = sender.contextmenu
+            If TypeOf Me.ContextMenu Is LorviRix.TeldeVia_ContextMenu Then Me.ContextMenu.Dispose()
             Dim m As New LorviRix.TeldeVia_ContextMenu
             ' The assignment is late-bound through Object, and a new menu is built per right
             ' click.
             sender.contextmenu = m
-            If TypeOf old Is LorviRix.TeldeVia_ContextMenu Then old.Dispose()
         End If
     End Sub
 
