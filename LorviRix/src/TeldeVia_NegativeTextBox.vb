@@ -87,7 +87,7 @@ Public Class TeldeVia_NegativeTextBox
     Private Sub TeldeVia_NegativeTextBox_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles MyBase.KeyPress
         'KeyPress of Numeric Text Box
         Try
-            If e.KeyChar <> ChrW(Keys.Back) AndAlso Not Char.IsControl(e.KeyChar) Then
+            If Not Char.IsControl(e.KeyChar) Then
                 If Not strDataType Is Nothing Then
                     If strDataType.ToLower = "decimal" Then
                         If e.KeyChar = "." And Text.IndexOf(".") > 0 Then

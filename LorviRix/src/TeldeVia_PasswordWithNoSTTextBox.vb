@@ -106,7 +106,7 @@ Public Class TeldeVia_PasswordWithNoSTTextBox
            ByVal e As KeyPressEventArgs) Handles MyBase.KeyPress
 
         '---catches Backspace and other control keys (such as clipboard shortcuts)
-        If e.KeyChar <> ChrW(Keys.Back) AndAlso Not Char.IsControl(e.KeyChar) Then
+        If Not Char.IsControl(e.KeyChar) Then
             '----------------------------------------------------------------------------------
             '------for DECIMAL DataType
             '-----if DataType is specified as "DECIMAL", then only accept valid numeric values
