@@ -29,7 +29,7 @@ Public Class clsIssuePrefLoanStock
         Dim btnSender As Button = DirectCast(sender, Button)
         ' The row number is the text after "btnRemove" in the button name, so "btnRemove3" gives
         ' "3" and "btnRemove12" gives "12".
-        Dim intIndex As String = btnSender.Name.Substring(btnSender.Name.IndexOf("btnRemove") + "btnRemove".Length)
+        Dim intIndex As String = btnSender.Name.Substring("btnRemove".Length)
         Dim intLocationY As Integer = btnSender.Location.Y
         Dim arrRetString(2) As String
         For Each c As Control In objPanel.Controls
