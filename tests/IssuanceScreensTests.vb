@@ -136,6 +136,21 @@ Public Class IssuanceScreensTests
     End Sub
 
     <Fact>
+    Public Sub OptionRevisedByAReverseSplitIsNotEdited()
+        Dim frm As frmOption = Opened(Of frmOption)()
+        EnterTwoPeriods(frm, 2)
+        Messages(Sub() frm.btnSave.PerformClick())
+        ' A reverse split on 1 Jun 2020 that revised the option, as clsReviseBtnFunction saves it.
+        Execute("INSERT INTO OrdShare(SubCategoryID, TypeOfShareID, IssueDate, NoOfShares) VALUES(1, 5, #01 Jun 2020#, 500000)",
+                "INSERT INTO ShareRevisionOption(OrdShareID, OptionID, OptionsSubCatID, OptionsIssueDate, OptionsFrom, OptionsTo, OptionsMktPrice, OptionsExecPrice, RevisionType) VALUES(2, 1, 2, #01 Jan 2020#, 1, 1, 1, 1, 5)")
+
+        DoubleClick(frm.dgvOption.Rows(0).Cells("Name"))
+        frm.txtNoIssue.Text = "1,200"
+        Assert.Equal({clsYesNo.strClsYesNoChanges, clsErrorMsg.strClsErrorMsgRevisedNotAllowEdit}, Messages(Sub() frm.btnSave.PerformClick()))
+        Assert.Equal(1000.0, CDbl(dtblMain("SELECT NoOfOption FROM Options").Rows(0)(0)))
+    End Sub
+
+    <Fact>
     Public Sub EditedLoanStocksExpiryBeforeItsLastConversionIsRefused()
         Execute("INSERT INTO LoanStock(SubCategoryID, IssueDate, ExpiryDate, FaceValue, LoanStockBalance, Redeemable, Remarks, Interest, TypeOfShareID) VALUES(5, #01 Jan 2024#, #31 Dec 2026#, 100000, 100000, True, '', 5, 11)",
                 "INSERT INTO LoanStockRatio(LoanStockID, ConvStartDate, ConvEndDate, ConvFrom, ConvTo) VALUES(1, #01 Jan 2024#, #31 Dec 2026#, 100, 1)",

@@ -497,7 +497,7 @@ Public Class clsIssueOptionWarrant
         If intType = 15 Then
             ' Editing is refused once any ordinary share issued on or after the issue date has a
             ' revision row for this record. Options match by OptionID, warrants by subcategory.
-            strSQL3 = "SELECT COUNT(OrdShare.ID) FROM OrdShare INNER JOIN ShareRevisionOption ON OrdShare.ID = ShareRevisionOption.OrdShareID WHERE TypeOfShareID In(2,3,4,8) AND IssueDate >= " & DateLiteral(strDate) & " AND OptionID = " & intID
+            strSQL3 = "SELECT COUNT(OrdShare.ID) FROM OrdShare INNER JOIN ShareRevisionOption ON OrdShare.ID = ShareRevisionOption.OrdShareID WHERE TypeOfShareID In(2,4,5,8) AND IssueDate >= " & DateLiteral(strDate) & " AND OptionID = " & intID
         Else
             strSQL3 = "SELECT COUNT(OrdShare.ID) FROM OrdShare INNER JOIN ShareRevisionWarrant ON OrdShare.ID = ShareRevisionWarrant.OrdShareID WHERE OrdShare.TypeOfShareID In(2,4,5,8) AND IssueDate >= " & DateLiteral(strDate) & " AND WarrantSubCatID = " & intCboID
         End If
