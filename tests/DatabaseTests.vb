@@ -266,6 +266,17 @@ Public Class DatabaseTests
         Assert.Equal({"Renamed Co", "A. Accountant"}, clsLibrary.dtblMain("SELECT CompanyName, Accountant FROM Systems").Rows(0).ItemArray)
         Assert.Equal({"Renamed Co|" & strAbbr & "|" & strApplicationPath}, CompanyList())
         Assert.Equal("Renamed Co", strCompanyName)
+
+        ' A profile the database refuses, as Access refuses a value longer than its column, leaves the form open with the error.
+        Using conn As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & strApplicationPath)
+            conn.Open()
+            Call New Mono.Data.Sqlite.SqliteCommand("CREATE TRIGGER NameTooLong BEFORE UPDATE ON Systems WHEN length(NEW.CompanyName) > 50 BEGIN SELECT RAISE(ABORT, 'CompanyName is too long'); END", conn).ExecuteNonQuery()
+        End Using
+        frm = Opened(Of frmCompany)(mdi.CompanyProfileToolStripMenuItem)
+        frm.txtName.Text = New String("N"c, 51)
+        Assert.Contains("CompanyName is too long", Assert.Single(Messages(Sub() frm.btnSave.PerformClick())))
+        Assert.False(frm.IsDisposed)
+        Assert.Equal("Renamed Co", strCompanyName)
     End Sub
 
     <Fact>

@@ -192,8 +192,6 @@ Public Class frmCompany
         Catch ex As OleDbException
             MsgBox(ex.ToString, MsgBoxStyle.Critical, strErrorMsgTitle)
             ITransaction.Rollback()
-            ' The error is rethrown after the rollback, so the form stays open.
-            Throw
         Finally
             cmdData.Dispose()
             conData.Close()
