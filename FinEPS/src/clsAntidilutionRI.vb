@@ -429,7 +429,7 @@ Public Class clsAntidilutionRI
 
                 strFieldName = "shareId = " & drTransEarning(i)("TransId") & " AND " & strAppend3 & " AND EndDate >= #" & clsLibrary.formatDate(drTransEarning(i)("PeriodStart")) & _
                                                  "# AND StartDate <= #" & clsLibrary.formatDate(drTransEarning(i)("PeriodEnd")) & "#"
-                drShareEarning = dtShareEarning.Select(strFieldName)
+                drShareEarning = dtShareEarning.Select(strFieldName, "StartDate")
 
                 sngOpEarning = 0
                 If drShareEarning.Length > 0 Then
@@ -484,7 +484,7 @@ Public Class clsAntidilutionRI
 
                 strFieldName = "shareId = " & drTransEarning(i)("TransId") & " AND " & strAppend3 & " AND EndDate >= #" & clsLibrary.formatDate(drTransEarning(i)("PeriodStart")) & _
                               "# AND StartDate <= #" & clsLibrary.formatDate(drTransEarning(i)("PeriodEnd")) & "#"
-                drShareEarning = dtShareEarning.Select(strFieldName)
+                drShareEarning = dtShareEarning.Select(strFieldName, "StartDate")
 
                 sngOpEarning = 0
                 If drShareEarning.Length > 0 Then
@@ -493,8 +493,7 @@ Public Class clsAntidilutionRI
                         ' boundary treatment, not just one at each end. This matches the months
                         ' only when each month gives exactly two rows for this id, for example
                         ' Interest and BondDiscount rows for the same LSId, and the rows arrive in
-                        ' date order. getShareEarning sets no ORDER BY, so the order is whatever
-                        ' the query returns.
+                        ' date order.
                         If j = 0 Or j = 1 Then
                             If drTransEarning(i)("TransDate") >= lRptParam.CurrentYearStartDate And _
                                     drTransEarning(i)("TransDate") <= lRptParam.CurrentYearEndDate Then
