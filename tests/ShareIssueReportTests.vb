@@ -174,4 +174,28 @@ Public Class ShareIssueReportTests
         Assert.Equal("0.0114", dicEPS("Diluted earnings per share (Total)"))
     End Sub
 
+    <Fact>
+    Public Sub RightsIssueSliceEarnsTheDaysItCoversOfEachMonth()
+        ' Interest of 310 in January and 290 in February on loan stock 2, with no bond discount.
+        Execute("INSERT INTO DivPaymentLSMonthly(LSId, DividentAmt, YearId, QuarterId, MonthId) VALUES(2, 310, 1, 1, 1)",
+                "INSERT INTO DivPaymentLSMonthly(LSId, DividentAmt, YearId, QuarterId, MonthId) VALUES(2, 290, 1, 1, 2)")
+        Dim objParam As New clsPrepareReport With {.ReportMode = "Yearly", .CurrentYearId = YearID, .CurrentYearStartDate = "01 Jan 2024", .CurrentYearEndDate = "31 Dec 2024", .PnLRecordType = enuRecType.Adj}
+        GetType(clsPrepareReport).GetField("YrInRpt", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(objParam, 1)
+        ' The loan stock's slice before a rights issue on 15 Feb 2024, as clsAntiDilutionRISub cuts it.
+        Dim dtbl As New DataTable
+        For Each strColumn As String In {"TransType", "TransId", "RowNo"}
+            dtbl.Columns.Add(strColumn, GetType(Integer))
+        Next
+        dtbl.Columns.Add("PeriodStart", GetType(String))
+        dtbl.Columns.Add("PeriodEnd", GetType(String))
+        dtbl.Columns.Add("TransDate", GetType(Date))
+        dtbl.Columns.Add("ShareIssueDate", GetType(Date))
+        dtbl.Columns.Add("RISub", GetType(Boolean))
+        dtbl.Columns.Add("EarningsAmount", GetType(Decimal))
+        dtbl.Rows.Add(11, 2, 1, "01 Jan 2024", "14 Feb 2024", #2/15/2024#, #1/1/2023#, True, 0)
+
+        GetType(clsAntidilutionRI).GetMethod("calculateEarningAmount", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(New clsAntidilutionRI(objParam, 1), {dtbl})
+        ' January whole, and February for 14 of its 29 days: 310 + 140.
+        Assert.Equal(450D, Math.Round(CDec(dtbl.Rows(0)("EarningsAmount")), 2))
+    End Sub
 End Class

@@ -489,12 +489,10 @@ Public Class clsAntidilutionRI
                 sngOpEarning = 0
                 If drShareEarning.Length > 0 Then
                     For j = 0 To drShareEarning.Length - 1
-                        ' For TransType 11, the first two rows and the last two rows get the
-                        ' boundary treatment, not just one at each end. This matches the months
-                        ' only when each month gives exactly two rows for this id, for example
-                        ' Interest and BondDiscount rows for the same LSId, and the rows arrive in
-                        ' date order.
-                        If j = 0 Or j = 1 Then
+                        ' For TransType 11 a month may give two rows for this id, Interest and
+                        ' BondDiscount, so every row of the first month and of the last month gets
+                        ' the boundary treatment.
+                        If drShareEarning(j)("StartDate") = drShareEarning(0)("StartDate") Then
                             If drTransEarning(i)("TransDate") >= lRptParam.CurrentYearStartDate And _
                                     drTransEarning(i)("TransDate") <= lRptParam.CurrentYearEndDate Then
                                 If drTransEarning(i)("ShareIssueDate") >= lRptParam.CurrentYearStartDate Then
@@ -510,7 +508,7 @@ Public Class clsAntidilutionRI
                                 End If
                             End If
                         Else
-                            If j <> (drShareEarning.Length - 1) And j <> (drShareEarning.Length - 2) Then
+                            If drShareEarning(j)("EndDate") <> drShareEarning(drShareEarning.Length - 1)("EndDate") Then
                                 sngOpEarning += drShareEarning(j)("expAmount")
                             Else
                                 If drShareEarning(j)("EndDate") >= drTransEarning(i)("PeriodEnd") And drTransEarning(i)("RISub") = False Then
